@@ -213,7 +213,7 @@ Module BeamFormulas
                             ByVal endLoad As MathGeometry.TwoDPoint) As MathGeometry.TwoDPoint
 
         Dim direction As New Geometry2.Vector2(directionX, directionY)
-        Dim angle = direction.bsy()
+        Dim angle = direction.Angle()
 
         ' Loads and end displacements are turned by -angle into the frame the shape functions use.
         ' X then takes the linear functions and Y the cubic ones.
