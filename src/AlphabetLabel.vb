@@ -51,4 +51,15 @@ Module AlphabetLabel
         Return " [" & unitName & "]"
     End Function
 
+    ''' <summary>Appends text to the report in the given font, colours and alignment, then a line break when newLine is set.</summary>
+    Public Sub AddTextToRichTextBox(ByVal rtb As RichTextBox, ByVal text As String, ByVal font As Font, ByVal fore As Color, ByVal back As Color, ByVal align As HorizontalAlignment, ByVal newLine As Boolean)
+        rtb.SelectionStart = rtb.TextLength
+        rtb.SelectionLength = 0
+        rtb.SelectionFont = font
+        rtb.SelectionColor = fore
+        rtb.SelectionBackColor = back
+        rtb.SelectionAlignment = align
+        rtb.AppendText(If(newLine, text & vbLf, text))
+    End Sub
+
 End Module
