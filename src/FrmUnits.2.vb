@@ -2,8 +2,8 @@ Partial Public Class FrmUnits
     Inherits Form
 
     ''' <summary>
-    ''' This is the only step in this form that writes to the model. Only the decimal places are
-    ''' saved. Unit choices are not written here. Each control's Value is read at call time, so text
+    ''' Only the decimal places are saved here; UpdateUnitsDisplay writes the unit choices to the
+    ''' model. Each control's Value is read at call time, so text
     ''' set just before is parsed and held within the control's Minimum and Maximum.
     ''' </summary>
     Private Sub SaveDecimalSettings()
@@ -27,6 +27,91 @@ Partial Public Class FrmUnits
         ' other way, so renaming one side means changing both places.
         ModelAndAnalysis.CurrentModel.Decimals.Displacement = nudDeformation.Value
         ModelAndAnalysis.CurrentModel.Decimals.Rotation = nudRotation.Value
+    End Sub
+
+    ''' <summary>
+    ''' Shows the model's units and decimals, checks the radio of its unit system and then marks
+    ''' the empty unit boxes. JustLoadedForm is still True here, so the preset the radio runs keeps
+    ''' the decimals just shown.
+    ''' </summary>
+    Private Sub LoadModelUnits(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        With ModelAndAnalysis.CurrentModel.Units
+            txtCoordinates.Text = .Coordinates
+            txtAcceleration.Text = .Acceleration
+            txtElasticModulus.Text = .ElasticModulus
+            txtDensity.Text = .Density
+            txtArea.Text = .Area
+            txtMomentOfInertia.Text = .MomentOfInertia
+            txtSectionDimensions.Text = .SectionDims
+            txtStiffness.Text = .Stiffness
+            txtRotationalStiffness.Text = .RotationalStiffness
+            txtForce.Text = .Force
+            txtMoment.Text = .Moment
+            txtDistributedLoad.Text = .DistributedLoad
+            txtAngle.Text = .Angle
+            txtLength.Text = .Length1
+            txtVolume.Text = .Volume
+            txtMass.Text = .Mass
+            txtDeformation.Text = .Displacement
+            txtRotation.Text = .Rotation
+        End With
+        With ModelAndAnalysis.CurrentModel.Decimals
+            nudCoordinates.Value = .Coordinates
+            nudAcceleration.Value = .Acceleration
+            nudElasticModulus.Value = .ElasticModulus
+            nudDensity.Value = .Density
+            nudArea.Value = .Area
+            nudMomentOfInertia.Value = .MomentOfInertia
+            nudSectionDimensions.Value = .SectionDims
+            nudStiffness.Value = .Stiffness
+            nudRotationalStiffness.Value = .RotationalStiffness
+            nudForce.Value = .Force
+            nudMoment.Value = .Moment
+            nudDistributedLoad.Value = .DistributedLoad
+            nudAngle.Value = .Angle
+            nudLength.Value = .Length1
+            nudVolume.Value = .Volume
+            nudMass.Value = .Mass
+            nudDeformation.Value = .Displacement
+            nudRotation.Value = .Rotation
+        End With
+        ' The order is that of UnitSystemIndex: empty, the SI preset (ImperialUnits), the US preset
+        ' (MetricUnits), base units, and anything else as custom.
+        Select Case ModelAndAnalysis.CurrentModel.Units.UnitSystemIndex()
+            Case 0 : rdDefaultUnits.Checked = True
+            Case 1 : rdSIUnits.Checked = True
+            Case 2 : rdImperialUnits.Checked = True
+            Case 3 : MetricoImperial_RadioButton.Checked = True
+            Case Else : Custom_RadioButton.Checked = True
+        End Select
+        HighlightEmptyFields(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' Writes the 18 unit choices into the model's units. ApplyAndClose calls it after any
+    ''' conversion, which still needs the old units.
+    ''' </summary>
+    Private Sub UpdateUnitsDisplay()
+        With ModelAndAnalysis.CurrentModel.Units
+            .Coordinates = txtCoordinates.Text
+            .Acceleration = txtAcceleration.Text
+            .ElasticModulus = txtElasticModulus.Text
+            .Density = txtDensity.Text
+            .Area = txtArea.Text
+            .MomentOfInertia = txtMomentOfInertia.Text
+            .SectionDims = txtSectionDimensions.Text
+            .Stiffness = txtStiffness.Text
+            .RotationalStiffness = txtRotationalStiffness.Text
+            .Force = txtForce.Text
+            .Moment = txtMoment.Text
+            .DistributedLoad = txtDistributedLoad.Text
+            .Angle = txtAngle.Text
+            .Length1 = txtLength.Text
+            .Volume = txtVolume.Text
+            .Mass = txtMass.Text
+            .Displacement = txtDeformation.Text
+            .Rotation = txtRotation.Text
+        End With
     End Sub
 
 
@@ -87,9 +172,9 @@ Partial Public Class FrmUnits
     ''' <summary>
     ''' Each combo is cleared before it is filled, so a second call does not duplicate items. Items
     ''' keep table order, so position i in a combo is position i in its table. Coordinates, section
-    ''' dimensions, length and deformation all list arrUnitsCoord, and angle and rotation both list
-    ''' arrUnitsAngle. Changing one of those tables changes several combos. Distributed load lists
-    ''' the names from arrUnitsStiffness.
+    ''' dimensions, length and deformation all list Tables.Length, and angle and rotation both list
+    ''' Tables.Rotation. Changing one of those tables changes several combos. Stiffness and
+    ''' distributed load both list Tables.DistributedLoad.
     ''' </summary>
     Public Sub PopulateComboBoxes()
         'coordinates
@@ -100,129 +185,129 @@ Partial Public Class FrmUnits
         ' The upper bound is Length - 1, which gives exactly one slot per table entry. For
         ' example, a table of 5 units gives AuxStr(0..4). An empty table gives ReDim AuxStr(-1), a
         ' zero-length array. The loop then does not run and AddRange adds nothing.
-        ReDim AuxStr(UnitConversion.Tables.arrUnitsCoord.Length - 1)
-        For i = 0 To UnitConversion.Tables.arrUnitsCoord.Length - 1
-            AuxStr(i) = UnitConversion.Tables.arrUnitsCoord(i).Name
+        ReDim AuxStr(UnitConversion.Tables.Length.Length - 1)
+        For i = 0 To UnitConversion.Tables.Length.Length - 1
+            AuxStr(i) = UnitConversion.Tables.Length(i).Name
         Next
         ' The whole array is added in one call rather than item by item.
         Me.txtCoordinates.Items.AddRange(AuxStr)
         'acceleration
         Me.txtAcceleration.Items.Clear()
-        ReDim AuxStr(UnitConversion.Tables.arrUnitsAccel.Length - 1)
-        For i = 0 To UnitConversion.Tables.arrUnitsAccel.Length - 1
-            AuxStr(i) = UnitConversion.Tables.arrUnitsAccel(i).Name
+        ReDim AuxStr(UnitConversion.Tables.Acceleration.Length - 1)
+        For i = 0 To UnitConversion.Tables.Acceleration.Length - 1
+            AuxStr(i) = UnitConversion.Tables.Acceleration(i).Name
         Next
         Me.txtAcceleration.Items.AddRange(AuxStr)
         'elastic modulus
         Me.txtElasticModulus.Items.Clear()
-        ReDim AuxStr(UnitConversion.Tables.arrUnitsElasticModulus.Length - 1)
-        For i = 0 To UnitConversion.Tables.arrUnitsElasticModulus.Length - 1
-            AuxStr(i) = UnitConversion.Tables.arrUnitsElasticModulus(i).Name
+        ReDim AuxStr(UnitConversion.Tables.ElasticModulus.Length - 1)
+        For i = 0 To UnitConversion.Tables.ElasticModulus.Length - 1
+            AuxStr(i) = UnitConversion.Tables.ElasticModulus(i).Name
         Next
         Me.txtElasticModulus.Items.AddRange(AuxStr)
         'density
         Me.txtDensity.Items.Clear()
-        ReDim AuxStr(UnitConversion.Tables.arrUnitsDensity.Length - 1)
-        For i = 0 To UnitConversion.Tables.arrUnitsDensity.Length - 1
-            AuxStr(i) = UnitConversion.Tables.arrUnitsDensity(i).Name
+        ReDim AuxStr(UnitConversion.Tables.Density.Length - 1)
+        For i = 0 To UnitConversion.Tables.Density.Length - 1
+            AuxStr(i) = UnitConversion.Tables.Density(i).Name
         Next
         Me.txtDensity.Items.AddRange(AuxStr)
         'areas
         Me.txtArea.Items.Clear()
-        ReDim AuxStr(UnitConversion.Tables.arrUnitsArea.Length - 1)
-        For i = 0 To UnitConversion.Tables.arrUnitsArea.Length - 1
-            AuxStr(i) = UnitConversion.Tables.arrUnitsArea(i).Name
+        ReDim AuxStr(UnitConversion.Tables.Area.Length - 1)
+        For i = 0 To UnitConversion.Tables.Area.Length - 1
+            AuxStr(i) = UnitConversion.Tables.Area(i).Name
         Next
         Me.txtArea.Items.AddRange(AuxStr)
         'moment of inertia
         Me.txtMomentOfInertia.Items.Clear()
-        ReDim AuxStr(UnitConversion.Tables.arrUnitsMomentOfInertia.Length - 1)
-        For i = 0 To UnitConversion.Tables.arrUnitsMomentOfInertia.Length - 1
-            AuxStr(i) = UnitConversion.Tables.arrUnitsMomentOfInertia(i).Name
+        ReDim AuxStr(UnitConversion.Tables.MomentOfInertia.Length - 1)
+        For i = 0 To UnitConversion.Tables.MomentOfInertia.Length - 1
+            AuxStr(i) = UnitConversion.Tables.MomentOfInertia(i).Name
         Next
         Me.txtMomentOfInertia.Items.AddRange(AuxStr)
         'section dimensions
         Me.txtSectionDimensions.Items.Clear()
-        ReDim AuxStr(UnitConversion.Tables.arrUnitsCoord.Length - 1)
-        For i = 0 To UnitConversion.Tables.arrUnitsCoord.Length - 1
-            AuxStr(i) = UnitConversion.Tables.arrUnitsCoord(i).Name
+        ReDim AuxStr(UnitConversion.Tables.Length.Length - 1)
+        For i = 0 To UnitConversion.Tables.Length.Length - 1
+            AuxStr(i) = UnitConversion.Tables.Length(i).Name
         Next
         Me.txtSectionDimensions.Items.AddRange(AuxStr)
         'stiffness
         Me.txtStiffness.Items.Clear()
-        ReDim AuxStr(UnitConversion.Tables.arrUnitsStiffness.Length - 1)
-        For i = 0 To UnitConversion.Tables.arrUnitsStiffness.Length - 1
-            AuxStr(i) = UnitConversion.Tables.arrUnitsStiffness(i).Name
+        ReDim AuxStr(UnitConversion.Tables.DistributedLoad.Length - 1)
+        For i = 0 To UnitConversion.Tables.DistributedLoad.Length - 1
+            AuxStr(i) = UnitConversion.Tables.DistributedLoad(i).Name
         Next
         Me.txtStiffness.Items.AddRange(AuxStr)
         'rotational stiffness
         Me.txtRotationalStiffness.Items.Clear()
-        ReDim AuxStr(UnitConversion.Tables.arrUnitsRotationalStiffness.Length - 1)
-        For i = 0 To UnitConversion.Tables.arrUnitsRotationalStiffness.Length - 1
-            AuxStr(i) = UnitConversion.Tables.arrUnitsRotationalStiffness(i).Name
+        ReDim AuxStr(UnitConversion.Tables.RotationalStiffness.Length - 1)
+        For i = 0 To UnitConversion.Tables.RotationalStiffness.Length - 1
+            AuxStr(i) = UnitConversion.Tables.RotationalStiffness(i).Name
         Next
         Me.txtRotationalStiffness.Items.AddRange(AuxStr)
         'forces
         Me.txtForce.Items.Clear()
-        ReDim AuxStr(UnitConversion.Tables.arrUnitsForce.Length - 1)
-        For i = 0 To UnitConversion.Tables.arrUnitsForce.Length - 1
-            AuxStr(i) = UnitConversion.Tables.arrUnitsForce(i).Name
+        ReDim AuxStr(UnitConversion.Tables.Force.Length - 1)
+        For i = 0 To UnitConversion.Tables.Force.Length - 1
+            AuxStr(i) = UnitConversion.Tables.Force(i).Name
         Next
         Me.txtForce.Items.AddRange(AuxStr)
         'moments
         Me.txtMoment.Items.Clear()
-        ReDim AuxStr(UnitConversion.Tables.arrUnitsMoment.Length - 1)
-        For i = 0 To UnitConversion.Tables.arrUnitsMoment.Length - 1
-            AuxStr(i) = UnitConversion.Tables.arrUnitsMoment(i).Name
+        ReDim AuxStr(UnitConversion.Tables.Moment.Length - 1)
+        For i = 0 To UnitConversion.Tables.Moment.Length - 1
+            AuxStr(i) = UnitConversion.Tables.Moment(i).Name
         Next
         Me.txtMoment.Items.AddRange(AuxStr)
         'distributed load
         Me.txtDistributedLoad.Items.Clear()
-        ReDim AuxStr(UnitConversion.Tables.arrUnitsStiffness.Length - 1)
-        For i = 0 To UnitConversion.Tables.arrUnitsStiffness.Length - 1
-            AuxStr(i) = UnitConversion.Tables.arrUnitsStiffness(i).Name
+        ReDim AuxStr(UnitConversion.Tables.DistributedLoad.Length - 1)
+        For i = 0 To UnitConversion.Tables.DistributedLoad.Length - 1
+            AuxStr(i) = UnitConversion.Tables.DistributedLoad(i).Name
         Next
         Me.txtDistributedLoad.Items.AddRange(AuxStr)
         'angles
         Me.txtAngle.Items.Clear()
-        ReDim AuxStr(UnitConversion.Tables.arrUnitsAngle.Length - 1)
-        For i = 0 To UnitConversion.Tables.arrUnitsAngle.Length - 1
-            AuxStr(i) = UnitConversion.Tables.arrUnitsAngle(i).Name
+        ReDim AuxStr(UnitConversion.Tables.Rotation.Length - 1)
+        For i = 0 To UnitConversion.Tables.Rotation.Length - 1
+            AuxStr(i) = UnitConversion.Tables.Rotation(i).Name
         Next
         Me.txtAngle.Items.AddRange(AuxStr)
         'distance
         Me.txtLength.Items.Clear()
-        ReDim AuxStr(UnitConversion.Tables.arrUnitsCoord.Length - 1)
-        For i = 0 To UnitConversion.Tables.arrUnitsCoord.Length - 1
-            AuxStr(i) = UnitConversion.Tables.arrUnitsCoord(i).Name
+        ReDim AuxStr(UnitConversion.Tables.Length.Length - 1)
+        For i = 0 To UnitConversion.Tables.Length.Length - 1
+            AuxStr(i) = UnitConversion.Tables.Length(i).Name
         Next
         Me.txtLength.Items.AddRange(AuxStr)
         'volume 
         Me.txtVolume.Items.Clear()
-        ReDim AuxStr(UnitConversion.Tables.arrUnitsVolume.Length - 1)
-        For i = 0 To UnitConversion.Tables.arrUnitsVolume.Length - 1
-            AuxStr(i) = UnitConversion.Tables.arrUnitsVolume(i).Name
+        ReDim AuxStr(UnitConversion.Tables.Volume.Length - 1)
+        For i = 0 To UnitConversion.Tables.Volume.Length - 1
+            AuxStr(i) = UnitConversion.Tables.Volume(i).Name
         Next
         Me.txtVolume.Items.AddRange(AuxStr)
         'mass 
         Me.txtMass.Items.Clear()
-        ReDim AuxStr(UnitConversion.Tables.arrUnitsMass.Length - 1)
-        For i = 0 To UnitConversion.Tables.arrUnitsMass.Length - 1
-            AuxStr(i) = UnitConversion.Tables.arrUnitsMass(i).Name
+        ReDim AuxStr(UnitConversion.Tables.Mass.Length - 1)
+        For i = 0 To UnitConversion.Tables.Mass.Length - 1
+            AuxStr(i) = UnitConversion.Tables.Mass(i).Name
         Next
         Me.txtMass.Items.AddRange(AuxStr)
         'deformation
         Me.txtDeformation.Items.Clear()
-        ReDim AuxStr(UnitConversion.Tables.arrUnitsCoord.Length - 1)
-        For i = 0 To UnitConversion.Tables.arrUnitsCoord.Length - 1
-            AuxStr(i) = UnitConversion.Tables.arrUnitsCoord(i).Name
+        ReDim AuxStr(UnitConversion.Tables.Length.Length - 1)
+        For i = 0 To UnitConversion.Tables.Length.Length - 1
+            AuxStr(i) = UnitConversion.Tables.Length(i).Name
         Next
         Me.txtDeformation.Items.AddRange(AuxStr)
         'rotation
         Me.txtRotation.Items.Clear()
-        ReDim AuxStr(UnitConversion.Tables.arrUnitsAngle.Length - 1)
-        For i = 0 To UnitConversion.Tables.arrUnitsAngle.Length - 1
-            AuxStr(i) = UnitConversion.Tables.arrUnitsAngle(i).Name
+        ReDim AuxStr(UnitConversion.Tables.Rotation.Length - 1)
+        For i = 0 To UnitConversion.Tables.Rotation.Length - 1
+            AuxStr(i) = UnitConversion.Tables.Rotation(i).Name
         Next
         Me.txtRotation.Items.AddRange(AuxStr)
     End Sub
@@ -231,7 +316,7 @@ Partial Public Class FrmUnits
     ''' <summary>
     ''' Updates units in the command of text boxes when the user selects default units option.
     ''' </summary>
-    Private Sub ApplyFirstUnitPreset(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ApplyFirstUnitPreset(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdDefaultUnits.CheckedChanged
         ' Nothing happens unless rdDefaultUnits is checked. A call made while this button is not
         ' checked leaves all fields as they were.
         If rdDefaultUnits.Checked = True Then
@@ -292,7 +377,7 @@ Partial Public Class FrmUnits
     ''' <summary>
     ''' Updates units in the command of text boxes when the user selects SI units option..
     ''' </summary>
-    Private Sub ApplySecondUnitPreset(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ApplySecondUnitPreset(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdSIUnits.CheckedChanged
         ' These are the same steps as ApplyFirstUnitPreset, reading ImperialUnits for units and
         ' CompactDecimals for decimals. The field list must stay in step with the other two
         ' handlers and with SaveDecimalSettings.
@@ -347,7 +432,7 @@ Partial Public Class FrmUnits
     ''' <summary>
     ''' Updates units in the command of text boxes when the user selects imperial units option.
     ''' </summary>
-    Private Sub ApplyThirdUnitPreset(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ApplyThirdUnitPreset(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdImperialUnits.CheckedChanged
         ' These are the same steps again, reading MetricUnits for units and StandardDecimals for
         ' decimals. A quantity added to the form needs a line in all three handlers, both
         ' enable/disable lists, PopulateComboBoxes and SaveDecimalSettings.

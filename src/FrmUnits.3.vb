@@ -5,51 +5,51 @@ Partial Public Class FrmUnits
     ''' Acts only while MetricoImperial is checked, so unchecking it leaves the boxes as they are.
     ''' Every unit choice is set to the base units and then the inputs are locked.
     ''' </summary>
-    Private Sub OnUnitsCheckedChanged(sender As Object, e As EventArgs)
+    Private Sub OnUnitsCheckedChanged(sender As Object, e As EventArgs) Handles MetricoImperial_RadioButton.CheckedChanged
         If MetricoImperial_RadioButton.Checked = True Then
-            LengthChoice_ComboBox.Text = BaseUnits.Coordinates
-            AccelerationChoice_ComboBox.Text = BaseUnits.Acceleration
-            ElasticModulusChoice_ComboBox.Text = BaseUnits.ElasticModulus
-            DensityChoice_ComboBox.Text = BaseUnits.Density
-            AreaChoice_ComboBox.Text = BaseUnits.Area
-            MomentOfInertiaChoice_ComboBox.Text = BaseUnits.MomentOfInertia
-            SectionDimsChoice_ComboBox.Text = BaseUnits.SectionDims
-            StiffnessChoice_ComboBox.Text = BaseUnits.Stiffness
-            RotationalStiffnessChoice_ComboBox.Text = BaseUnits.RotationalStiffness
-            ForceChoice_ComboBox.Text = BaseUnits.Force
-            MomentChoice_ComboBox.Text = BaseUnits.Moment
-            DistributedLoadChoice_ComboBox.Text = BaseUnits.DistributedLoad
-            AngleChoice_ComboBox.Text = BaseUnits.Angle
-            LengthSpecialChoice_ComboBox.Text = BaseUnits.Length1
-            VolumeChoice_ComboBox.Text = BaseUnits.Volume
-            MassChoice_ComboBox.Text = BaseUnits.Mass
-            DisplacementChoice_ComboBox.Text = BaseUnits.Displacement
-            RotationChoice_ComboBox.Text = BaseUnits.Rotation
+            txtCoordinates.Text = BaseUnits.Coordinates
+            txtAcceleration.Text = BaseUnits.Acceleration
+            txtElasticModulus.Text = BaseUnits.ElasticModulus
+            txtDensity.Text = BaseUnits.Density
+            txtArea.Text = BaseUnits.Area
+            txtMomentOfInertia.Text = BaseUnits.MomentOfInertia
+            txtSectionDimensions.Text = BaseUnits.SectionDims
+            txtStiffness.Text = BaseUnits.Stiffness
+            txtRotationalStiffness.Text = BaseUnits.RotationalStiffness
+            txtForce.Text = BaseUnits.Force
+            txtMoment.Text = BaseUnits.Moment
+            txtDistributedLoad.Text = BaseUnits.DistributedLoad
+            txtAngle.Text = BaseUnits.Angle
+            txtLength.Text = BaseUnits.Length1
+            txtVolume.Text = BaseUnits.Volume
+            txtMass.Text = BaseUnits.Mass
+            txtDeformation.Text = BaseUnits.Displacement
+            txtRotation.Text = BaseUnits.Rotation
             DisableInputControls()
-            If DefaultDecimals_RadioButton.Checked = True Then
+            If rdAlwaysDisplay.Checked = True Then
                 ' Right after the form loads, the decimals boxes are left as they stand, so the
                 ' values already shown are not replaced by the defaults.
                 If JustLoadedForm = True Then
 
                 Else
-                    LengthDecimals_ComboBox.Text = CStr(EngineeringDecimals.Coordinates)
-                    AccelerationDecimals_ComboBox.Text = CStr(EngineeringDecimals.Acceleration)
-                    ElasticModulusDecimals_ComboBox.Text = CStr(EngineeringDecimals.ElasticModulus)
-                    DensityDecimals_ComboBox.Text = CStr(EngineeringDecimals.Density)
-                    AreaDecimals_ComboBox.Text = CStr(EngineeringDecimals.Area)
-                    MomentOfInertiaDecimals_ComboBox.Text = CStr(EngineeringDecimals.MomentOfInertia)
-                    SectionDimsDecimals_ComboBox.Text = CStr(EngineeringDecimals.SectionDims)
-                    StiffnessDecimals_ComboBox.Text = CStr(EngineeringDecimals.Stiffness)
-                    RotationalStiffnessDecimals_ComboBox.Text = CStr(EngineeringDecimals.RotationalStiffness)
-                    ForceDecimals_ComboBox.Text = CStr(EngineeringDecimals.Force)
-                    MomentDecimals_ComboBox.Text = CStr(EngineeringDecimals.Moment)
-                    DistributedLoadDecimals_ComboBox.Text = CStr(EngineeringDecimals.DistributedLoad)
-                    AngleDecimals_ComboBox.Text = CStr(EngineeringDecimals.Angle)
-                    LengthSpecialDecimals_ComboBox.Text = CStr(EngineeringDecimals.Length1)
-                    VolumeDecimals_ComboBox.Text = CStr(EngineeringDecimals.Volume)
-                    MassDecimals_ComboBox.Text = CStr(EngineeringDecimals.Mass)
-                    DisplacementDecimals_ComboBox.Text = CStr(EngineeringDecimals.Displacement)
-                    RotationDecimals_ComboBox.Text = CStr(EngineeringDecimals.Rotation)
+                    nudCoordinates.Text = CStr(EngineeringDecimals.Coordinates)
+                    nudAcceleration.Text = CStr(EngineeringDecimals.Acceleration)
+                    nudElasticModulus.Text = CStr(EngineeringDecimals.ElasticModulus)
+                    nudDensity.Text = CStr(EngineeringDecimals.Density)
+                    nudArea.Text = CStr(EngineeringDecimals.Area)
+                    nudMomentOfInertia.Text = CStr(EngineeringDecimals.MomentOfInertia)
+                    nudSectionDimensions.Text = CStr(EngineeringDecimals.SectionDims)
+                    nudStiffness.Text = CStr(EngineeringDecimals.Stiffness)
+                    nudRotationalStiffness.Text = CStr(EngineeringDecimals.RotationalStiffness)
+                    nudForce.Text = CStr(EngineeringDecimals.Force)
+                    nudMoment.Text = CStr(EngineeringDecimals.Moment)
+                    nudDistributedLoad.Text = CStr(EngineeringDecimals.DistributedLoad)
+                    nudAngle.Text = CStr(EngineeringDecimals.Angle)
+                    nudLength.Text = CStr(EngineeringDecimals.Length1)
+                    nudVolume.Text = CStr(EngineeringDecimals.Volume)
+                    nudMass.Text = CStr(EngineeringDecimals.Mass)
+                    nudDeformation.Text = CStr(EngineeringDecimals.Displacement)
+                    nudRotation.Text = CStr(EngineeringDecimals.Rotation)
                 End If
             End If
         End If
@@ -58,7 +58,7 @@ Partial Public Class FrmUnits
     ''' <summary>
     ''' Only unlocks the inputs. Locking happens when MetricoImperial is checked.
     ''' </summary>
-    Private Sub OnAutoFillCheckedChanged(sender As Object, e As EventArgs)
+    Private Sub OnAutoFillCheckedChanged(sender As Object, e As EventArgs) Handles Custom_RadioButton.CheckedChanged
         If Custom_RadioButton.Checked = True Then
             EnableInputControls()
         End If
@@ -69,12 +69,12 @@ Partial Public Class FrmUnits
     ''' False.
     ''' </summary>
     Public Function Are18ComboBoxesEmpty() As Boolean
-        If LengthChoice_ComboBox.Text = String.Empty And AccelerationChoice_ComboBox.Text = String.Empty And ElasticModulusChoice_ComboBox.Text = String.Empty And DensityChoice_ComboBox.Text = String.Empty And AreaChoice_ComboBox.Text = String.Empty _
-        And MomentOfInertiaChoice_ComboBox.Text = String.Empty And SectionDimsChoice_ComboBox.Text = String.Empty _
-        And StiffnessChoice_ComboBox.Text = String.Empty And RotationalStiffnessChoice_ComboBox.Text = String.Empty And ForceChoice_ComboBox.Text = String.Empty _
-        And MomentChoice_ComboBox.Text = String.Empty And DistributedLoadChoice_ComboBox.Text = String.Empty And AngleChoice_ComboBox.Text = String.Empty _
-        And LengthSpecialChoice_ComboBox.Text = String.Empty And VolumeChoice_ComboBox.Text = String.Empty And MassChoice_ComboBox.Text = String.Empty _
-        And DisplacementChoice_ComboBox.Text = String.Empty And RotationChoice_ComboBox.Text = String.Empty Then
+        If txtCoordinates.Text = String.Empty And txtAcceleration.Text = String.Empty And txtElasticModulus.Text = String.Empty And txtDensity.Text = String.Empty And txtArea.Text = String.Empty _
+        And txtMomentOfInertia.Text = String.Empty And txtSectionDimensions.Text = String.Empty _
+        And txtStiffness.Text = String.Empty And txtRotationalStiffness.Text = String.Empty And txtForce.Text = String.Empty _
+        And txtMoment.Text = String.Empty And txtDistributedLoad.Text = String.Empty And txtAngle.Text = String.Empty _
+        And txtLength.Text = String.Empty And txtVolume.Text = String.Empty And txtMass.Text = String.Empty _
+        And txtDeformation.Text = String.Empty And txtRotation.Text = String.Empty Then
             Are18ComboBoxesEmpty = True
         Else : Are18ComboBoxesEmpty = False
         End If
@@ -87,10 +87,10 @@ Partial Public Class FrmUnits
     Public Function AreComboBoxesAcceptable() As Boolean
         If Are18ComboBoxesEmpty() = True Then
             AreComboBoxesAcceptable = True
-        ElseIf LengthChoice_ComboBox.Text <> String.Empty And AccelerationChoice_ComboBox.Text <> String.Empty And ElasticModulusChoice_ComboBox.Text <> String.Empty And DensityChoice_ComboBox.Text <> String.Empty And _
-        RotationalStiffnessChoice_ComboBox.Text <> String.Empty And AreaChoice_ComboBox.Text <> String.Empty And MomentOfInertiaChoice_ComboBox.Text <> String.Empty And SectionDimsChoice_ComboBox.Text <> String.Empty And StiffnessChoice_ComboBox.Text <> String.Empty And
-        ForceChoice_ComboBox.Text <> String.Empty And MomentChoice_ComboBox.Text <> String.Empty And DistributedLoadChoice_ComboBox.Text <> String.Empty And AngleChoice_ComboBox.Text <> String.Empty And LengthSpecialChoice_ComboBox.Text <> String.Empty And VolumeChoice_ComboBox.Text <> String.Empty And MassChoice_ComboBox.Text <> String.Empty _
-        And DisplacementChoice_ComboBox.Text <> String.Empty And RotationChoice_ComboBox.Text <> String.Empty Then
+        ElseIf txtCoordinates.Text <> String.Empty And txtAcceleration.Text <> String.Empty And txtElasticModulus.Text <> String.Empty And txtDensity.Text <> String.Empty And _
+        txtRotationalStiffness.Text <> String.Empty And txtArea.Text <> String.Empty And txtMomentOfInertia.Text <> String.Empty And txtSectionDimensions.Text <> String.Empty And txtStiffness.Text <> String.Empty And
+        txtForce.Text <> String.Empty And txtMoment.Text <> String.Empty And txtDistributedLoad.Text <> String.Empty And txtAngle.Text <> String.Empty And txtLength.Text <> String.Empty And txtVolume.Text <> String.Empty And txtMass.Text <> String.Empty _
+        And txtDeformation.Text <> String.Empty And txtRotation.Text <> String.Empty Then
             AreComboBoxesAcceptable = True
         Else : AreComboBoxesAcceptable = False
         End If
@@ -101,107 +101,109 @@ Partial Public Class FrmUnits
     ''' empty, nothing is marked. This matches AreComboBoxesAcceptable, which accepts an all-empty
     ''' set.
     ''' </summary>
-    Private Sub HighlightEmptyFields(sender As Object, e As EventArgs)
+    Private Sub HighlightEmptyFields(sender As Object, e As EventArgs) Handles txtCoordinates.SelectedIndexChanged, txtAcceleration.SelectedIndexChanged, txtElasticModulus.SelectedIndexChanged, txtDensity.SelectedIndexChanged, txtArea.SelectedIndexChanged, txtMomentOfInertia.SelectedIndexChanged, _
+            txtSectionDimensions.SelectedIndexChanged, txtStiffness.SelectedIndexChanged, txtRotationalStiffness.SelectedIndexChanged, txtForce.SelectedIndexChanged, txtMoment.SelectedIndexChanged, txtDistributedLoad.SelectedIndexChanged, _
+            txtAngle.SelectedIndexChanged, txtLength.SelectedIndexChanged, txtVolume.SelectedIndexChanged, txtMass.SelectedIndexChanged, txtDeformation.SelectedIndexChanged, txtRotation.SelectedIndexChanged
         Dim allEmpty As Boolean
         allEmpty = Are18ComboBoxesEmpty()
 
         ' Written as a nested If but keeps the same rule as the boxes below.
-        If LengthChoice_ComboBox.Text = String.Empty Then
+        If txtCoordinates.Text = String.Empty Then
             If allEmpty = False Then
-                LengthChoice_ComboBox.BackColor = Color.Tomato
-            Else : LengthChoice_ComboBox.BackColor = SystemColors.Window
+                txtCoordinates.BackColor = Color.Tomato
+            Else : txtCoordinates.BackColor = SystemColors.Window
             End If
-        Else : LengthChoice_ComboBox.BackColor = SystemColors.Window
+        Else : txtCoordinates.BackColor = SystemColors.Window
         End If
 
-        If AccelerationChoice_ComboBox.Text = String.Empty And allEmpty = False Then
-            AccelerationChoice_ComboBox.BackColor = Color.Tomato
-        Else : AccelerationChoice_ComboBox.BackColor = SystemColors.Window
+        If txtAcceleration.Text = String.Empty And allEmpty = False Then
+            txtAcceleration.BackColor = Color.Tomato
+        Else : txtAcceleration.BackColor = SystemColors.Window
         End If
 
-        If ElasticModulusChoice_ComboBox.Text = String.Empty And allEmpty = False Then
-            ElasticModulusChoice_ComboBox.BackColor = Color.Tomato
-        Else : ElasticModulusChoice_ComboBox.BackColor = SystemColors.Window
+        If txtElasticModulus.Text = String.Empty And allEmpty = False Then
+            txtElasticModulus.BackColor = Color.Tomato
+        Else : txtElasticModulus.BackColor = SystemColors.Window
         End If
 
-        If DensityChoice_ComboBox.Text = String.Empty And allEmpty = False Then
-            DensityChoice_ComboBox.BackColor = Color.Tomato
-        Else : DensityChoice_ComboBox.BackColor = SystemColors.Window
+        If txtDensity.Text = String.Empty And allEmpty = False Then
+            txtDensity.BackColor = Color.Tomato
+        Else : txtDensity.BackColor = SystemColors.Window
         End If
 
-        If AreaChoice_ComboBox.Text = String.Empty And allEmpty = False Then
-            AreaChoice_ComboBox.BackColor = Color.Tomato
-        Else : AreaChoice_ComboBox.BackColor = SystemColors.Window
+        If txtArea.Text = String.Empty And allEmpty = False Then
+            txtArea.BackColor = Color.Tomato
+        Else : txtArea.BackColor = SystemColors.Window
         End If
 
-        If MomentOfInertiaChoice_ComboBox.Text = String.Empty And allEmpty = False Then
-            MomentOfInertiaChoice_ComboBox.BackColor = Color.Tomato
-        Else : MomentOfInertiaChoice_ComboBox.BackColor = SystemColors.Window
+        If txtMomentOfInertia.Text = String.Empty And allEmpty = False Then
+            txtMomentOfInertia.BackColor = Color.Tomato
+        Else : txtMomentOfInertia.BackColor = SystemColors.Window
         End If
 
-        If SectionDimsChoice_ComboBox.Text = String.Empty And allEmpty = False Then
-            SectionDimsChoice_ComboBox.BackColor = Color.Tomato
-        Else : SectionDimsChoice_ComboBox.BackColor = SystemColors.Window
+        If txtSectionDimensions.Text = String.Empty And allEmpty = False Then
+            txtSectionDimensions.BackColor = Color.Tomato
+        Else : txtSectionDimensions.BackColor = SystemColors.Window
         End If
 
-        If StiffnessChoice_ComboBox.Text = String.Empty And allEmpty = False Then
-            StiffnessChoice_ComboBox.BackColor = Color.Tomato
-        Else : StiffnessChoice_ComboBox.BackColor = SystemColors.Window
+        If txtStiffness.Text = String.Empty And allEmpty = False Then
+            txtStiffness.BackColor = Color.Tomato
+        Else : txtStiffness.BackColor = SystemColors.Window
         End If
 
-        If RotationalStiffnessChoice_ComboBox.Text = String.Empty And allEmpty = False Then
-            RotationalStiffnessChoice_ComboBox.BackColor = Color.Tomato
-        Else : RotationalStiffnessChoice_ComboBox.BackColor = SystemColors.Window
+        If txtRotationalStiffness.Text = String.Empty And allEmpty = False Then
+            txtRotationalStiffness.BackColor = Color.Tomato
+        Else : txtRotationalStiffness.BackColor = SystemColors.Window
         End If
 
-        If ForceChoice_ComboBox.Text = String.Empty And allEmpty = False Then
-            ForceChoice_ComboBox.BackColor = Color.Tomato
-        Else : ForceChoice_ComboBox.BackColor = SystemColors.Window
+        If txtForce.Text = String.Empty And allEmpty = False Then
+            txtForce.BackColor = Color.Tomato
+        Else : txtForce.BackColor = SystemColors.Window
         End If
 
-        If MomentChoice_ComboBox.Text = String.Empty And allEmpty = False Then
-            MomentChoice_ComboBox.BackColor = Color.Tomato
-        Else : MomentChoice_ComboBox.BackColor = SystemColors.Window
+        If txtMoment.Text = String.Empty And allEmpty = False Then
+            txtMoment.BackColor = Color.Tomato
+        Else : txtMoment.BackColor = SystemColors.Window
         End If
 
-        If DistributedLoadChoice_ComboBox.Text = String.Empty And allEmpty = False Then
-            DistributedLoadChoice_ComboBox.BackColor = Color.Tomato
-        Else : DistributedLoadChoice_ComboBox.BackColor = SystemColors.Window
+        If txtDistributedLoad.Text = String.Empty And allEmpty = False Then
+            txtDistributedLoad.BackColor = Color.Tomato
+        Else : txtDistributedLoad.BackColor = SystemColors.Window
         End If
 
-        If AngleChoice_ComboBox.Text = String.Empty And allEmpty = False Then
-            AngleChoice_ComboBox.BackColor = Color.Tomato
-        Else : AngleChoice_ComboBox.BackColor = SystemColors.Window
+        If txtAngle.Text = String.Empty And allEmpty = False Then
+            txtAngle.BackColor = Color.Tomato
+        Else : txtAngle.BackColor = SystemColors.Window
         End If
 
-        If LengthSpecialChoice_ComboBox.Text = String.Empty And allEmpty = False Then
-            LengthSpecialChoice_ComboBox.BackColor = Color.Tomato
-        Else : LengthSpecialChoice_ComboBox.BackColor = SystemColors.Window
+        If txtLength.Text = String.Empty And allEmpty = False Then
+            txtLength.BackColor = Color.Tomato
+        Else : txtLength.BackColor = SystemColors.Window
 
         End If
-        If VolumeChoice_ComboBox.Text = String.Empty And allEmpty = False Then
-            VolumeChoice_ComboBox.BackColor = Color.Tomato
-        Else : VolumeChoice_ComboBox.BackColor = SystemColors.Window
+        If txtVolume.Text = String.Empty And allEmpty = False Then
+            txtVolume.BackColor = Color.Tomato
+        Else : txtVolume.BackColor = SystemColors.Window
 
         End If
-        If MassChoice_ComboBox.Text = String.Empty And allEmpty = False Then
-            MassChoice_ComboBox.BackColor = Color.Tomato
-        Else : MassChoice_ComboBox.BackColor = SystemColors.Window
+        If txtMass.Text = String.Empty And allEmpty = False Then
+            txtMass.BackColor = Color.Tomato
+        Else : txtMass.BackColor = SystemColors.Window
         End If
-        If DisplacementChoice_ComboBox.Text = String.Empty And allEmpty = False Then
-            DisplacementChoice_ComboBox.BackColor = Color.Tomato
-        Else : DisplacementChoice_ComboBox.BackColor = SystemColors.Window
+        If txtDeformation.Text = String.Empty And allEmpty = False Then
+            txtDeformation.BackColor = Color.Tomato
+        Else : txtDeformation.BackColor = SystemColors.Window
         End If
-        If RotationChoice_ComboBox.Text = String.Empty And allEmpty = False Then
-            RotationChoice_ComboBox.BackColor = Color.Tomato
-        Else : RotationChoice_ComboBox.BackColor = SystemColors.Window
+        If txtRotation.Text = String.Empty And allEmpty = False Then
+            txtRotation.BackColor = Color.Tomato
+        Else : txtRotation.BackColor = SystemColors.Window
         End If
     End Sub
 
     ''' <summary>
     ''' Clears the flag before the form is disposed.
     ''' </summary>
-    Private Sub OnFormClosed(sender As Object, e As EventArgs)
+    Private Sub HandleFormClosed(sender As Object, e As EventArgs) Handles Me.FormClosed
         _initializing = False
         MyBase.Dispose()
     End Sub
@@ -212,24 +214,24 @@ Partial Public Class FrmUnits
     ''' </summary>
     Private Function ReadUnitsIfChanged()  'Makes sure nothing in a bunch of little boxes has changed.
         Dim selectedUnits As UnitsStructure
-        selectedUnits.Coordinates = LengthChoice_ComboBox.Text
-        selectedUnits.Acceleration = AccelerationChoice_ComboBox.Text
-        selectedUnits.ElasticModulus = ElasticModulusChoice_ComboBox.Text
-        selectedUnits.Density = DensityChoice_ComboBox.Text
-        selectedUnits.Area = AreaChoice_ComboBox.Text
-        selectedUnits.MomentOfInertia = MomentOfInertiaChoice_ComboBox.Text
-        selectedUnits.SectionDims = SectionDimsChoice_ComboBox.Text
-        selectedUnits.Stiffness = StiffnessChoice_ComboBox.Text
-        selectedUnits.RotationalStiffness = RotationalStiffnessChoice_ComboBox.Text
-        selectedUnits.Force = ForceChoice_ComboBox.Text
-        selectedUnits.Moment = MomentChoice_ComboBox.Text
-        selectedUnits.DistributedLoad = DistributedLoadChoice_ComboBox.Text
-        selectedUnits.Angle = AngleChoice_ComboBox.Text
-        selectedUnits.Length1 = LengthSpecialChoice_ComboBox.Text
-        selectedUnits.Volume = VolumeChoice_ComboBox.Text
-        selectedUnits.Mass = MassChoice_ComboBox.Text
-        selectedUnits.Displacement = DisplacementChoice_ComboBox.Text
-        selectedUnits.Rotation = RotationChoice_ComboBox.Text
+        selectedUnits.Coordinates = txtCoordinates.Text
+        selectedUnits.Acceleration = txtAcceleration.Text
+        selectedUnits.ElasticModulus = txtElasticModulus.Text
+        selectedUnits.Density = txtDensity.Text
+        selectedUnits.Area = txtArea.Text
+        selectedUnits.MomentOfInertia = txtMomentOfInertia.Text
+        selectedUnits.SectionDims = txtSectionDimensions.Text
+        selectedUnits.Stiffness = txtStiffness.Text
+        selectedUnits.RotationalStiffness = txtRotationalStiffness.Text
+        selectedUnits.Force = txtForce.Text
+        selectedUnits.Moment = txtMoment.Text
+        selectedUnits.DistributedLoad = txtDistributedLoad.Text
+        selectedUnits.Angle = txtAngle.Text
+        selectedUnits.Length1 = txtLength.Text
+        selectedUnits.Volume = txtVolume.Text
+        selectedUnits.Mass = txtMass.Text
+        selectedUnits.Displacement = txtDeformation.Text
+        selectedUnits.Rotation = txtRotation.Text
 
 
         ' Relies on the = operator defined for UnitsStructure. Returns True when any of the 18
@@ -246,10 +248,10 @@ Partial Public Class FrmUnits
     ''' Returns True when any of the boxes compared here differs from the model's stored units.
     ''' </summary>
     Private Function UnitsDifferFromModel()
-        If LengthChoice_ComboBox.Text = CurrentModel.Units.Coordinates And AccelerationChoice_ComboBox.Text = CurrentModel.Units.Acceleration And ElasticModulusChoice_ComboBox.Text = CurrentModel.Units.ElasticModulus And _
-                    DensityChoice_ComboBox.Text = CurrentModel.Units.Density And AreaChoice_ComboBox.Text = CurrentModel.Units.Area And MomentOfInertiaChoice_ComboBox.Text = CurrentModel.Units.MomentOfInertia And _
-                    StiffnessChoice_ComboBox.Text = CurrentModel.Units.Stiffness And RotationalStiffnessChoice_ComboBox.Text = CurrentModel.Units.RotationalStiffness And _
-                    ForceChoice_ComboBox.Text = CurrentModel.Units.Force And MomentChoice_ComboBox.Text = CurrentModel.Units.Moment And DistributedLoadChoice_ComboBox.Text = CurrentModel.Units.DistributedLoad Then
+        If txtCoordinates.Text = CurrentModel.Units.Coordinates And txtAcceleration.Text = CurrentModel.Units.Acceleration And txtElasticModulus.Text = CurrentModel.Units.ElasticModulus And _
+                    txtDensity.Text = CurrentModel.Units.Density And txtArea.Text = CurrentModel.Units.Area And txtMomentOfInertia.Text = CurrentModel.Units.MomentOfInertia And _
+                    txtStiffness.Text = CurrentModel.Units.Stiffness And txtRotationalStiffness.Text = CurrentModel.Units.RotationalStiffness And _
+                    txtForce.Text = CurrentModel.Units.Force And txtMoment.Text = CurrentModel.Units.Moment And txtDistributedLoad.Text = CurrentModel.Units.DistributedLoad Then
             Return False
         Else
             Return True
@@ -269,7 +271,7 @@ Partial Public Class FrmUnits
         If CurrentModel.Units.Coordinates <> DefBobjUSDSData.Coordinates Then
             ' Counters run from 1 to the count and index with minus one because the arrays are
             ' zero-based. With 3 nodes, entries 0, 1 and 2 are converted.
-            For j = 1 To CurrentModel.bon()
+            For j = 1 To CurrentModel.NodeCount()
                 CurrentModel.Node(j - 1).X.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Node(j - 1).X.GivenValue, QuantityKind.Length, CurrentModel.Units, DefBobjUSDSData)
                 CurrentModel.Node(j - 1).Y.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Node(j - 1).Y.GivenValue, QuantityKind.Length, CurrentModel.Units, DefBobjUSDSData)
             Next
@@ -306,21 +308,31 @@ Partial Public Class FrmUnits
 
         If CurrentModel.Units.Stiffness <> DefBobjUSDSData.Stiffness Then
             ' Springs are walked with the node count, so the Spring array must hold at least one
-            ' entry per node. KXStif and KYStif are converted as linear stiffness and KZStif as
-            ' rotational stiffness.
-            For i = 1 To CurrentModel.bon()
+            ' entry per node. KXStif and KYStif are converted as linear stiffness here, and KZStif
+            ' as rotational stiffness in its own block below.
+            For i = 1 To CurrentModel.NodeCount()
                 CurrentModel.Spring(i - 1).KXStif.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Spring(i - 1).KXStif.GivenValue, QuantityKind.Stiffness, CurrentModel.Units, DefBobjUSDSData)
                 CurrentModel.Spring(i - 1).KYStif.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Spring(i - 1).KYStif.GivenValue, QuantityKind.Stiffness, CurrentModel.Units, DefBobjUSDSData)
+            Next
+        End If
+
+        If CurrentModel.Units.RotationalStiffness <> DefBobjUSDSData.RotationalStiffness Then
+            For i = 1 To CurrentModel.NodeCount()
                 CurrentModel.Spring(i - 1).KZStif.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Spring(i - 1).KZStif.GivenValue, QuantityKind.RotationalStiffness, CurrentModel.Units, DefBobjUSDSData)
             Next
         End If
 
         If CurrentModel.Units.Force <> DefBobjUSDSData.Force Then
-            ' Nodal loads also use the node count. FX and FY are converted as forces and MZ as a
-            ' moment.
-            For n = 1 To CurrentModel.bon()
+            ' Nodal loads also use the node count. FX and FY are converted as forces here, and MZ
+            ' as a moment in its own block below.
+            For n = 1 To CurrentModel.NodeCount()
                 CurrentModel.NodalLoad(n - 1).FX.GivenValue = UnitConversion.ConvertBetween(CurrentModel.NodalLoad(n - 1).FX.GivenValue, QuantityKind.Force, CurrentModel.Units, DefBobjUSDSData)
                 CurrentModel.NodalLoad(n - 1).FY.GivenValue = UnitConversion.ConvertBetween(CurrentModel.NodalLoad(n - 1).FY.GivenValue, QuantityKind.Force, CurrentModel.Units, DefBobjUSDSData)
+            Next
+        End If
+
+        If CurrentModel.Units.Moment <> DefBobjUSDSData.Moment Then
+            For n = 1 To CurrentModel.NodeCount()
                 CurrentModel.NodalLoad(n - 1).MZ.GivenValue = UnitConversion.ConvertBetween(CurrentModel.NodalLoad(n - 1).MZ.GivenValue, QuantityKind.Moment, CurrentModel.Units, DefBobjUSDSData)
             Next
         End If

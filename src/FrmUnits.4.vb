@@ -8,7 +8,7 @@ Partial Public Class FrmUnits
 
 
 
-    Private Sub ApplyAndClose(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ApplyAndClose(ByVal sender As Object, ByVal e As EventArgs) Handles OK_Button.Click
 
         ' Holds True only so that it can serve as the Case value below.
         Dim isComboChanged As Boolean = True
@@ -24,7 +24,7 @@ Partial Public Class FrmUnits
         ' model.
         If Not ReadUnitsIfChanged() Then
             SaveDecimalSettings()
-            AppHost.Forms.MainForm.SetStatusBarItems()        ' Put units labels on status bar
+            My.Forms.FrmMain.SetStatusBarItems()        ' Put units labels on status bar
             ' Cleared before Dispose so that the Closing handler does not click OK a second time.
             _initializing = False
             Me.Dispose()
@@ -39,18 +39,18 @@ Partial Public Class FrmUnits
 
             With ModelAndAnalysis.CurrentModel.Units
 
-                .SectionDims = Me.UnitsSectionDimsComboBox.Text
-                .Angle = Me.UnitsAngleComboBox.Text
-                .Length1 = Me.UnitsLengthComboBox.Text
-                .Volume = Me.UnitsVolumeComboBox.Text
-                .Mass = Me.UnitsMassComboBox.Text
-                .Displacement = Me.UnitsDisplacementComboBox.Text
-                .Rotation = Me.UnitsRotationComboBox.Text
+                .SectionDims = Me.txtSectionDimensions.Text
+                .Angle = Me.txtAngle.Text
+                .Length1 = Me.txtLength.Text
+                .Volume = Me.txtVolume.Text
+                .Mass = Me.txtMass.Text
+                .Displacement = Me.txtDeformation.Text
+                .Rotation = Me.txtRotation.Text
 
             End With
 
             SaveDecimalSettings()
-            AppHost.Forms.MainForm.SetStatusBarItems()
+            My.Forms.FrmMain.SetStatusBarItems()
             AppState.UnitsConfirmed = True
             ' Cleared before Dispose for the same reason as the early exit above.
             _initializing = False
@@ -65,24 +65,24 @@ Partial Public Class FrmUnits
         With UnitsCurrent
             ' Load current combo box settings into display structure
 
-            .Coordinates = Me.UnitsCoordinatesComboBox.Text
-            .Acceleration = Me.UnitsAccelerationComboBox.Text
-            .ElasticModulus = Me.UnitsElasticModulusComboBox.Text
-            .Density = Me.UnitsDensityComboBox.Text
-            .Area = Me.UnitsAreaComboBox.Text
-            .MomentOfInertia = Me.UnitsMomentOfInertiaComboBox.Text
-            .SectionDims = Me.UnitsSectionDimsComboBox.Text
-            .Stiffness = Me.UnitsStiffnessComboBox.Text
-            .RotationalStiffness = Me.UnitsRotationalStiffnessComboBox.Text
-            .Force = Me.UnitsForceComboBox.Text
-            .Moment = Me.UnitsMomentComboBox.Text
-            .DistributedLoad = Me.UnitsDistributedLoadComboBox.Text
-            .Angle = Me.UnitsAngleComboBox.Text
-            .Length1 = Me.UnitsLengthComboBox.Text
-            .Volume = Me.UnitsVolumeComboBox.Text
-            .Mass = Me.UnitsMassComboBox.Text
-            .Displacement = Me.UnitsDisplacementComboBox.Text
-            .Rotation = Me.UnitsRotationComboBox.Text
+            .Coordinates = Me.txtCoordinates.Text
+            .Acceleration = Me.txtAcceleration.Text
+            .ElasticModulus = Me.txtElasticModulus.Text
+            .Density = Me.txtDensity.Text
+            .Area = Me.txtArea.Text
+            .MomentOfInertia = Me.txtMomentOfInertia.Text
+            .SectionDims = Me.txtSectionDimensions.Text
+            .Stiffness = Me.txtStiffness.Text
+            .RotationalStiffness = Me.txtRotationalStiffness.Text
+            .Force = Me.txtForce.Text
+            .Moment = Me.txtMoment.Text
+            .DistributedLoad = Me.txtDistributedLoad.Text
+            .Angle = Me.txtAngle.Text
+            .Length1 = Me.txtLength.Text
+            .Volume = Me.txtVolume.Text
+            .Mass = Me.txtMass.Text
+            .Displacement = Me.txtDeformation.Text
+            .Rotation = Me.txtRotation.Text
 
         End With
 
@@ -136,7 +136,7 @@ Partial Public Class FrmUnits
             Output = Output & " can be changed. " & vbCr _
                 & "Do you wish to make the changes?"
 
-            Select Case ModelAndAnalysis.CurrentModel.IsUnitsSetToDefault()          ' Determines whether there is anything to change
+            Select Case ModelAndAnalysis.CurrentModel.IsEmpty()          ' Determines whether there is anything to change
 
                 Case False
 
@@ -183,7 +183,7 @@ Partial Public Class FrmUnits
                         End If
                     End If
 
-                ' isComboChanged is always True, so this case runs when IsUnitsSetToDefault
+                ' isComboChanged is always True, so this case runs when IsEmpty
                 ' returns True; no conversion is offered then.
                 Case isComboChanged
                     SaveDecimalSettings()
@@ -195,15 +195,15 @@ Partial Public Class FrmUnits
         End With
 
 
-        AppHost.Forms.MainForm.SetStatusBarItems()
+        My.Forms.FrmMain.SetStatusBarItems()
         ' Cleared before Dispose so that Closing does not trigger OK again.
         _initializing = False
         ' The redraw follows any coordinate unit difference, whether the answer was Yes or No.
         If doChangeCoords Then
             ' The result kind is set first because both drawing calls below read it.
-            AppState.ResultKind = AppState.ResultKind2.Post29
-            ViewRenderer.AnimateView(AppHost.Forms.MainForm.ModelPictureBox, AppState.Scale, False, True, AppState.ResultKind)
-            ViewRenderer.RenderToPictureBox(AppHost.Forms.MainForm.ModelPictureBox, AppState.Scale, AppState.ResultKind)
+            AppState.ResultKind = AppState.ResultKind2.Model
+            ViewRenderer.AnimateView(My.Forms.FrmMain.PbxDrawing, AppState.Scale, False, True, AppState.ResultKind)
+            ViewRenderer.RenderToPictureBox(My.Forms.FrmMain.PbxDrawing, AppState.Scale, AppState.ResultKind)
         End If
         Me.Dispose()
 
@@ -227,7 +227,7 @@ Partial Public Class FrmUnits
         JustLoadedForm = False
     End Sub
 
-    Private Sub HandleHelpRequested(sender As System.Object, e As System.EventArgs)
+    Private Sub HandleHelpRequested(sender As System.Object, e As System.EventArgs) Handles btn_UnitAdd.Click
         ' The topic comes from the keyword that UnitsHelpProvider holds for this form.
         System.Windows.Forms.Help.ShowHelp(Me.ParentForm, AppSettings.Current2().App_HelpFile, HelpNavigator.Topic, UnitsHelpProvider.GetHelpKeyword(Me))
     End Sub

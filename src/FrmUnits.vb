@@ -15,108 +15,108 @@ Partial Public Class FrmUnits
 
 #Region " Controls Fields "
 
-    Private _captionLabel1 As System.Windows.Forms.Label
-    Private _captionLabel2 As System.Windows.Forms.Label
-    Private _captionLabel3 As System.Windows.Forms.Label
-    Private _captionLabel4 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
 
-    Private _comboBox1 As System.Windows.Forms.ComboBox
-    Private _comboBox2 As System.Windows.Forms.ComboBox
-    Private _comboBox3 As System.Windows.Forms.ComboBox
-    Private _comboBox4 As System.Windows.Forms.ComboBox
-    Private _comboBox5 As System.Windows.Forms.ComboBox
-    Private _captionLabel5 As System.Windows.Forms.Label
-    Private _comboBox6 As System.Windows.Forms.ComboBox
-    Private _captionLabel6 As System.Windows.Forms.Label
-    Private _comboBox7 As System.Windows.Forms.ComboBox
-    Private _captionLabel7 As System.Windows.Forms.Label
-    Private _comboBox8 As System.Windows.Forms.ComboBox
-    Private _captionLabel8 As System.Windows.Forms.Label
-    Private _comboBox9 As System.Windows.Forms.ComboBox
-    Private _captionLabel9 As System.Windows.Forms.Label
-    Private _comboBox10 As System.Windows.Forms.ComboBox
-    Private _captionLabel10 As System.Windows.Forms.Label
-    Private _comboBox11 As System.Windows.Forms.ComboBox
+    Friend WithEvents txtDensity As System.Windows.Forms.ComboBox
+    Friend WithEvents txtElasticModulus As System.Windows.Forms.ComboBox
+    Friend WithEvents txtArea As System.Windows.Forms.ComboBox
+    Friend WithEvents txtCoordinates As System.Windows.Forms.ComboBox
+    Friend WithEvents txtMomentOfInertia As System.Windows.Forms.ComboBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents txtAcceleration As System.Windows.Forms.ComboBox
+    Friend WithEvents TxT_dposy As System.Windows.Forms.Label
+    Friend WithEvents txtDistributedLoad As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtStiffness As System.Windows.Forms.ComboBox
+    Friend WithEvents label_h As System.Windows.Forms.Label
+    Friend WithEvents txtMoment As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtAngle As System.Windows.Forms.ComboBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtDeformation As System.Windows.Forms.ComboBox
 
-    Private _captionLabel11 As System.Windows.Forms.Label
-    Private _numericUpDown1 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents nudMoment As System.Windows.Forms.NumericUpDown
 
-    Private _captionLabel12 As System.Windows.Forms.Label
-    Private _numericUpDown2 As System.Windows.Forms.NumericUpDown
-    Private _captionLabel13 As System.Windows.Forms.Label
-    Private _numericUpDown3 As System.Windows.Forms.NumericUpDown
-    Private _numericUpDown4 As System.Windows.Forms.NumericUpDown
-    Private _numericUpDown5 As System.Windows.Forms.NumericUpDown
-    Private _comboBox12 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label80 As System.Windows.Forms.Label
+    Friend WithEvents nudMass As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label78 As System.Windows.Forms.Label
+    Friend WithEvents nudVolume As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudCoordinates As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudDeformation As System.Windows.Forms.NumericUpDown
+    Friend WithEvents txtSectionDimensions As System.Windows.Forms.ComboBox
 
-    Private _captionLabel14 As System.Windows.Forms.Label
-    Private _comboBox13 As System.Windows.Forms.ComboBox
-    Private _numericUpDown6 As System.Windows.Forms.NumericUpDown
-    Private _captionLabel15 As System.Windows.Forms.Label
-    Private _comboBox14 As System.Windows.Forms.ComboBox
-    Private _captionLabel16 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents txtForce As System.Windows.Forms.ComboBox
+    Friend WithEvents nudForce As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents txtLength As System.Windows.Forms.ComboBox
+    Friend WithEvents Label61 As System.Windows.Forms.Label
 
-    Private _numericUpDown7 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudLength As System.Windows.Forms.NumericUpDown
 
-    Private _captionLabel17 As System.Windows.Forms.Label
-    Private _captionLabel18 As System.Windows.Forms.Label
-    Private _captionLabel19 As System.Windows.Forms.Label
-    Private _comboBox15 As System.Windows.Forms.ComboBox
-    Private _comboBox16 As System.Windows.Forms.ComboBox
-    Private _numericUpDown8 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents Label85 As System.Windows.Forms.Label
+    Friend WithEvents Label86 As System.Windows.Forms.Label
+    Friend WithEvents txtVolume As System.Windows.Forms.ComboBox
+    Friend WithEvents txtMass As System.Windows.Forms.ComboBox
+    Friend WithEvents nudAcceleration As System.Windows.Forms.NumericUpDown
 
 #End Region ' Controls Fields
 
 #Region " Nested Structures Controls Fields "
 
     ' * Nested Structures' controls
-    Private _numericUpDown9 As System.Windows.Forms.NumericUpDown
-    Private _numericUpDown10 As System.Windows.Forms.NumericUpDown
-    Private _numericUpDown11 As System.Windows.Forms.NumericUpDown
-    Private _numericUpDown12 As System.Windows.Forms.NumericUpDown
-    Private _numericUpDown13 As System.Windows.Forms.NumericUpDown
-    Private _numericUpDown14 As System.Windows.Forms.NumericUpDown
-    Private _numericUpDown15 As System.Windows.Forms.NumericUpDown
-    Private _numericUpDown16 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudAngle As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudDistributedLoad As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudStiffness As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudSectionDimensions As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudMomentOfInertia As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudArea As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudElasticModulus As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudDensity As System.Windows.Forms.NumericUpDown
 
 #End Region ' Nested Structures Controls Fields
 
 #Region " Current Work Mode - Display Options Controls Fields "
 
     ' * Current Work Mode, its components and Display Options
-    Private _optionGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents Radio_step As System.Windows.Forms.GroupBox
     ' Current Mode
-    Private _optionRadioButton1 As System.Windows.Forms.RadioButton
-    Private _optionRadioButton2 As System.Windows.Forms.RadioButton
-    Private _optionRadioButton3 As System.Windows.Forms.RadioButton
-    Private _optionRadioButton4 As System.Windows.Forms.RadioButton
+    Friend WithEvents Custom_RadioButton As System.Windows.Forms.RadioButton
+    Friend WithEvents MetricoImperial_RadioButton As System.Windows.Forms.RadioButton
+    Friend WithEvents rdDefaultUnits As System.Windows.Forms.RadioButton
+    Friend WithEvents rdImperialUnits As System.Windows.Forms.RadioButton
     ' Display Options
-    Private _optionPanel As System.Windows.Forms.Panel
-    Private _optionRadioButton5 As System.Windows.Forms.RadioButton
-    Private _captionLabel20 As System.Windows.Forms.Label
-    Private _captionLabel21 As System.Windows.Forms.Label
-    Private _captionLabel22 As System.Windows.Forms.Label
+    Friend WithEvents Pannello_basso As System.Windows.Forms.Panel
+    Friend WithEvents rdSIUnits As System.Windows.Forms.RadioButton
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label91 As System.Windows.Forms.Label
 
 #End Region ' Current Work Mode - Display Options Controls Fields
 
     ' * OK Button
-    Private _button1 As System.Windows.Forms.Button
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
     ' * To show info of each displayed object
-    Private _toolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     ' * Cancel Settings Button
-    Private _button2 As System.Windows.Forms.Button
+    Friend WithEvents btn_UnitDelete As System.Windows.Forms.Button
     ' * Save Settings CheckBox
-    Private _checkBox As System.Windows.Forms.CheckBox
-    Private _button3 As System.Windows.Forms.Button
-    Private _numericUpDown17 As System.Windows.Forms.NumericUpDown
-    Private _captionLabel23 As System.Windows.Forms.Label
-    Private _comboBox17 As System.Windows.Forms.ComboBox
-    Private _numericUpDown18 As System.Windows.Forms.NumericUpDown
-    Private _captionLabel24 As System.Windows.Forms.Label
-    Private _comboBox18 As System.Windows.Forms.ComboBox
+    Friend WithEvents rdAlwaysDisplay As System.Windows.Forms.CheckBox
+    Friend WithEvents btn_UnitAdd As System.Windows.Forms.Button
+    Friend WithEvents nudRotation As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents txtRotation As System.Windows.Forms.ComboBox
+    Friend WithEvents nudRotationalStiffness As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents txtRotationalStiffness As System.Windows.Forms.ComboBox
 
     ' * Help
-    Private _helpProvider As System.Windows.Forms.HelpProvider
+    Friend WithEvents UnitsHelpProvider As System.Windows.Forms.HelpProvider
 
     ''' <summary>
     ''' Starts True before any control exists. The constructor shown here does not change it.

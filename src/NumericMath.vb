@@ -248,6 +248,13 @@ ByVal a21 As Double, ByVal a22 As Double) As Double
         Next
         Return Strings.Format(value, formatString)
     End Function
+    ''' <summary>Rounds value to the given number of significant figures; 0 stays 0.</summary>
+    Public Function Roundoffsigfig(value As Double, digits As Integer) As Double
+        If value = 0 Then Return 0
+        Dim factor As Double = 10 ^ (digits - 1 - Math.Floor(Math.Log10(Math.Abs(value))))
+        Return Math.Round(value * factor) / factor
+    End Function
+
     Public Function FormatSignificant(value As Double, digits As Integer) As String
         If Math.Abs(value) >= 0.1 OrElse value = 0 Then
             Dim formatString As String = ResourceStrings.Lookup(-419017166)

@@ -9,6 +9,9 @@ Public NotInheritable Class frmAbout
     Private _startY As Integer
     Private _dict_LicenseText As New Dictionary(Of Integer, String)
     Private curlicenseindex As Integer
+    ''' <summary>The addresses the links open: the root address until the product information names the pages.</summary>
+    Private g_WebInfo As String = AppSettings.Current2.App_CompanyRootURL
+    Private g_WebLastVersion As String = AppSettings.Current2.App_CompanyRootURL
 
     ''' <summary>
     ''' Class constructor.
@@ -49,7 +52,7 @@ Public NotInheritable Class frmAbout
     End Sub
 
     Private Sub Display(sender As Object, e As EventArgs) Handles MyBase.Load
-        Me.Text = String.Format(Global.PelsaNex.My.Resources.Resources.AboutResString0, AppState.FrameText)
+        Me.Text = String.Format(Global.PelsaNex.My.Resources.Resources.AboutResString0, AppState.ProgramTitle)
 
         VersionLabel.Text = Global.PelsaNex.My.Resources.Resources.AboutResString7 & My.Application.Info.Version.Major & Global.PelsaNex.My.Resources.Resources.AboutResString1 & My.Application.Info.Version.Minor & Global.PelsaNex.My.Resources.Resources.AboutResString2 & My.Application.Info.Version.ToString & Global.PelsaNex.My.Resources.Resources.AboutResString3
 
@@ -71,7 +74,7 @@ Public NotInheritable Class frmAbout
 
         If AppSettings.Current2.Program_AllowToCheckForUpdates Then
 
-            UpdateStatusLabel.Text = AboutResString_LoadingInfo
+            UpdateStatusLabel.Text = Global.PelsaNex.My.Resources.Resources.AboutResString_LoadingInfo
             UpdateStatusLabel.ForeColor = System.Drawing.Color.Blue
 
             ' StatusImages index order is 0 check, 1 warning, 2 info and 3 error, so the images
@@ -86,7 +89,7 @@ Public NotInheritable Class frmAbout
             ' Nothing means the fetch failed. The error style stays, and none of the parsing below
             ' runs.
             If VersionData Is Nothing Then
-                UpdateStatusLabel.Text = AboutResString_ProblemLoading
+                UpdateStatusLabel.Text = Global.PelsaNex.My.Resources.Resources.AboutResString_ProblemLoading
                 UpdateStatusLabel.ForeColor = System.Drawing.Color.Red
                 UpdateStatusLabel.Font = New System.Drawing.Font(UpdateStatusLabel.Font, FontStyle.Bold)
                 StatusIcon.Image = StatusImages.Images(3)
@@ -102,6 +105,8 @@ Public NotInheritable Class frmAbout
 
             Dim t3 As String = AppUtilities.URL_Combine(AppSettings.Current2.App_CompanyRootURL, ".WebSite")
             Dim aLastVersion As String = VersionData(2).Trim
+            g_WebInfo = AppUtilities.URL_Combine(AppSettings.Current2.App_CompanyRootURL, aWebSite)
+            g_WebLastVersion = AppUtilities.URL_Combine(AppSettings.Current2.App_CompanyRootURL, aLastVersion)
 
 
             ' The fetched lines are laid out as website, special version and last version, then
@@ -144,7 +149,7 @@ Public NotInheritable Class frmAbout
             End If
 
         Else
-            UpdateStatusLabel.Text = AboutResString_SoftwareWithOutVersionControl
+            UpdateStatusLabel.Text = Global.PelsaNex.My.Resources.Resources.AboutResString_SoftwareWithOutVersionControl
             UpdateStatusLabel.ForeColor = Color.Red
             UpdateStatusLabel.Font = New System.Drawing.Font(UpdateStatusLabel.Font, FontStyle.Bold)
             StatusIcon.Image = StatusImages.Images(3)

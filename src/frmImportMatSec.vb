@@ -13,7 +13,7 @@ Public Class frmImportMatSec
     End Sub
 
     Private Sub BrowseFileBtn_Click(sender As Object, e As EventArgs) Handles BrowseFileBtn.Click
-        Help.ShowHelp(Me.ParentForm, FRMain.App_HelpFile, HelpNavigator.Topic, HelpProvider1.GetHelpKeyword(Me))
+        Help.ShowHelp(Me.ParentForm, My.Settings.App_HelpFile, HelpNavigator.Topic, HelpProvider1.GetHelpKeyword(Me))
 
     End Sub
 
@@ -24,6 +24,8 @@ Public Class frmImportMatSec
     Private Sub OkButton_Click(sender As Object, e As EventArgs) Handles OkButton.Click
         Dim bRETURN As Boolean
         Dim sRETURN As String = String.Empty
+        ' Empty, so LoadModel asks for the file to import.
+        Dim btFILE As String = String.Empty
         Dim stFILE As New ModelStructure
         Dim iTMP As Integer
         Dim xTemp As Integer
@@ -42,12 +44,11 @@ Public Class frmImportMatSec
         Dim iSECCOUNT As Integer
 
         ' When this returns False the dialog closes with no message and nothing is copied.
-        bRETURN = ImportSDNTruss2DFile(stFILE, Nothing, False, String.Empty, True)
+        bRETURN = ModelFileIO.LoadModel(stFILE, Nothing, False, btFILE, True, String.Empty)
         If bRETURN Then
-            pubMouseAction = MouseActions.None
-            pubMouseSubAction = MouseSubActions.None
+            AppState.SelectionMode = AppState.DrawMode.None
             'newly set mouse cursor for input
-            FRMain.GetTSBuiltInStructureControl.Cursor = Cursors.Cross
+            My.Forms.FrmMain.PbxDrawing.Cursor = Cursors.Cross
 
             nMAT = stFILE.NumMATERIALS
             nSEC = stFILE.NumSECTIONS
@@ -67,7 +68,7 @@ Public Class frmImportMatSec
                     For iTMP = 1 To nMAT
 
                         CurrentModel.Material(CurrentModel.NumMATERIALS - nMAT + iTMP - 1).Name = stFILE.Material(iTMP - 1).Name
-                        CurrentModel.Material(CurrentModel.NumMATERIALS - nMAT + iTMP - 1).Density = stFILE.Material(iTMP - 1).Density
+                        CurrentModel.Material(CurrentModel.NumMATERIALS - nMAT + iTMP - 1).d = stFILE.Material(iTMP - 1).d
                         CurrentModel.Material(CurrentModel.NumMATERIALS - nMAT + iTMP - 1).E = stFILE.Material(iTMP - 1).E
 
                     Next
@@ -77,8 +78,8 @@ Public Class frmImportMatSec
                     If chkMaterialOverwrite.Checked Then
                         For xTemp = 1 To nMAT
                             sName = stFILE.Material(xTemp - 1).Name
-                            dRho = stFILE.Material(xTemp - 1).Density
-                            dEm = stFILE.Material(xTemp - 1).E
+                            dRho = stFILE.Material(xTemp - 1).d.GivenValue
+                            dEm = stFILE.Material(xTemp - 1).E.GivenValue
                             bFOUND = False
 
                             ' The bound grows as entries are added, so repeats within the file
@@ -87,8 +88,8 @@ Public Class frmImportMatSec
                                 ' Doubles are compared exactly, so values differing only by
                                 ' rounding count as different and are added.
                                 If CurrentModel.Material(iMAT - 1).Name = sName AndAlso
-                                        CurrentModel.Material(iMAT - 1).Density = dRho AndAlso
-                                        CurrentModel.Material(iMAT - 1).E = dEm Then
+                                        CurrentModel.Material(iMAT - 1).d.GivenValue = dRho AndAlso
+                                        CurrentModel.Material(iMAT - 1).E.GivenValue = dEm Then
                                     bFOUND = True
                                     Exit For
                                 End If
@@ -100,8 +101,8 @@ Public Class frmImportMatSec
                                 nMATdup += 1
                                 ReDim Preserve CurrentModel.Material(CurrentModel.NumMATERIALS - 1)
                                 CurrentModel.Material(CurrentModel.NumMATERIALS - 1).Name = sName
-                                CurrentModel.Material(CurrentModel.NumMATERIALS - 1).Density = dRho
-                                CurrentModel.Material(CurrentModel.NumMATERIALS - 1).E = dEm
+                                CurrentModel.Material(CurrentModel.NumMATERIALS - 1).d.GivenValue = dRho
+                                CurrentModel.Material(CurrentModel.NumMATERIALS - 1).E.GivenValue = dEm
                             End If
                         Next
 
@@ -129,16 +130,16 @@ Public Class frmImportMatSec
                     If chkSectionsOverwrite.Checked Then
                         For xTemp = 1 To nSEC
                             sName = stFILE.Section(xTemp - 1).Name
-                            dAREA = stFILE.Section(xTemp - 1).Area
-                            dMOI = stFILE.Section(xTemp - 1).I
+                            dAREA = stFILE.Section(xTemp - 1).Area.GivenValue
+                            dMOI = stFILE.Section(xTemp - 1).I.GivenValue
                             bFOUND = False
 
                             ' Includes sections added earlier in this loop, so repeats within the
                             ' file are added once.
                             For iSEC = 1 To CurrentModel.NumSECTIONS
                                 If CurrentModel.Section(iSEC - 1).Name = sName AndAlso
-                                        CurrentModel.Section(iSEC - 1).Area = dAREA AndAlso
-                                        CurrentModel.Section(iSEC - 1).I = dMOI Then
+                                        CurrentModel.Section(iSEC - 1).Area.GivenValue = dAREA AndAlso
+                                        CurrentModel.Section(iSEC - 1).I.GivenValue = dMOI Then
                                     bFOUND = True
                                     Exit For
                                 End If
@@ -148,8 +149,8 @@ Public Class frmImportMatSec
                                 nSECdup += 1
                                 ReDim Preserve CurrentModel.Section(CurrentModel.NumSECTIONS - 1)
                                 CurrentModel.Section(CurrentModel.NumSECTIONS - 1).Name = sName
-                                CurrentModel.Section(CurrentModel.NumSECTIONS - 1).Area = dAREA
-                                CurrentModel.Section(CurrentModel.NumSECTIONS - 1).I = dMOI
+                                CurrentModel.Section(CurrentModel.NumSECTIONS - 1).Area.GivenValue = dAREA
+                                CurrentModel.Section(CurrentModel.NumSECTIONS - 1).I.GivenValue = dMOI
                             End If
                         Next
 
@@ -175,7 +176,7 @@ Public Class frmImportMatSec
                 sRETURN += "Total section Data imported into current model = " & CStr(nSECdup) & vbCrLf
             End If
 
-            MsgBox(sRETURN, MsgBoxStyle.Information, pubINFO)
+            MsgBox(sRETURN, MsgBoxStyle.Information, AppState.ProgramTitle)
 
             Dispose()
 

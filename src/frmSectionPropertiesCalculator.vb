@@ -18,9 +18,9 @@ Public Class frmSectionPropertiesCalculator
             Try
                 ' Add the selection to the clipboard.
                 Clipboard.SetDataObject(Me.DataGridView1.GetClipboardContent)
-                cls_Utility.Statusbar_Update(Me.lblInstruction, "The data has been copied to the clipboard.", cls_Utility.StatusMsgType.Success, 4)
+                AnalysisController.ShowMessage(Me.lblInstruction, "The data has been copied to the clipboard.", AnalysisController.MessageKind.Information, 4)
             Catch ex As System.Runtime.InteropServices.ExternalException
-                cls_Utility.Statusbar_Update(Me.lblInstruction, "The data copy to the clipboard has failed - " & ex.Message, cls_Utility.StatusMsgType.Error, 4)
+                AnalysisController.ShowMessage(Me.lblInstruction, "The data copy to the clipboard has failed - " & ex.Message, AnalysisController.MessageKind.Error, 4)
             End Try
         End If
     End Sub
@@ -332,7 +332,7 @@ Public Class frmSectionPropertiesCalculator
 
             End Select
             For i = 0 To 8
-                FaceGroundStrings(i) = CStr(Roundoffsigfig(FaceGroundDimensions(i), ncifras))
+                FaceGroundStrings(i) = CStr(NumericMath.Roundoffsigfig(FaceGroundDimensions(i), ncifras))
             Next
         End If
         With DataGridView1
@@ -500,7 +500,7 @@ Public Class frmSectionPropertiesCalculator
             ElseIf e.KeyCode = Keys.C Then
                 ' Ctrl+C only shows this message. Copying goes through the context menu's Copy
                 ' item.
-                cls_Utility.Statusbar_Update(Me.lblInstruction, "Since this program is running under .NET Framework 4 then COPY SELECTION has to be made with the RIGHT CLICK menu. This is a bug of microsoft. Pressing this error again will copy the selection automatically. :)", cls_Utility.StatusMsgType.Success, 4)
+                AnalysisController.ShowMessage(Me.lblInstruction, "Since this program is running under .NET Framework 4 then COPY SELECTION has to be made with the RIGHT CLICK menu. This is a bug of microsoft. Pressing this error again will copy the selection automatically. :)", AnalysisController.MessageKind.Information, 4)
             End If
         End If
 
@@ -522,14 +522,14 @@ Public Class frmSectionPropertiesCalculator
 
     Private Sub Apply_Click(sender As Object, e As EventArgs) Handles txtNP4.Click
         If ProblemWithTextboxes() Then
-            cls_Utility.Statusbar_Update(lblInstruction, "Error because of wrong values", cls_Utility.StatusMsgType.Error, 4)
+            AnalysisController.ShowMessage(lblInstruction, "Error because of wrong values", AnalysisController.MessageKind.Error, 4)
             Exit Sub
         End If
         PopulateDgvSectionProperties()
         ' This reads the Value column of rows 2 and 3 and writes them to the txt_A and txt_I boxes
-        ' of PropiedadesSeccion_Find_Form.
-        PropiedadesSeccion_Find_Form.txt_A.Text = DataGridView1.Rows(2).Cells(2).Value
-        PropiedadesSeccion_Find_Form.txt_I.Text = DataGridView1.Rows(3).Cells(2).Value
+        ' of My.Forms.FrmSectionsEditor.
+        My.Forms.FrmSectionsEditor.txt_A.Text = DataGridView1.Rows(2).Cells(2).Value
+        My.Forms.FrmSectionsEditor.txt_I.Text = DataGridView1.Rows(3).Cells(2).Value
         ' The form is disposed right after the values are written, so nothing may touch its
         ' controls later.
         Me.Dispose()
@@ -537,13 +537,13 @@ Public Class frmSectionPropertiesCalculator
 
     Private Sub Apply2_Click(sender As Object, e As EventArgs) Handles lblMinus1.Click
         If ProblemWithTextboxes() Then
-            cls_Utility.Statusbar_Update(lblInstruction, "Error because of wrong values", cls_Utility.StatusMsgType.Error, 4)
+            AnalysisController.ShowMessage(lblInstruction, "Error because of wrong values", AnalysisController.MessageKind.Error, 4)
             Exit Sub
         End If
         PopulateDgvSectionProperties()
         ' This button writes row 4 into txt_I, where the Plot button writes row 3.
-        PropiedadesSeccion_Find_Form.txt_A.Text = DataGridView1.Rows(2).Cells(2).Value
-        PropiedadesSeccion_Find_Form.txt_I.Text = DataGridView1.Rows(4).Cells(2).Value
+        My.Forms.FrmSectionsEditor.txt_A.Text = DataGridView1.Rows(2).Cells(2).Value
+        My.Forms.FrmSectionsEditor.txt_I.Text = DataGridView1.Rows(4).Cells(2).Value
         Me.Dispose()
     End Sub
 
