@@ -748,6 +748,7 @@ Partial Module ModelAndAnalysis
                 ' values.
                 SetNodeCount(NodeCount() + NewCount)
                 NumELEMENTS += NewCount
+                Analyzed = False
             End If
         End Sub
         ''' <summary>

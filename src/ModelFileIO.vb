@@ -83,8 +83,8 @@ Module ModelFileIO
                     minorVersion = versionParts(1)
 
                 Else
-                    MsgBox(ResourceStrings.Lookup(-418953922), MsgBoxStyle.Critical, AppState.AppTitle)
-                    AnalysisController.LogMessage(My.Forms.MainForm.MessageLog, ResourceStrings.Lookup(-418953922),
+                    MsgBox(ResourceStrings.Lookup(-418953922), MsgBoxStyle.Critical, AppState.ProgramTitle)
+                    AnalysisController.LogMessage(My.Forms.FrmMain.MessageLog, ResourceStrings.Lookup(-418953922),
                                      AnalysisController.MessageKind.Error, 4)
 
                     Return False
@@ -318,7 +318,7 @@ Module ModelFileIO
                         ' layouts leave the redraw to the caller.
                         AppState.ResultKind = AppState.ResultKind2.None
 
-                        Call ViewRenderer.AnimateView(My.Forms.MainForm.ViewPictureBox,
+                        Call ViewRenderer.AnimateView(My.Forms.FrmMain.PbxDrawing,
                                    AppState.Scale, False, True, AppState.ResultKind)
 
 Skip:
@@ -823,6 +823,9 @@ Skip:
 
                             diagram.View.Height = Val(textLine)
 
+                        Else
+                            ' Any other version 3 text is not read, so the load fails.
+                            Return False
                         End If
 
                     Case Is >= 4
@@ -1211,8 +1214,8 @@ Skip:
                             If Not unitsValid Then
                                 ' The message box and the log use different texts for the same
                                 ' unit failure.
-                                MsgBox(ResourceStrings.Lookup(-418953800), MsgBoxStyle.Critical, AppState.AppTitle)
-                                AnalysisController.LogMessage(My.Forms.MainForm.MessageLog, ResourceStrings.Lookup(-418953620),
+                                MsgBox(ResourceStrings.Lookup(-418953800), MsgBoxStyle.Critical, AppState.ProgramTitle)
+                                AnalysisController.LogMessage(My.Forms.FrmMain.MessageLog, ResourceStrings.Lookup(-418953620),
                                                 AnalysisController.MessageKind.Error, 4)
                                 Return False
                             End If
@@ -1456,9 +1459,12 @@ Skip:
                                          My.Application.Info.Version.Major &
                                          ResourceStrings.Lookup(-418953953) &
                                          My.Application.Info.Version.Minor &
-                                         ResourceStrings.Lookup(-418953722), MsgBoxStyle.Critical, AppState.AppTitle)
-                            AnalysisController.LogMessage(My.Forms.MainForm.MessageLog, ResourceStrings.Lookup(-418953523),
+                                         ResourceStrings.Lookup(-418953722), MsgBoxStyle.Critical, AppState.ProgramTitle)
+                            AnalysisController.LogMessage(My.Forms.FrmMain.MessageLog, ResourceStrings.Lookup(-418953523),
                                             AnalysisController.MessageKind.Error, 4)
+                            Return False
+                        Else
+                            ' An older 4.x text is not read either.
                             Return False
                         End If
 
@@ -1473,20 +1479,20 @@ Skip:
 
             ' When keepFilePath is True the message names the file in AppState.CurrentFilePath,
             ' not fileName.
-            If logResult Then AnalysisController.LogMessage(My.Forms.MainForm.MessageLog, ResourceStrings.Lookup(-418953361) & IO.Path.GetFileName(AppState.CurrentFilePath) & ResourceStrings.Lookup(-418953373),
+            If logResult Then AnalysisController.LogMessage(My.Forms.FrmMain.MessageLog, ResourceStrings.Lookup(-418953361) & IO.Path.GetFileName(AppState.CurrentFilePath) & ResourceStrings.Lookup(-418953373),
                              AnalysisController.MessageKind.Information, 4)
 
-            ' The snapshot is taken from CurrentModel and AppState.Scale, not from the model and
-            ' diagram arguments. It matches the loaded file only when callers pass those same
-            ' objects.
-            Call CaptureModelState()
+            ' The snapshot is taken from CurrentModel and AppState.Scale, so it is taken only when
+            ' the file was loaded into CurrentModel; a load into another model (an import) leaves
+            ' the saved state of the user's model alone.
+            If model Is PelsaNex.ModelAndAnalysis.CurrentModel Then Call CaptureModelState()
 
             Return True
 
         Catch ex As Exception
 
-            MsgBox(ResourceStrings.Lookup(-418953402) & ex.Message, MsgBoxStyle.Critical, AppState.AppTitle)
-            AnalysisController.LogMessage(My.Forms.MainForm.MessageLog, ResourceStrings.Lookup(-418953402) & ex.Message,
+            MsgBox(ResourceStrings.Lookup(-418953402) & ex.Message, MsgBoxStyle.Critical, AppState.ProgramTitle)
+            AnalysisController.LogMessage(My.Forms.FrmMain.MessageLog, ResourceStrings.Lookup(-418953402) & ex.Message,
                             AnalysisController.MessageKind.Error, 4)
 
             Return False
@@ -1504,7 +1510,7 @@ Skip:
         Dim materialIndex As Integer
         Dim textLine As String
 
-        If fileName = String.Empty OrElse fileName.Substring(AppState.CurrentFilePath.Length - 4) = ResourceStrings.Lookup(-418953439) Then
+        If fileName = String.Empty OrElse fileName.Substring(fileName.Length - 4) = ResourceStrings.Lookup(-418953439) Then
 
             Dim saveDialog As New SaveFileDialog
 
@@ -1762,7 +1768,7 @@ Skip:
                 Call CaptureModelState()
                 AppState.CurrentFilePath = fileName
 
-                AnalysisController.LogMessage(My.Forms.MainForm.MessageLog,
+                AnalysisController.LogMessage(My.Forms.FrmMain.MessageLog,
                 ResourceStrings.Lookup(-418953361) & IO.Path.GetFileName(AppState.CurrentFilePath) & ResourceStrings.Lookup(-418954650),
                                     AnalysisController.MessageKind.Information, 4)
 
@@ -1772,9 +1778,9 @@ Skip:
 
         Catch ex As Exception
 
-            MsgBox(ResourceStrings.Lookup(-418954680) & ex.Message, MsgBoxStyle.Critical, AppState.AppTitle)
+            MsgBox(ResourceStrings.Lookup(-418954680) & ex.Message, MsgBoxStyle.Critical, AppState.ProgramTitle)
 
-            AnalysisController.LogMessage(My.Forms.MainForm.MessageLog, ResourceStrings.Lookup(-418954680) & ex.Message,
+            AnalysisController.LogMessage(My.Forms.FrmMain.MessageLog, ResourceStrings.Lookup(-418954680) & ex.Message,
                                 AnalysisController.MessageKind.Error, 4)
 
             Return False
@@ -1818,7 +1824,7 @@ Skip:
 
             Return False
 
-        ElseIf PelsaNex.ModelAndAnalysis.CurrentModel <> AppState.SavedModel Then
+        ElseIf AppState.SavedModel Is Nothing OrElse PelsaNex.ModelAndAnalysis.CurrentModel <> AppState.SavedModel Then
 
             Return True
 
