@@ -49,6 +49,8 @@ Module AppState
         Deflection = 4
         SupportReactions = 5
         None = Model
+        DeformedShape = Deflection
+        EndForces = SupportReactions
     End Enum
 
     ''' <summary>The mouse tool on the drawing.</summary>

@@ -7,6 +7,10 @@ Partial Public Class FrmElements
 
     'Value of the cell before editing, used to verify editions in the grid
 
+    ' True while the code itself writes grid cells. The grid raises CellValueChanged for those
+    ' writes too, and OnCellValueChanged ignores them while this is set.
+    Private _fillingGrid As Boolean
+
 #End Region
 
 
@@ -17,10 +21,11 @@ Partial Public Class FrmElements
 
         ' Setting RowCount to zero drops every row, so the combo items and cell colors below are
         ' rebuilt from scratch on each call instead of piling up.
-        DgvElements.RowCount = 0
+        _fillingGrid = True
+        GridElements.RowCount = 0
 
         'Add Columns
-        DgvElements.TopLeftHeaderCell.Value = "Ele"
+        GridElements.TopLeftHeaderCell.Value = "Ele"
 
         'Add Rows 
         For Ind As Long = 1 To CurrentModel.NumELEMENTS
@@ -30,7 +35,7 @@ Partial Public Class FrmElements
 
             If My.Settings.DrawModel_EleABCNumbering Then
 
-                RowN = Ind & ChrW(176) & AlphabetLabel.Letter(Ind) & ChrW(180)
+                RowN = Ind & ChrW(176) & AlphabetLabel.ToLetters(Ind) & ChrW(180)
 
             Else
 
@@ -39,12 +44,12 @@ Partial Public Class FrmElements
             End If
 
             'Add Columns
-            DgvElements.Rows.Add(String.Empty, String.Empty, FormatNodeNumber(CurrentModel.Element(Ind - 1).NodeI), FormatNodeNumber(CurrentModel.Element(Ind - 1).NodeJ), CurrentModel.Element(Ind - 1).HingeI, CurrentModel.Element(Ind - 1).HingeJ, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty)
+            GridElements.Rows.Add(String.Empty, String.Empty, FormatNodeNumber(CurrentModel.Element(Ind - 1).NodeI), FormatNodeNumber(CurrentModel.Element(Ind - 1).NodeJ), CurrentModel.Element(Ind - 1).HingeI, CurrentModel.Element(Ind - 1).HingeJ, String.Empty, String.Empty, String.Empty, String.Empty)
 
-            DgvElements.Rows(Ind - 1).HeaderCell.Value = RowN
+            GridElements.Rows(Ind - 1).HeaderCell.Value = RowN
 
             'Formatting
-            DgvElements.Rows(Ind - 1).HeaderCell.Style.Font = New Font(DefaultFont, FontStyle.Bold)
+            GridElements.Rows(Ind - 1).HeaderCell.Style.Font = New Font(DefaultFont, FontStyle.Bold)
 
         Next
 
@@ -52,7 +57,7 @@ Partial Public Class FrmElements
         For J As Integer = 0 To CurrentModel.NumELEMENTS - 1
 
             ' Columns 0 and 1 must be combo box columns, or this cast throws.
-            Dim CboMAT As DataGridViewComboBoxCell = CType(DgvElements.Rows(J).Cells(0), DataGridViewComboBoxCell)
+            Dim CboMAT As DataGridViewComboBoxCell = CType(GridElements.Rows(J).Cells(0), DataGridViewComboBoxCell)
 
             'Add values to ComboBoxMAT
             For I As Integer = 0 To CurrentModel.NumMATERIALS - 1
@@ -65,7 +70,7 @@ Partial Public Class FrmElements
             'Select material of the element
             CboMAT.Value = CboMAT.Items(CurrentModel.Element(J).Material - 1).ToString()
 
-            Dim CboSEC As DataGridViewComboBoxCell = CType(DgvElements.Rows(J).Cells(1), DataGridViewComboBoxCell)
+            Dim CboSEC As DataGridViewComboBoxCell = CType(GridElements.Rows(J).Cells(1), DataGridViewComboBoxCell)
 
             'Add values to ComboBoxSEC
             For I As Integer = 0 To CurrentModel.NumSECTIONS - 1
@@ -79,22 +84,22 @@ Partial Public Class FrmElements
             Dim IndSEC As Long = CurrentModel.Element(J).Section
 
             'Get modulus of elasticity
-            Dim vE As Double = CurrentModel.Material(Indm - 1).E.InUnits(QuantityKind.Modulus, CurrentModel.Units)
+            Dim vE As Double = CurrentModel.Material(Indm - 1).E.ValueInUnits(QuantityKind.Modulus, CurrentModel.Units)
 
             'Get density to calculate mass
-            Dim Pc7 As Double = CurrentModel.Material(Indm - 1).d.InUnits(QuantityKind.Density, CurrentModel.Units)
+            Dim Pc7 As Double = CurrentModel.Material(Indm - 1).d.ValueInUnits(QuantityKind.Density, CurrentModel.Units)
 
             'Get area to calculate Volume
-            Dim Pc8 As Double = CurrentModel.Section(IndSEC - 1).Area.InUnits(QuantityKind.Area, CurrentModel.Units)
+            Dim Pc8 As Double = CurrentModel.Section(IndSEC - 1).Area.ValueInUnits(QuantityKind.Area, CurrentModel.Units)
 
             'Get momentum of inertia relative to z axis
-            Dim Pc9 As Double = CurrentModel.Section(IndSEC - 1).I.InUnits(QuantityKind.Inertia, CurrentModel.Units)
+            Dim Pc9 As Double = CurrentModel.Section(IndSEC - 1).I.ValueInUnits(QuantityKind.Inertia, CurrentModel.Units)
 
             'Element length
             Dim Pc10 As Double = CurrentModel.ElementLength(J + 1)
 
             'Element length in units entered by user
-            Dim Pc11 As Double = CurrentModel.ElementLengthInUnits(J + 1)
+            Dim Pc11 As Double = CurrentModel.ElementLengthDisplay(J + 1)
 
             'Select section of the element
             CboSEC.Value = CboSEC.Items(IndSEC - 1).ToString()
@@ -113,91 +118,93 @@ Partial Public Class FrmElements
             Dim MassConverted As Double = UnitConversion.ConvertToBase(vLength2, QuantityKind.Mass, CurrentModel.Units)
 
             'Get angle from the x-axis to the beam longitudinal axis
-            Dim vAngle As Double = CurrentModel.ElementAngle(J + 1)
+            Dim vAngle As Double = CurrentModel.ElementChordLengthDisplay(J + 1)
 
             'Length value
-            DgvElements.Item(6, J).Value = NumericMath.FormatFixedDecimals(Pc11, CurrentModel.Decimals.Length1)
+            GridElements.Item(6, J).Value = NumericMath.FormatFixedDecimals(Pc11, CurrentModel.Decimals.Length1)
 
             'Angle value
-            DgvElements.Item(7, J).Value = NumericMath.FormatFixedDecimals(vAngle, CurrentModel.Decimals.Angle)
+            GridElements.Item(7, J).Value = NumericMath.FormatFixedDecimals(vAngle, CurrentModel.Decimals.Angle)
 
             'Volume value
-            DgvElements.Item(8, J).Value = NumericMath.FormatFixedDecimals(VOLConverted, CurrentModel.Decimals.Volume)
+            GridElements.Item(8, J).Value = NumericMath.FormatFixedDecimals(VOLConverted, CurrentModel.Decimals.Volume)
 
             'Mass value
-            DgvElements.Item(9, J).Value = NumericMath.FormatFixedDecimals(MassConverted, CurrentModel.Decimals.Mass)
+            GridElements.Item(9, J).Value = NumericMath.FormatFixedDecimals(MassConverted, CurrentModel.Decimals.Mass)
 
             'Bounds
             If Pc11 = 0 Then
 
                 ' Only an exact zero length triggers the warning, and the red cell marks which
                 ' element it is.
-                AnalysisController.ShowLabel(LblMistake, "Element Length can`t be Zero", AnalysisController.MessageKind.Warning, 4.0F)
+                AnalysisController.ShowMessage(LblVariousElement, "Element Length can`t be Zero", AnalysisController.MessageKind.Warning, 4.0F)
 
-                DgvElements.Item(6, J).Style.BackColor = Color.Tomato
+                GridElements.Item(6, J).Style.BackColor = Color.Tomato
 
             Else
 
                 ' This restores the normal color, so a length that is no longer zero stops showing
                 ' red.
-                DgvElements.Item(6, J).Style.BackColor = Color.LightGray
+                GridElements.Item(6, J).Style.BackColor = Color.LightGray
 
             End If
 
         Next
 
         'Fill ComboBoxMaterials option
-        CboMatFilterTop.Items.Clear()
+        CmbLimitsI.Items.Clear()
         ' Both filter lists are cleared first so repeated calls do not duplicate entries.
-        CboMatFilterBot.Items.Clear()
+        CmbProfiles.Items.Clear()
 
         For I As Integer = 1 To CurrentModel.NumMATERIALS
             ' These use the same label format as the grid combo items.
-            CboMatFilterTop.Items.Add(I & ChrW(176) & ChrW(183) & CurrentModel.Material(I - 1).Name)
-            CboMatFilterBot.Items.Add(I & ChrW(176) & ChrW(183) & CurrentModel.Material(I - 1).Name)
+            CmbLimitsI.Items.Add(I & ChrW(176) & ChrW(183) & CurrentModel.Material(I - 1).Name)
+            CmbProfiles.Items.Add(I & ChrW(176) & ChrW(183) & CurrentModel.Material(I - 1).Name)
         Next
 
         'Fill ComboBoxSections
-        CboSecFilterTop.Items.Clear()
-        CboSecFilterBot.Items.Clear()
+        CmbMaterials.Items.Clear()
+        CmbLimitsJ.Items.Clear()
 
         For I As Integer = 1 To CurrentModel.NumSECTIONS
-            CboSecFilterTop.Items.Add(I & ChrW(176) & ChrW(183) & CurrentModel.Section(I - 1).Name)
-            CboSecFilterBot.Items.Add(I & ChrW(176) & ChrW(183) & CurrentModel.Section(I - 1).Name)
+            CmbMaterials.Items.Add(I & ChrW(176) & ChrW(183) & CurrentModel.Section(I - 1).Name)
+            CmbLimitsJ.Items.Add(I & ChrW(176) & ChrW(183) & CurrentModel.Section(I - 1).Name)
         Next
 
-        'Set CboMatFilterTop to default material
-        CboMatFilterTop.SelectedIndex = CurrentModel.DefaultMaterial - 1
+        'Set CmbLimitsI to default material
+        CmbLimitsI.SelectedIndex = CurrentModel.DefaultMaterial - 1
 
-        'Set CboMatFilterBot to first item
-        CboMatFilterBot.SelectedIndex = 0
+        'Set CmbProfiles to first item
+        CmbProfiles.SelectedIndex = 0
 
-        'Set CboSecFilterTop to default section
-        CboSecFilterTop.SelectedIndex = CurrentModel.DefaultSection - 1
+        'Set CmbMaterials to default section
+        CmbMaterials.SelectedIndex = CurrentModel.DefaultSection - 1
 
-        'Set CboSecFilterBot to first item
-        CboSecFilterBot.SelectedIndex = 0
+        'Set CmbLimitsJ to first item
+        CmbLimitsJ.SelectedIndex = 0
+
+        _fillingGrid = False
 
     End Sub
 
     ''' <summary> Copy DGV values to Clipboard </summary>   
     Public Sub CopyDgvSelectionToClipboard()
         'Return if no cells are selected
-        If DgvElements.GetCellCount(DataGridViewElementStates.Selected) > 0 Then
+        If GridElements.GetCellCount(DataGridViewElementStates.Selected) > 0 Then
 
             ' Clipboard.SetDataObject throws ExternalException when the clipboard cannot be
             ' opened, for example when another process holds it.
             Try
 
                 'Add the selection to the clipboard
-                Clipboard.SetDataObject(DgvElements.GetClipboardContent)
+                Clipboard.SetDataObject(GridElements.GetClipboardContent)
 
                 'Popup Message
-                AnalysisController.ShowLabel(LblMistake, "Selected values copied to clipboard", AnalysisController.MessageKind.Info, 4.0F)
+                AnalysisController.ShowMessage(LblVariousElement, "Selected values copied to clipboard", AnalysisController.MessageKind.Info, 4.0F)
 
             Catch ex As System.Runtime.InteropServices.ExternalException
 
-                AnalysisController.ShowLabel(LblMistake, "Unable to set values to the clipboard", AnalysisController.MessageKind.Error, 4.0F)
+                AnalysisController.ShowMessage(LblVariousElement, "Unable to set values to the clipboard", AnalysisController.MessageKind.Error, 4.0F)
 
             End Try
 
@@ -205,17 +212,39 @@ Partial Public Class FrmElements
 
     End Sub
 
+    ''' <summary>
+    ''' The 1-based numbers of the elements whose rows hold a selected cell, ascending, or Nothing
+    ''' when nothing is selected. Element n is grid row n - 1.
+    ''' </summary>
+    Private Function GetSelectedIndices() As Object()
+        Dim Rows As New SortedSet(Of Long)
+        For Each Cell As DataGridViewCell In GridElements.SelectedCells
+            Rows.Add(Cell.RowIndex + 1)
+        Next
+        For Each Row As DataGridViewRow In GridElements.SelectedRows
+            Rows.Add(Row.Index + 1)
+        Next
+        If Rows.Count = 0 Then Return Nothing
+        Return Rows.Cast(Of Object)().ToArray()
+    End Function
+
+    ''' <summary> The first selected cell of the grid, or Nothing when no cell is selected </summary>
+    Private Function FirstSelectedCell() As DataGridViewCell
+        If GridElements.SelectedCells.Count = 0 Then Return Nothing
+        Return GridElements.SelectedCells(0)
+    End Function
+
     ''' <summary> Deletes selected elements from dgv </summary>  
     Public Sub DeleteSelectedElements()
 
         Dim SelectedElements As Object()
         Dim ElementToRemove As New System.Text.StringBuilder
-        SelectedElements = SelectedDataGridViewElements()
+        SelectedElements = GetSelectedIndices()
 
         ' Nothing is treated as no valid element selected, and the model is not touched.
         If SelectedElements Is Nothing Then
 
-            AnalysisController.ShowLabel(LblMistake, "Select valid element to delete", AnalysisController.MessageKind.Info, 4.0F)
+            AnalysisController.ShowMessage(LblVariousElement, "Select valid element to delete", AnalysisController.MessageKind.Info, 4.0F)
 
         Else
 
@@ -261,7 +290,7 @@ Partial Public Class FrmElements
 
                 ' The model is redrawn and then captured, so the undo history holds the state
                 ' after the deletion.
-                ViewRenderer.RenderToPictureBox(Form1.PicMain, AppState.Scale, AppState.ResultKind)
+                ViewRenderer.RenderToPictureBox(My.Forms.FrmMain.PbxDrawing, AppState.Scale, AppState.ResultKind)
 
                 AnalysisController.CaptureModelAction()
 
@@ -277,28 +306,28 @@ Partial Public Class FrmElements
     Private Sub UpdateColumnHeaders()
 
         'Update axis names
-        LblNameX.Text = CurrentModel.Units.Coordinates
+        LblRightJoint.Text = CurrentModel.Units.Coordinates
 
-        LblNameY.Text = CurrentModel.Units.Coordinates
+        LblLeftJoint.Text = CurrentModel.Units.Coordinates
 
         'To update the headers of the columns with the name of units
         Dim H As DataGridViewColumn
 
         ' The unit suffix is appended to the existing header text. This must run once per form
         ' instance, because a second call would repeat the suffix.
-        H = DgvElements.Columns(6)
+        H = GridElements.Columns(6)
 
         H.HeaderText = H.HeaderText & AlphabetLabel.UnitSuffix(CurrentModel.Units.Length1)
 
-        H = DgvElements.Columns(7)
+        H = GridElements.Columns(7)
 
         H.HeaderText = H.HeaderText & AlphabetLabel.UnitSuffix(CurrentModel.Units.Angle)
 
-        H = DgvElements.Columns(8)
+        H = GridElements.Columns(8)
 
         H.HeaderText = H.HeaderText & AlphabetLabel.UnitSuffix(CurrentModel.Units.Volume)
 
-        H = DgvElements.Columns(9)
+        H = GridElements.Columns(9)
 
         H.HeaderText = H.HeaderText & AlphabetLabel.UnitSuffix(CurrentModel.Units.Mass)
 
@@ -318,23 +347,23 @@ Partial Public Class FrmElements
         If AppState.LastElementId <> 0 Then
 
             'Select element
-            DgvElements.ClearSelection()
+            GridElements.ClearSelection()
 
-            DgvElements.Rows(AppState.LastElementId - 1).Selected = True
+            GridElements.Rows(AppState.LastElementId - 1).Selected = True
 
             'Set focus on last cell
-            DgvElements.CurrentCell = DgvElements.Rows(AppState.LastElementId - 1).Cells(0)
+            GridElements.CurrentCell = GridElements.Rows(AppState.LastElementId - 1).Cells(0)
 
             'Popup Message
-            AnalysisController.ShowLabel(LblMistake, "Element " & AppState.LastElementId & " has been changed or added", AnalysisController.MessageKind.Info, 4.0F)
+            AnalysisController.ShowMessage(LblVariousElement, "Element " & AppState.LastElementId & " has been changed or added", AnalysisController.MessageKind.Info, 4.0F)
 
         Else
 
-            ActiveControl = txtPc0
+            ActiveControl = TxtXi
 
         End If
 
-        CboSearch.SelectedIndex = 0
+        TabElementsGirados.SelectedIndex = 0
 
         ' Resetting it means the selection and message are shown only on the first load after the
         ' change.
@@ -345,38 +374,37 @@ Partial Public Class FrmElements
     End Sub
 
     ''' <summary> Capture model and dispose form  </summary>
-    Private Sub OnFormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub OnElementsFormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
 
         ' Closing records the current model, so edits made in the grid become an undo step.
         AnalysisController.CaptureModelAction()
 
         UpdateNavigationButtons()
 
-        Form1.SetToolStripItems()
+        My.Forms.FrmMain.SetToolStripItems()
 
         Me.Dispose()
 
     End Sub
 
     ''' <summary> Close form </summary>
-    Private Sub OnCloseButtonClick(sender As Object, e As EventArgs)
+    Private Sub OnCloseButtonClick(sender As Object, e As EventArgs) Handles BtnCancelElement.Click
 
-        Form1.SetToolStripItems()
+        My.Forms.FrmMain.SetToolStripItems()
 
-        Form1.InfoPanelClear()
+        My.Forms.FrmMain.InfoPanelClear()
 
         Me.Dispose()
 
     End Sub
 
     ''' <summary> Delete selected elements in form by clicking delete button  </summary>
-    Private Sub OnDeleteButtonClick(sender As Object, e As EventArgs)
+    Private Sub OnDeleteButtonClick(sender As Object, e As EventArgs) Handles BtnAddElement.Click
 
+        ' DeleteSelectedElements records the undo step itself, and only when the user confirms.
         DeleteSelectedElements()
 
         DrawSelectedElements()
-
-        AnalysisController.CaptureModelAction()
 
         UpdateNavigationButtons()
 
@@ -388,7 +416,7 @@ Partial Public Class FrmElements
 #Region " DATA GRID VIEW CELL EVENTS "
 
     ''' <summary> Keep value of the cell before editing </summary>
-    Private Sub OnCellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs)
+    Private Sub OnCellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles GridElements.CellBeginEdit
 
         ' This records the text shown before editing. OnCellValueChanged compares against it to
         ' skip edits that change nothing.
@@ -397,12 +425,12 @@ Partial Public Class FrmElements
         Dim colindex As Integer = e.ColumnIndex
 
         'Set old value of the cell
-        _cellTextBeforeEdit = CStr(DgvElements(colindex, rowindex).Value)
+        _cellTextBeforeEdit = CStr(GridElements(colindex, rowindex).Value)
 
     End Sub
 
     ''' <summary> Validate values of Dgv Element </summary>
-    Private Sub OnCellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs)
+    Private Sub OnCellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles GridElements.CellValidating
 
         'Keep row index value to use in bounds
         Dim rowIndex As Integer = e.RowIndex
@@ -427,7 +455,7 @@ Partial Public Class FrmElements
             'Check null value
             If String.IsNullOrEmpty(newValue) Then
 
-                DgvElements.Rows(e.RowIndex).ErrorText = "Invalid node"
+                GridElements.Rows(e.RowIndex).ErrorText = "Invalid node"
 
                 ' Cancel keeps the cell in edit mode until a valid node is entered, and ErrorText
                 ' shows the reason on the row.
@@ -438,9 +466,9 @@ Partial Public Class FrmElements
             End If
 
             'Check numeric value
-            If Not AlphabetLabel.IsValidNumber(newValue) Then
+            If Not AlphabetLabel.IsValidLabel(newValue) Then
 
-                DgvElements.Rows(e.RowIndex).ErrorText = "Value must be numeric"
+                GridElements.Rows(e.RowIndex).ErrorText = "Value must be numeric"
 
                 e.Cancel = True
 
@@ -449,14 +477,14 @@ Partial Public Class FrmElements
             End If
 
             'Check decimal value
-            If AlphabetLabel.GetUnitLabel(newValue) Then
+            If AlphabetLabel.IsNumericLabel(newValue) Then
 
-                ' When GetUnitLabel is true, the text is checked as a number. It must be a whole
+                ' When IsNumericLabel is true, the text is checked as a number. It must be a whole
                 ' number above zero, so "2.5", "0" and "-1" are rejected. Otherwise it is checked
                 ' as a label through ToNumber.
                 If Val(newValue) <= 0 OrElse Val(newValue) <> Int(Val(newValue)) Then
 
-                    DgvElements.Rows(e.RowIndex).ErrorText = "Value must be integer > 0"
+                    GridElements.Rows(e.RowIndex).ErrorText = "Value must be integer > 0"
 
                     e.Cancel = True
 
@@ -467,7 +495,7 @@ Partial Public Class FrmElements
                 'Check max node number value
                 If Val(newValue) > CurrentModel.NodeCount() Then
 
-                    DgvElements.Rows(e.RowIndex).ErrorText = "Value must be <= " & CurrentModel.NodeCount() & ResourceStrings.Lookup(-418944630)
+                    GridElements.Rows(e.RowIndex).ErrorText = "Value must be <= " & CurrentModel.NodeCount() & ResourceStrings.Lookup(-418944630)
 
                     e.Cancel = True
 
@@ -480,7 +508,7 @@ Partial Public Class FrmElements
                 'Check text value
                 If AlphabetLabel.ToNumber(newValue) <= 0 Then
 
-                    DgvElements.Rows(e.RowIndex).ErrorText = "Value must be > 0 and <" & CurrentModel.NodeCount() & ResourceStrings.Lookup(-418944500)
+                    GridElements.Rows(e.RowIndex).ErrorText = "Value must be > 0 and <" & CurrentModel.NodeCount() & ResourceStrings.Lookup(-418944500)
 
                     e.Cancel = True
 
@@ -491,7 +519,7 @@ Partial Public Class FrmElements
                 'Check > NumNodes
                 If AlphabetLabel.ToNumber(newValue) > CurrentModel.NodeCount() Then
 
-                    DgvElements.Rows(e.RowIndex).ErrorText = "Value must be <= " & FormatNodeLabel(CurrentModel.NodeCount()) & ResourceStrings.Lookup(-418944500)
+                    GridElements.Rows(e.RowIndex).ErrorText = "Value must be <= " & FormatNodeLabel(CurrentModel.NodeCount()) & ResourceStrings.Lookup(-418944500)
 
                     e.Cancel = True
 
@@ -508,7 +536,7 @@ Partial Public Class FrmElements
                 ' changes in OnCellValueChanged, after validation passes.
                 If AlphabetLabel.ToNumber(newValue) = CurrentModel.Element(rowIndex).NodeJ Then
 
-                    DgvElements.Rows(e.RowIndex).ErrorText = "Node i and Node j must have different values"
+                    GridElements.Rows(e.RowIndex).ErrorText = "Node i and Node j must have different values"
 
                     e.Cancel = True
 
@@ -524,7 +552,7 @@ Partial Public Class FrmElements
                 ' The new Node j is compared with the model's current Node i.
                 If AlphabetLabel.ToNumber(newValue) = CurrentModel.Element(rowIndex).NodeI Then
 
-                    DgvElements.Rows(e.RowIndex).ErrorText = "Node j and Node i must have different values"
+                    GridElements.Rows(e.RowIndex).ErrorText = "Node j and Node i must have different values"
 
                     e.Cancel = True
 
@@ -539,7 +567,10 @@ Partial Public Class FrmElements
     End Sub
 
     ''' <summary> Update values of Dgv Element </summary>
-    Private Sub OnCellValueChanged(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub OnCellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles GridElements.CellValueChanged
+
+        ' Values written by the code are not edits.
+        If _fillingGrid Then Exit Sub
 
         'Keep row index value to use in bounds
         Dim rowIndex As Integer = e.RowIndex
@@ -551,7 +582,7 @@ Partial Public Class FrmElements
         Dim colIndex As Integer = e.ColumnIndex
 
         ' The new value is compared with the text saved in OnCellBeginEdit.
-        Newvalue = DgvElements(colIndex, rowIndex).Value
+        Newvalue = GridElements(colIndex, rowIndex).Value
 
         'Check if the value was changed from its original value
         If _cellTextBeforeEdit = Newvalue Then
@@ -571,7 +602,7 @@ Partial Public Class FrmElements
             If Val(_cellTextBeforeEdit) = AlphabetLabel.ToNumber(Newvalue) Then
 
                 'No need to update model 
-                DgvElements(colIndex, rowIndex).Value = _cellTextBeforeEdit
+                GridElements(colIndex, rowIndex).Value = _cellTextBeforeEdit
 
                 Exit Sub
 
@@ -585,7 +616,7 @@ Partial Public Class FrmElements
             If AlphabetLabel.ToNumber(_cellTextBeforeEdit) = Val(Newvalue) Then
 
                 'No need to update model 
-                DgvElements(colIndex, rowIndex).Value = _cellTextBeforeEdit
+                GridElements(colIndex, rowIndex).Value = _cellTextBeforeEdit
 
                 Exit Sub
 
@@ -594,7 +625,7 @@ Partial Public Class FrmElements
         End If
 
         'Mark changed cell
-        DgvElements(colIndex, rowIndex).Style.BackColor = Color.Aquamarine
+        GridElements(colIndex, rowIndex).Style.BackColor = Color.Aquamarine
 
         'Select case colIndex
         Select Case colIndex
@@ -602,7 +633,7 @@ Partial Public Class FrmElements
             Case 0
 
             'Combo Material
-            Dim CboMat As DataGridViewComboBoxCell = CType(DgvElements.Rows(rowIndex).Cells(colIndex), DataGridViewComboBoxCell)
+            Dim CboMat As DataGridViewComboBoxCell = CType(GridElements.Rows(rowIndex).Cells(colIndex), DataGridViewComboBoxCell)
 
             For I As Long = 1 To CurrentModel.NumMATERIALS
 
@@ -623,7 +654,7 @@ Partial Public Class FrmElements
             Case 1
 
             'Combo Sec
-            Dim CboSec As DataGridViewComboBoxCell = CType(DgvElements.Rows(rowIndex).Cells(colIndex), DataGridViewComboBoxCell)
+            Dim CboSec As DataGridViewComboBoxCell = CType(GridElements.Rows(rowIndex).Cells(colIndex), DataGridViewComboBoxCell)
 
             For I As Long = 1 To CurrentModel.NumSECTIONS
 
@@ -646,7 +677,7 @@ Partial Public Class FrmElements
             'Node i
             Dim NI As Integer = AlphabetLabel.ToNumber(Newvalue)
             ' The other end node is read from the grid cell, not from the model.
-            Dim NF As Integer = AlphabetLabel.ToNumber(DgvElements(colIndex + 1, rowIndex).Value)
+            Dim NF As Integer = AlphabetLabel.ToNumber(GridElements(colIndex + 1, rowIndex).Value)
 
             'Check for duplicate elements 
             For ii As Long = 0 To CurrentModel.NumELEMENTS - 1
@@ -657,7 +688,7 @@ Partial Public Class FrmElements
                 ' too.
                 If (CurrentModel.Element(ii).NodeI = NI And CurrentModel.Element(ii).NodeJ = NF Or CurrentModel.Element(ii).NodeI = NF And CurrentModel.Element(ii).NodeJ = NI) Then
 
-                    AnalysisController.ShowLabel(LblMistake, "Element " & FormatElementLabel(ii + 1) & " already exists " & FormatNodeLabel(NI) & " to " & FormatNodeLabel(NF), AnalysisController.MessageKind.Warning, 4.0F)
+                    AnalysisController.ShowMessage(LblVariousElement, "Element " & FormatElementLabel(ii + 1) & " already exists " & FormatNodeLabel(NI) & " to " & FormatNodeLabel(NF), AnalysisController.MessageKind.Warning, 4.0F)
 
                     Exit For
 
@@ -673,7 +704,7 @@ Partial Public Class FrmElements
             'Node j
             Dim NF As Integer = AlphabetLabel.ToNumber(Newvalue)
             ' The other end node is read from the grid cell, not from the model.
-            Dim NI As Integer = AlphabetLabel.ToNumber(DgvElements(colIndex - 1, rowIndex).Value)
+            Dim NI As Integer = AlphabetLabel.ToNumber(GridElements(colIndex - 1, rowIndex).Value)
 
             'Check for duplicate elements 
             For Ii As Long = 0 To CurrentModel.NumELEMENTS - 1
@@ -682,7 +713,7 @@ Partial Public Class FrmElements
                 ' never blocks the change.
                 If (CurrentModel.Element(Ii).NodeI = NI And CurrentModel.Element(Ii).NodeJ = NF Or CurrentModel.Element(Ii).NodeI = NF And CurrentModel.Element(Ii).NodeJ = NI) Then
 
-                    AnalysisController.ShowLabel(LblMistake, "Element " & FormatElementLabel(Ii + 1) & " already exists " & FormatNodeLabel(NI) & " to " & FormatNodeLabel(NF), AnalysisController.MessageKind.Warning, 4.0F)
+                    AnalysisController.ShowMessage(LblVariousElement, "Element " & FormatElementLabel(Ii + 1) & " already exists " & FormatNodeLabel(NI) & " to " & FormatNodeLabel(NF), AnalysisController.MessageKind.Warning, 4.0F)
 
                     Exit For
 
@@ -733,22 +764,22 @@ Partial Public Class FrmElements
         Dim IndSEC As Long = CurrentModel.Element(rowIndex).Section
 
         'Get modulus of elasticity
-        Dim vE As Double = CurrentModel.Material(Indm - 1).E.InUnits(QuantityKind.Modulus, CurrentModel.Units)
+        Dim vE As Double = CurrentModel.Material(Indm - 1).E.ValueInUnits(QuantityKind.Modulus, CurrentModel.Units)
 
         'Get density to calculate mass
-        Dim Pc7 As Double = CurrentModel.Material(Indm - 1).d.InUnits(QuantityKind.Density, CurrentModel.Units)
+        Dim Pc7 As Double = CurrentModel.Material(Indm - 1).d.ValueInUnits(QuantityKind.Density, CurrentModel.Units)
 
         'Get area to calculate Volume
-        Dim Pc8 As Double = CurrentModel.Section(IndSEC - 1).Area.InUnits(QuantityKind.Area, CurrentModel.Units)
+        Dim Pc8 As Double = CurrentModel.Section(IndSEC - 1).Area.ValueInUnits(QuantityKind.Area, CurrentModel.Units)
 
         'Get momentum of inertia relative to z axis
-        Dim Pc9 As Double = CurrentModel.Section(IndSEC - 1).I.InUnits(QuantityKind.Inertia, CurrentModel.Units)
+        Dim Pc9 As Double = CurrentModel.Section(IndSEC - 1).I.ValueInUnits(QuantityKind.Inertia, CurrentModel.Units)
 
         'Element length
         Dim Pc10 As Double = CurrentModel.ElementLength(rowIndex + 1)
 
         'Element length in units entered by user
-        Dim Pc11 As Double = CurrentModel.ElementLengthInUnits(rowIndex + 1)
+        Dim Pc11 As Double = CurrentModel.ElementLengthDisplay(rowIndex + 1)
 
         'Volume
         Dim vLength1 As Double = Pc10 * Pc8
@@ -764,38 +795,40 @@ Partial Public Class FrmElements
         Dim MassConverted As Double = UnitConversion.ConvertToBase(vLength2, QuantityKind.Mass, CurrentModel.Units)
 
         'Get angle from the x-axis to the beam longitudinal axis
-        Dim vAngle As Double = CurrentModel.ElementAngle(rowIndex + 1)
+        Dim vAngle As Double = CurrentModel.ElementChordLengthDisplay(rowIndex + 1)
 
         'Length value
-        DgvElements.Item(6, rowIndex).Value = NumericMath.FormatFixedDecimals(Pc11, CurrentModel.Decimals.Length1)
+        _fillingGrid = True
+        GridElements.Item(6, rowIndex).Value = NumericMath.FormatFixedDecimals(Pc11, CurrentModel.Decimals.Length1)
 
         'Angle value
-        DgvElements.Item(7, rowIndex).Value = NumericMath.FormatFixedDecimals(vAngle, CurrentModel.Decimals.Angle)
+        GridElements.Item(7, rowIndex).Value = NumericMath.FormatFixedDecimals(vAngle, CurrentModel.Decimals.Angle)
 
         'Volume value
-        DgvElements.Item(8, rowIndex).Value = NumericMath.FormatFixedDecimals(VOLConverted, CurrentModel.Decimals.Volume)
+        GridElements.Item(8, rowIndex).Value = NumericMath.FormatFixedDecimals(VOLConverted, CurrentModel.Decimals.Volume)
 
         'Mass value
-        DgvElements.Item(9, rowIndex).Value = NumericMath.FormatFixedDecimals(MassConverted, CurrentModel.Decimals.Mass)
+        GridElements.Item(9, rowIndex).Value = NumericMath.FormatFixedDecimals(MassConverted, CurrentModel.Decimals.Mass)
+        _fillingGrid = False
 
         'Bounds
         If Pc11 = 0 Then
 
-            AnalysisController.ShowLabel(LblMistake, "Element Length can`t be Zero", AnalysisController.MessageKind.Warning, 4.0F)
+            AnalysisController.ShowMessage(LblVariousElement, "Element Length can`t be Zero", AnalysisController.MessageKind.Warning, 4.0F)
 
             ' The red cell marks the zero-length element that was just edited.
-            DgvElements.Item(6, rowIndex).Style.BackColor = Color.Tomato
+            GridElements.Item(6, rowIndex).Style.BackColor = Color.Tomato
 
         Else
 
             ' This resets the color, because after an edit that fixes the nodes the cell may still
             ' carry red from before.
-            DgvElements.Item(6, rowIndex).Style.BackColor = Color.LightGray
+            GridElements.Item(6, rowIndex).Style.BackColor = Color.LightGray
 
         End If
 
         'Redraw model
-        ViewRenderer.RenderToPictureBox(Form1.PicMain, AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(My.Forms.FrmMain.PbxDrawing, AppState.Scale, AppState.ResultKind)
 
         'Add model action to capture the actual status of the model to be able to undo, redo or/and do analysis.
         AnalysisController.CaptureModelAction()
@@ -811,7 +844,7 @@ Partial Public Class FrmElements
 #Region " KEY EVENTS "
 
     ''' <summary> Checks and excutes DGV shortcuts like select all and delete </summary>
-    Private Sub OnGridKeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub OnGridKeyDown(sender As Object, e As KeyEventArgs) Handles GridElements.KeyDown
 
         If e.Control = True Then
 
@@ -820,13 +853,13 @@ Partial Public Class FrmElements
             'Selects all cells
                 Case Keys.A
 
-                    DgvElements.SelectAll()
+                    GridElements.SelectAll()
 
                 Case Keys.C
 
                     ' This only shows a hint. It does not copy and does not mark the key as
                     ' handled.
-                    AnalysisController.ShowLabel(LblMistake, "Entire row can be selected and deleted with DEL command", AnalysisController.MessageKind.Info, 4.0F)
+                    AnalysisController.ShowMessage(LblVariousElement, "Entire row can be selected and deleted with DEL command", AnalysisController.MessageKind.Info, 4.0F)
 
                 Case Else
 
@@ -840,10 +873,8 @@ Partial Public Class FrmElements
                 Case Keys.Delete
 
                     ' Delete removes the selected elements after the confirmation in
-                    ' DeleteSelectedElements.
+                    ' DeleteSelectedElements, which also records the undo step.
                     DeleteSelectedElements()
-
-                    AnalysisController.CaptureModelAction()
 
                     UpdateNavigationButtons()
 
@@ -866,7 +897,7 @@ Partial Public Class FrmElements
 
                     ' Redo runs only when its button is enabled, so the shortcut follows the same
                     ' availability as the button. Handled stops further processing of the key.
-                    If CmdRedo.Enabled Then
+                    If BtnDeleteMaterial.Enabled Then
 
                         AppUtilities.Redo()
 
@@ -879,7 +910,7 @@ Partial Public Class FrmElements
                 Case Keys.Z
 
                     ' Undo runs only when its button is enabled, the same rule as for redo.
-                    If CmdUndo.Enabled Then
+                    If BtnCopyElement.Enabled Then
 
                         AppUtilities.Undo()
 
@@ -894,6 +925,24 @@ Partial Public Class FrmElements
             End Select
 
         End If
+
+    End Sub
+
+    ''' <summary> Undo button: the same step as Ctrl+Z </summary>
+    Private Sub OnUndoClick(sender As Object, e As EventArgs) Handles BtnCopyElement.Click
+
+        AppUtilities.Undo()
+
+        ValidateModelAndRefresh()
+
+    End Sub
+
+    ''' <summary> Redo button: the same step as Ctrl+Y </summary>
+    Private Sub OnRedoClick(sender As Object, e As EventArgs) Handles BtnDeleteMaterial.Click
+
+        AppUtilities.Redo()
+
+        ValidateModelAndRefresh()
 
     End Sub
 

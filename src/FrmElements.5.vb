@@ -5,10 +5,10 @@ Partial Public Class FrmElements
     Inherits Form
 
 #Region "OPERATIONS PER ROW"
-    Private Sub OnReflectSelectedElements(sender As Object, e As EventArgs)
+    Private Sub OnReflectSelectedElements(sender As Object, e As EventArgs) Handles BtnDeleteLimitsJ.Click
         Dim indices As Object() = GetSelectedIndices()
         If GetSelectedIndices() Is Nothing Then
-            AnalysisController.ShowMessage(LblMessage, ResourceStrings.Lookup(-418941247), AnalysisController.MessageKind.Warning, 4)
+            AnalysisController.ShowMessage(LblVariousElement, ResourceStrings.Lookup(-418941247), AnalysisController.MessageKind.Warning, 4)
             Return
         End If
         Dim p As Integer = indices.Length
@@ -42,28 +42,28 @@ Partial Public Class FrmElements
             nmin = Math.Min(di, dj)
             ' With no matching criterion every key stays 0, so the order depends only on how
             ' SortWithKeys treats ties.
-            Select Case CmbSortCriterion.Text
+            Select Case TabElementsGirados.Text
                 Case ResourceStrings.Lookup(-418943587)
                     ' Descending works by negating the key and still sorting ascending. Example:
                     ' xmax values 2 and 5 become -2 and -5, so the element reaching 5 comes first.
                     ' Ascending uses the near end, descending the far end.
-                    If ChkAscending.Checked Then pval(a1 - 1) = xmin Else pval(a1 - 1) = -xmax
+                    If RdbGirado.Checked Then pval(a1 - 1) = xmin Else pval(a1 - 1) = -xmax
                 Case ResourceStrings.Lookup(-418943612)
-                    If ChkAscending.Checked Then pval(a1 - 1) = ymin Else pval(a1 - 1) = -ymax
+                    If RdbGirado.Checked Then pval(a1 - 1) = ymin Else pval(a1 - 1) = -ymax
                 Case ResourceStrings.Lookup(-418943373)
-                    If ChkAscending.Checked Then pval(a1 - 1) = nmin Else pval(a1 - 1) = -nmax
+                    If RdbGirado.Checked Then pval(a1 - 1) = nmin Else pval(a1 - 1) = -nmax
                 Case ResourceStrings.Lookup(-418943399)
-                    If ChkAscending.Checked Then pval(a1 - 1) = di Else pval(a1 - 1) = 0 - di
+                    If RdbGirado.Checked Then pval(a1 - 1) = di Else pval(a1 - 1) = 0 - di
                 Case ResourceStrings.Lookup(-418943423)
-                    If ChkAscending.Checked Then pval(a1 - 1) = xi Else pval(a1 - 1) = -xi
+                    If RdbGirado.Checked Then pval(a1 - 1) = xi Else pval(a1 - 1) = -xi
                 Case ResourceStrings.Lookup(-418943449)
-                    If ChkAscending.Checked Then pval(a1 - 1) = yi Else pval(a1 - 1) = -yi
+                    If RdbGirado.Checked Then pval(a1 - 1) = yi Else pval(a1 - 1) = -yi
                 Case ResourceStrings.Lookup(-418943483)
-                    If ChkAscending.Checked Then pval(a1 - 1) = dj Else pval(a1 - 1) = 0 - dj
+                    If RdbGirado.Checked Then pval(a1 - 1) = dj Else pval(a1 - 1) = 0 - dj
                 Case ResourceStrings.Lookup(-418943245)
-                    If ChkAscending.Checked Then pval(a1 - 1) = xj Else pval(a1 - 1) = -xj
+                    If RdbGirado.Checked Then pval(a1 - 1) = xj Else pval(a1 - 1) = -xj
                 Case ResourceStrings.Lookup(-418943273)
-                    If ChkAscending.Checked Then pval(a1 - 1) = yj Else pval(a1 - 1) = -yj
+                    If RdbGirado.Checked Then pval(a1 - 1) = yj Else pval(a1 - 1) = -yj
             End Select
         Next
         ' After this, pos(k) is read as the source element for the k-th selected slot.
@@ -95,33 +95,34 @@ Partial Public Class FrmElements
         PopulateGrid()
         ' CurrentCell is set before the rows are reselected, since moving the current cell can
         ' change the grid selection.
-        DgvElements.CurrentCell = DgvElements.Rows(indices(p - 1) - 1).Cells(0)
+        GridElements.CurrentCell = GridElements.Rows(indices(p - 1) - 1).Cells(0)
         For i = 1 To p
             j = indices(i - 1)
-            DgvElements.Rows(j - 1).Selected = True
+            GridElements.Rows(j - 1).Selected = True
         Next
-        ViewRenderer.RenderToPictureBox(AppHost.Forms().MainForm().PicCanvas, AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(My.Forms.FrmMain.PbxDrawing, AppState.Scale, AppState.ResultKind)
         DrawSelectedElements()
         AnalysisController.RefreshResults()
+        AnalysisController.CaptureModelAction()
         UpdateNavigationButtons()
     End Sub
     'SELECT ALL
-    Private Sub OnSelectAllClick(sender As Object, e As EventArgs)
-        DgvElements.SelectAll()
+    Private Sub OnSelectAllClick(sender As Object, e As EventArgs) Handles BtnAddLimitsI.Click
+        GridElements.SelectAll()
         DrawSelectedElements()
     End Sub
-    'CHECKBOX NODENAMES
-    Private Sub UpdateEditControlState(sender As Object, e As EventArgs)
-        If ChkNodeNames.Checked Then
-            NodeNamesOption1.Enabled = True
-            NodeNamesOption2.Enabled = True
+    'ARRAY OPTION: ENABLES THE NUMBER OF COPIES AND THE LOAD COPY
+    Private Sub UpdateEditControlState(sender As Object, e As EventArgs) Handles RdbLinear.CheckedChanged
+        If RdbLinear.Checked Then
+            BtnDeleteLimitsI.Enabled = True
+            TxtJi.Enabled = True
         Else
-            NodeNamesOption1.Enabled = False
-            NodeNamesOption2.Enabled = False
+            BtnDeleteLimitsI.Enabled = False
+            TxtJi.Enabled = False
         End If
     End Sub
     'DATAGRIDVIEW CLICK (DRAW ONLY)
-    Private Sub RefreshOnMouse(sender As Object, e As MouseEventArgs)
+    Private Sub RefreshOnMouse(sender As Object, e As MouseEventArgs) Handles GridElements.MouseUp
         DrawSelectedElements()
     End Sub
 #End Region
@@ -130,18 +131,19 @@ Partial Public Class FrmElements
         ' The element table cannot stay open without at least one section and one material. The
         ' form disposes itself and returns before the grid is touched.
         If ModelAndAnalysis.CurrentModel.NumSECTIONS = 0 OrElse ModelAndAnalysis.CurrentModel.NumMATERIALS = 0 Then
-            AppHost.Forms().MainForm().SetToolStripItems()
+            My.Forms.FrmMain.SetToolStripItems()
             MyBase.Dispose()
             Return
         End If
         PopulateGrid()
+        DrawSelectedElements()
         UpdateNavigationButtons()
     End Sub
-    Private Sub OnEditSectionsClick(sender As Object, e As EventArgs)
+    Private Sub OnEditSectionsClick(sender As Object, e As EventArgs) Handles LblCommentElement.DoubleClick
         AppUtilities.ShowSectionsEditor()
         ValidateModelAndRefresh()
     End Sub
-    Private Sub OnEditMaterialsClick(sender As Object, e As EventArgs)
+    Private Sub OnEditMaterialsClick(sender As Object, e As EventArgs) Handles LblTypeElement.DoubleClick
         AppUtilities.ShowMaterialsEditor()
         ValidateModelAndRefresh()
     End Sub
@@ -150,7 +152,7 @@ Partial Public Class FrmElements
         Dim indices As Object() = GetSelectedIndices()
         ' The whole model is redrawn first so highlights from the previous selection disappear.
         ' The selected elements are then drawn on top.
-        ViewRenderer.RenderToPictureBox(AppHost.Forms().MainForm().PicCanvas, AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(My.Forms.FrmMain.PbxDrawing, AppState.Scale, AppState.ResultKind)
         If GetSelectedIndices() IsNot Nothing Then
             Dim p As Integer = indices.Length
             Dim i As Integer
@@ -167,81 +169,82 @@ Partial Public Class FrmElements
                 Dim penG = New Pen(Color.FromArgb(255, AppSettings.Current2().ColorsModel_Elements), 6) With {.Color = Color.FromArgb(180, AppSettings.Current2().ColorsGUI_ActiveElement)}
                 i1 = ModelAndAnalysis.CurrentModel.Element(indices(i - 1) - 1).NodeI
                 j1 = ModelAndAnalysis.CurrentModel.Element(indices(i - 1) - 1).NodeJ
-                p1.X = GraphDrawing.ToAxisLong(ModelAndAnalysis.CurrentModel.Node(i1 - 1).X.GivenValue, AppState.Scale.Axis)
-                p1.Y = GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.CurrentModel.Node(i1 - 1).Y.GivenValue, AppState.Scale.Axis, AppHost.Forms().MainForm().PicCanvas.Height)
-                p2.X = GraphDrawing.ToAxisLong(ModelAndAnalysis.CurrentModel.Node(j1 - 1).X.GivenValue, AppState.Scale.Axis)
-                p2.Y = GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.CurrentModel.Node(j1 - 1).Y.GivenValue, AppState.Scale.Axis, AppHost.Forms().MainForm().PicCanvas.Height)
+                p1.X = GraphDrawing.ToAxisLong(ModelAndAnalysis.CurrentModel.Node(i1 - 1).X.GivenValue, AppState.Scale.View)
+                p1.Y = GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.CurrentModel.Node(i1 - 1).Y.GivenValue, AppState.Scale.View, My.Forms.FrmMain.PbxDrawing.Height)
+                p2.X = GraphDrawing.ToAxisLong(ModelAndAnalysis.CurrentModel.Node(j1 - 1).X.GivenValue, AppState.Scale.View)
+                p2.Y = GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.CurrentModel.Node(j1 - 1).Y.GivenValue, AppState.Scale.View, My.Forms.FrmMain.PbxDrawing.Height)
                 xmax = Math.Max(p1.X, p2.X)
                 xmin = Math.Min(p1.X, p2.X)
                 ymax = Math.Max(p1.Y, p2.Y)
                 ymin = Math.Min(p1.Y, p2.Y)
-                GraphDrawing.DrawSegment(AppHost.Forms().MainForm().PicCanvas.CreateGraphics(), penG, CInt(p1.X), CInt(p1.Y), CInt(p2.X), CInt(p2.Y))
+                GraphDrawing.DrawSegment(My.Forms.FrmMain.PbxDrawing.CreateGraphics(), penG, CInt(p1.X), CInt(p1.Y), CInt(p2.X), CInt(p2.Y))
             Next
         End If
     End Sub
-    Private Sub EnsureDefaultValue(sender As Object, e As EventArgs)
+    Private Sub EnsureDefaultValue(sender As Object, e As EventArgs) Handles TxtLengthElement.Leave
         ' Controls(1) is the text part of the up-down. When it is left empty, it is refilled and
         ' the value is set back to 2.
-        If NudIncrease.Controls(1).Text = String.Empty Then
-            NudIncrease.Controls(1).Text = ResourceStrings.Lookup(-418941304)
-            NudIncrease.Value = 2
+        If TxtLengthElement.Controls(1).Text = String.Empty Then
+            TxtLengthElement.Controls(1).Text = ResourceStrings.Lookup(-418941304)
+            TxtLengthElement.Value = 2
         End If
     End Sub
     Private Sub UpdateNavigationButtons()
         ' Undo needs an earlier history entry, and redo needs a later one.
         If AppState.HistoryIndex >= 1 Then
-            BtnUndo.Enabled = True
+            BtnCopyElement.Enabled = True
         Else
-            BtnUndo.Enabled = False
+            BtnCopyElement.Enabled = False
         End If
         If AppState.HistoryIndex < AppState.History.Length - 1 Then
-            BtnRedo.Enabled = True
+            BtnDeleteMaterial.Enabled = True
         Else
-            BtnRedo.Enabled = False
+            BtnDeleteMaterial.Enabled = False
         End If
     End Sub
-    Private Sub OnDuplicateElements(sender As Object, e As EventArgs)
+    Private Sub OnDuplicateElements(sender As Object, e As EventArgs) Handles BtnPreviousElement.Click
         Dim indices As Object() = GetSelectedIndices()
         If indices Is Nothing Then
-            AnalysisController.ShowMessage(LblMessage, ResourceStrings.Lookup(-418941312), AnalysisController.MessageKind.Warning, 4)
+            AnalysisController.ShowMessage(LblVariousElement, ResourceStrings.Lookup(-418941312), AnalysisController.MessageKind.Warning, 4)
             Return
         End If
         Dim nind As Long = indices.Length
-        Dim increase As Integer = Convert.ToInt32(NudIncrease.Value)
+        Dim increase As Integer = Convert.ToInt32(TxtLengthElement.Value)
         For i = 1 To nind
             ' Each selected element is split into `increase` pieces.
             ModelAndAnalysis.CurrentModel.SubdivideElement(indices(i - 1), increase)
         Next
         ' The shown result kind is cleared because the element set has changed.
         AppState.ResultKind = AppState.ResultKind2.None
-        AppHost.Forms().MainForm().SetStatusBarItems()
-        AppHost.Forms().MainForm().SetToolStripItems()
+        My.Forms.FrmMain.SetStatusBarItems()
+        My.Forms.FrmMain.SetToolStripItems()
 
-        ViewRenderer.RenderToPictureBox(AppHost.Forms().MainForm().PicCanvas, AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(My.Forms.FrmMain.PbxDrawing, AppState.Scale, AppState.ResultKind)
 
         PopulateGrid()
-        DgvElements.CurrentCell = DgvElements.Rows(ModelAndAnalysis.CurrentModel.NumELEMENTS - 1).Cells(0)
+        GridElements.CurrentCell = GridElements.Rows(ModelAndAnalysis.CurrentModel.NumELEMENTS - 1).Cells(0)
         For i = 1 To nind
-            DgvElements.Rows(indices(i - 1) - 1).Selected = True
+            GridElements.Rows(indices(i - 1) - 1).Selected = True
         Next
         ' The rows selected are the original numbers plus the last nind * (increase - 1) rows.
         ' Example: 3 elements split into 4 gives 9 rows, NumELEMENTS - 8 through NumELEMENTS.
         Dim jump As Long = nind * (increase - 1)
         For i = 1 To jump
             Dim newelement As Long = ModelAndAnalysis.CurrentModel.NumELEMENTS - jump + i
-            DgvElements.Rows(newelement - 1).Selected = True
+            GridElements.Rows(newelement - 1).Selected = True
         Next
 
         AnalysisController.RefreshResults()
+        AnalysisController.CaptureModelAction()
         UpdateNavigationButtons()
         DrawSelectedElements()
     End Sub
-    Private Sub PaintColumnBorders(sender As Object, e As DataGridViewCellPaintingEventArgs)
+    Private Sub PaintColumnBorders(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles GridElements.CellPainting
         ' Columns 3 and 5 get a 2-pixel right border that separates column groups. The cell is
         ' painted fully first, and Handled stops the default paint from covering the border.
-        If DgvElements.Columns(3).Index = e.ColumnIndex OrElse DgvElements.Columns(5).Index = e.ColumnIndex Then
+        If GridElements.Columns(3).Index = e.ColumnIndex OrElse GridElements.Columns(5).Index = e.ColumnIndex Then
             e.Paint(e.CellBounds, DataGridViewPaintParts.Background Or DataGridViewPaintParts.Border Or DataGridViewPaintParts.ContentForeground Or DataGridViewPaintParts.ErrorIcon Or DataGridViewPaintParts.Focus Or DataGridViewPaintParts.SelectionBackground)
-            ControlPaint.DrawBorder(e.Graphics, e.CellBounds, DgvElements.GridColor, 0, ButtonBorderStyle.Solid, DgvElements.GridColor, 0, ButtonBorderStyle.Solid, DgvElements.GridColor, 2, ButtonBorderStyle.Solid, DgvElements.GridColor, 0, ButtonBorderStyle.Solid)
+            ControlPaint.DrawBorder(e.Graphics, e.CellBounds, GridElements.GridColor, 0, ButtonBorderStyle.Solid, GridElements.GridColor, 0, ButtonBorderStyle.Solid, GridElements.GridColor, 2, ButtonBorderStyle.Solid, GridElements.GridColor, 0, ButtonBorderStyle.Solid)
             e.Handled = True
         End If
     End Sub

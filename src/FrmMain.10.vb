@@ -42,7 +42,7 @@ Partial Public Class FrmMain
         'Update all the other controls with default settings
         ApplySettingsToControls(4)
         'Redraw
-        ViewRenderer.RenderToPictureBox(GetPictureBoxMain(), AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
 
 #Disable Warning IDE0051 ' Remove unused private members
@@ -55,7 +55,7 @@ Partial Public Class FrmMain
         'Restore default settings
         RestoreDefaultSettings(6)
         'Redraw the model
-        ViewRenderer.RenderToPictureBox(GetPictureBoxMain(), AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         'Update status bar
         SetStatusBarItems()
     End Sub
@@ -67,23 +67,23 @@ Partial Public Class FrmMain
         ' already at the minimum stay put. The flag is True only while the fourteen boxes are
         ' stepped, and the single redraw comes after it is cleared.
         _isBatchUpdating = True
-        GetNumericUpDown22().DownButton()
-        GetNumericUpDown12().DownButton()
-        GetNumericUpDown4().DownButton()
-        GetNumericUpDown5().DownButton()
-        GetNumericUpDown8().DownButton()
-        GetNumericUpDown7().DownButton()
-        GetNumericUpDown6().DownButton()
-        GetNumericUpDown3().DownButton()
-        GetNumericThird().DownButton()
-        GetNumericFifth().DownButton()
-        GetNumericUpDownCursorValues().DownButton()
-        GetNumericFirst().DownButton()
-        GetNumericSixth().DownButton()
-        GetNumericFourth().DownButton()
+        NumericUpDownModelPictureTitle.DownButton()
+        NumericUpDownModelAxes.DownButton()
+        NumericUpDownModelNodes.DownButton()
+        NumericUpDownModelElements.DownButton()
+        NumericUpDownModelNodalLoads.DownButton()
+        NumericUpDownModelElementalLoads.DownButton()
+        NumericUpDownModelAcceleration.DownButton()
+        NumericUpDownNvmNodalValues.DownButton()
+        NumericUpDownNvmIntermediateValues.DownButton()
+        NumericUpDownNvmCursorPositions.DownButton()
+        NumericUpDownNvmCursorValues.DownButton()
+        NumericUpDownFSupportReactions.DownButton()
+        NumericUpDownFElementEndForces.DownButton()
+        NumericUpDownFEquilibriumCalculations.DownButton()
         _isBatchUpdating = False
         'Redraw
-        ViewRenderer.RenderToPictureBox(GetPictureBoxMain(), AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
 
 #Disable Warning IDE0051 ' Remove unused private members
@@ -92,23 +92,23 @@ Partial Public Class FrmMain
         ' Each step moves a box by its own Increment and stops at its Maximum. A box already at
         ' the top stays put while the others still rise.
         _isBatchUpdating = True
-        GetNumericUpDown22().UpButton()
-        GetNumericUpDown12().UpButton()
-        GetNumericUpDown4().UpButton()
-        GetNumericUpDown5().UpButton()
-        GetNumericUpDown8().UpButton()
-        GetNumericUpDown7().UpButton()
-        GetNumericUpDown6().UpButton()
-        GetNumericUpDown3().UpButton()
-        GetNumericThird().UpButton()
-        GetNumericFifth().UpButton()
-        GetNumericUpDownCursorValues().UpButton()
-        GetNumericFirst().UpButton()
-        GetNumericSixth().UpButton()
-        GetNumericFourth().UpButton()
+        NumericUpDownModelPictureTitle.UpButton()
+        NumericUpDownModelAxes.UpButton()
+        NumericUpDownModelNodes.UpButton()
+        NumericUpDownModelElements.UpButton()
+        NumericUpDownModelNodalLoads.UpButton()
+        NumericUpDownModelElementalLoads.UpButton()
+        NumericUpDownModelAcceleration.UpButton()
+        NumericUpDownNvmNodalValues.UpButton()
+        NumericUpDownNvmIntermediateValues.UpButton()
+        NumericUpDownNvmCursorPositions.UpButton()
+        NumericUpDownNvmCursorValues.UpButton()
+        NumericUpDownFSupportReactions.UpButton()
+        NumericUpDownFElementEndForces.UpButton()
+        NumericUpDownFEquilibriumCalculations.UpButton()
         _isBatchUpdating = False
         'Redraw
-        ViewRenderer.RenderToPictureBox(GetPictureBoxMain(), AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
 
 #Disable Warning IDE0051 ' Remove unused private members
@@ -145,7 +145,8 @@ Partial Public Class FrmMain
         ' the settings nor trigger a redraw.
         If DoNotUpdateSettingsFromControls Then Return
         ' The cases match the controls' Name property exactly. A control whose name is not listed
-        ' writes nothing but still causes a redraw.
+        ' writes nothing but still causes a redraw. While all fonts are stepped at once
+        ' (_isBatchUpdating) the redraw is left to the caller, which draws once at the end.
         Select Case numericControl.Name
             Case "NumericUpDownModelPictureTitle"
                 AppSettings.Current2().FontSize_PictureTitle = numericControl.Value
@@ -176,7 +177,7 @@ Partial Public Class FrmMain
             Case "NumericUpDownFEquilibriumCalculations"
                 AppSettings.Current2().FontSize_FEquilibriumCalculations = numericControl.Value
         End Select
-        ViewRenderer.RenderToPictureBox(GetPictureBoxMain(), AppState.Scale, AppState.ResultKind)
+        If Not _isBatchUpdating Then ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
 
 
@@ -190,7 +191,7 @@ Partial Public Class FrmMain
         'Restore default settings
         RestoreDefaultSettings(7)
         'Redraw the model
-        ViewRenderer.RenderToPictureBox(GetPictureBoxMain(), AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         'Update status bar
         SetStatusBarItems()
     End Sub
@@ -201,8 +202,8 @@ Partial Public Class FrmMain
         If DoNotUpdateSettingsFromControls Then Return
         ' The setting follows only option A. The other radio button of the pair is stored as the
         ' opposite of A.
-        AppSettings.Current2().Results_ElementLocalForcesAsDiagrams = GetRadioOptionA().Checked
-        ViewRenderer.RenderToPictureBox(GetPictureBoxMain(), AppState.Scale, AppState.ResultKind)
+        AppSettings.Current2().Results_ElementLocalForcesAsDiagrams = RadioButton_ResultsElementLocalForcesAsDiagrams.Checked
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
 
 #Disable Warning IDE0051 ' Remove unused private members
@@ -210,8 +211,8 @@ Partial Public Class FrmMain
 #Enable Warning IDE0051 ' Remove unused private members
         If DoNotUpdateSettingsFromControls Then Return
         ' Only RadioButton1 is stored. Its partner in the group is implied as the opposite.
-        AppSettings.Current2().Results_AnalysisReportUseColors = GetRadioButton1().Checked
-        ViewRenderer.RenderToPictureBox(GetPictureBoxMain(), AppState.Scale, AppState.ResultKind)
+        AppSettings.Current2().Results_AnalysisReportUseColors = RadioButton_ResultsReportUseColors.Checked
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
 
     Private Sub OnResultsCheckBoxChanged(sender As Object, e As EventArgs)
@@ -220,26 +221,26 @@ Partial Public Class FrmMain
         ' names must match the designer names exactly, including the lower-case prefix.
         Select Case DirectCast(sender, CheckBox).Name
             Case "checkBoxResultsDisplacements"
-                AppSettings.Current2().Results_Displacements_Checked = GetCheckBoxResultsDisplacements().Checked
+                AppSettings.Current2().Results_Displacements_Checked = checkBoxResultsDisplacements.Checked
             Case "checkBoxResultsElemForces"
-                AppSettings.Current2().Results_ElemForces_Checked = GetCheckBoxResultsElemForces().Checked
+                AppSettings.Current2().Results_ElemForces_Checked = checkBoxResultsElemForces.Checked
             Case "checkBoxResultsConstrReactions"
-                AppSettings.Current2().Results_ConstrReactions_Checked = GetCheckBoxResultsConstrReactions().Checked
+                AppSettings.Current2().Results_ConstrReactions_Checked = checkBoxResultsConstrReactions.Checked
             Case "checkBoxResultsModel"
-                AppSettings.Current2().Results_Model_Checked = GetCheckBoxResultsModel().Checked
+                AppSettings.Current2().Results_Model_Checked = checkBoxResultsModel.Checked
             Case "checkBoxResultsN"
-                AppSettings.Current2().Results_N_Checked = GetCheckBoxResultsN().Checked
+                AppSettings.Current2().Results_N_Checked = checkBoxResultsN.Checked
             Case "checkBoxResultsV"
-                AppSettings.Current2().Results_V_Checked = GetCheckBoxResultsV().Checked
+                AppSettings.Current2().Results_V_Checked = checkBoxResultsV.Checked
             Case "checkBoxResultsM"
-                AppSettings.Current2().Results_M_Checked = GetCheckBoxResultsM().Checked
+                AppSettings.Current2().Results_M_Checked = checkBoxResultsM.Checked
             Case "checkBoxResultsD"
-                AppSettings.Current2().Results_D_Checked = GetCheckBoxResultsD().Checked
+                AppSettings.Current2().Results_D_Checked = checkBoxResultsD.Checked
             Case "checkBoxResultsFBD"
-                AppSettings.Current2().Results_FBD_Checked = GetCheckBoxResultsFBD().Checked
+                AppSettings.Current2().Results_FBD_Checked = checkBoxResultsFBD.Checked
         End Select
         'Redraw
-        ViewRenderer.RenderToPictureBox(GetPictureBoxMain(), AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
 
 #Disable Warning IDE0051 ' Remove unused private members
@@ -336,10 +337,10 @@ Partial Public Class FrmMain
         ModelAndAnalysis.CurrentModel.ClearResults()
         AnalysisController.ResetAnalysis()
         AppState.ResultKind = AppState.ResultKind2.Model
-        ViewRenderer.RenderToPictureBox(GetPictureBoxMain(), AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         ' The status message is looked up by a resource id and shown as information in the status
         ' label.
-        AnalysisController.ShowMessage(GetStatusLabel(), ResourceStrings.Lookup(-418957556), AnalysisController.MessageKind.Information, 8)
+        AnalysisController.ShowMessage(LblMessages, ResourceStrings.Lookup(-418957556), AnalysisController.MessageKind.Information, 8)
     End Sub
 #Disable Warning IDE0051 ' Remove unused private members
     Private Sub PaintDiagramSamples(sender As Object, e As EventArgs)
@@ -348,8 +349,8 @@ Partial Public Class FrmMain
         Dim s1 As New SolidBrush(Color.Blue)
         ' Drawing goes straight onto the picture box surface, so it disappears at the next repaint
         ' of the control.
-        GraphDrawing.DrawArcAt(GetPictureBoxMain().CreateGraphics(), AppState.Scale.ViewAxis, p1, 1, 1, 1, 45, 90)
-        GraphDrawing.DrawArcAtInt(GetPictureBoxMain().CreateGraphics(), AppState.Scale.ViewAxis, p1, -2, -2, 50, 45, 90)
+        GraphDrawing.DrawArcAt(PbxDrawing.CreateGraphics(), AppState.Scale.View, p1, 1, 1, 1, 45, 90)
+        GraphDrawing.DrawArcAtInt(PbxDrawing.CreateGraphics(), AppState.Scale.View, p1, -2, -2, 50, 45, 90)
 
         p1.Dispose()
         s1.Dispose()
@@ -357,7 +358,7 @@ Partial Public Class FrmMain
     Public Sub ASDASD()
         ' The Graphics object is kept in AppState.DrawingGraphics. Any later drawing through that
         ' property also lands on this picture box, until it is replaced.
-        AppState.DrawingGraphics = GetPictureBoxMain().CreateGraphics()
+        AppState.DrawingGraphics = PbxDrawing.CreateGraphics()
         Dim p1 As New Pen(Color.Blue, 1)
         p1.EndCap = LineCap.ArrowAnchor
         AppState.DrawingGraphics.DrawLine(p1, 0, 0, 100, 100)
@@ -376,7 +377,7 @@ Partial Public Class FrmMain
     Private Sub PaintDrawingSamples(sender As Object, e As EventArgs)
 #Enable Warning IDE0051 ' Remove unused private members
         ' Test shapes drawn straight on the control surface. They are lost at the next repaint.
-        Dim g As Graphics = GetPictureBoxMain().CreateGraphics()
+        Dim g As Graphics = PbxDrawing.CreateGraphics()
         Dim p1 As New Pen(Color.Red)
         p1.Width = 5
         g.DrawLine(p1, 1, 1, 45, 65)
@@ -414,7 +415,7 @@ Partial Public Class FrmMain
         ' After the results are cleared only the model view has anything to show, so the result
         ' kind is set back to Model before the redraw.
         AppState.ResultKind = AppState.ResultKind2.Model
-        ViewRenderer.RenderToPictureBox(GetPictureBoxMain(), AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
 
 #Disable Warning IDE0051 ' Remove unused private members

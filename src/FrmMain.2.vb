@@ -155,7 +155,7 @@ Partial Public Class FrmMain
             ' One message covers all three files, so ex.Message is what tells which file
             ' failed.
             MsgBox(ResourceStrings.Lookup(-418968123) & ex.Message, MsgBoxStyle.Critical, AppState.ProgramTitle)
-            AnalysisController.ShowMessage(GetMessageLabel(), ResourceStrings.Lookup(-418968188), MessageKind.Error, 4)
+            AnalysisController.ShowMessage(LblMessages, ResourceStrings.Lookup(-418968188), MessageKind.Error, 4)
             AppState.NoInputData = True ' No input data available
 
         End Try
@@ -169,7 +169,7 @@ Partial Public Class FrmMain
 
     Private Sub OnFormLoad(sender As Object, e As System.EventArgs) Handles MyBase.Load
 
-        GetDrawingPanel().Visible = False
+        PbxDrawing.Visible = False
 
         ' Set Operational parameters
         UpgradeMySetings()
@@ -200,6 +200,7 @@ Partial Public Class FrmMain
 
         ' Set the size of the form from the last time
         Me.Size = My.Settings.HiddenMainForm_Size
+        _canvasSize = Me.Size
 
         ' Set the Location of the Form from the last time
         Me.Location = CType(My.Settings.HiddenMainForm_Location, Point)
@@ -219,7 +220,7 @@ Partial Public Class FrmMain
         ' background erase, and the whole form repaints on every resize.
         Me.SetStyle(ControlStyles.AllPaintingInWmPaint, True)
 
-        GetMainSplitContainer().Panel2Collapsed = False
+        SplitMain.Panel2Collapsed = False
 
         RefreshPanelToggleButton()
 
@@ -235,22 +236,23 @@ Partial Public Class FrmMain
                 ' a file: default scales and no current file name. The units shown are those
                 ' left by Reset.
                 LoadDefaultPictureScaleSettings()
-                AppState.CurrentFileName = String.Empty
-                GetStatusText().Text = ResourceStrings.Lookup(-418968034) &
-                    ModelAndAnalysis.CurrentModel.Units.GetDescription()
+                AppState.CurrentFilePath = String.Empty
+                LblUnits.Text = ResourceStrings.Lookup(-418968034) &
+                    ModelAndAnalysis.CurrentModel.Units.UnitSystemName()
             End If
         Else
             ' Set the default Picture scale settings
             LoadDefaultPictureScaleSettings()
-            AppState.CurrentFileName = String.Empty
+            AppState.CurrentFilePath = String.Empty
             ModelAndAnalysis.CurrentModel.Units = ModelAndAnalysis.EmptyUnits
             ModelAndAnalysis.CurrentModel.Decimals = ModelAndAnalysis.DefaultDecimals
-            GetStatusText().Text = ResourceStrings.Lookup(-418968034) &
-                         ModelAndAnalysis.CurrentModel.Units.GetDescription()
+            LblUnits.Text = ResourceStrings.Lookup(-418968034) &
+                         ModelAndAnalysis.CurrentModel.Units.UnitSystemName()
         End If
 
         ' This runs on every start-up path, including after a failed load.
         PrepareForNewFileOpenFile()
+        ModelFileIO.CaptureModelState()
 
         ' -----------------------------------------------------------------------
         ' Check if the programm is supposed to check for updates
@@ -264,10 +266,10 @@ Partial Public Class FrmMain
             ' Check if there is internet connection and able to connect
             ' in order to check for the current version available
             If productInfo IsNot Nothing Then
-                Dim downloadUrl As String = AppUtilities.CombineUrl(My.Settings.App_CompanyRootURL, ResourceStrings.Lookup(-418954714)) & productInfo(0).Trim
-                Dim releaseNotesUrl As String = AppUtilities.CombineUrl(My.Settings.App_CompanyRootURL, ResourceStrings.Lookup(-418954714)) & productInfo(1).Trim
+                Dim downloadUrl As String = AppUtilities.DecodeSetting(My.Settings.App_CompanyRootURL, ResourceStrings.Lookup(-418954714)) & productInfo(0).Trim
+                Dim releaseNotesUrl As String = AppUtilities.DecodeSetting(My.Settings.App_CompanyRootURL, ResourceStrings.Lookup(-418954714)) & productInfo(1).Trim
                 AppUtilities.WriteLog(ResourceStrings.Lookup(-418968052))
-                Dim latestRoot As String = AppUtilities.CombineUrl(My.Settings.App_CompanyRootURL, ResourceStrings.Lookup(-418954714))
+                Dim latestRoot As String = AppUtilities.DecodeSetting(My.Settings.App_CompanyRootURL, ResourceStrings.Lookup(-418954714))
                 productInfo(2).Trim()
                 Dim versionTexts As String()
                 Dim versionCount As Integer = productInfo.Length - 3
@@ -336,17 +338,17 @@ Partial Public Class FrmMain
         End If
 
         ' Place the Info Panel
-        GetInfoPanel().Left = 30
+        PnlInfo.Left = 30
         ' The panel sits 30 px from the left edge and 140 px above the bottom of the form.
         ' With a form height of 900 and a panel height of 120, Top is 640.
-        GetInfoPanel().Top = Me.Height - GetInfoPanel().Height - 140
-        GetPositionLabel().Text = String.Empty
-        GetCursorLabel().Text = String.Empty
+        PnlInfo.Top = Me.Height - PnlInfo.Height - 140
+        LblInfoCaptions.Text = String.Empty
+        LblInfoValues.Text = String.Empty
         ' Show the Info Panel if the user chooses to do so
         If My.Settings.Program_ShowInfoPanel = True Then
-            GetInfoPanel().Visible = True
+            PnlInfo.Visible = True
         Else
-            GetInfoPanel().Visible = False
+            PnlInfo.Visible = False
         End If
 
         ' Close when requested, after the form load completes
@@ -362,7 +364,7 @@ Partial Public Class FrmMain
 
     Private Sub OnFormShown(sender As Object, e As System.EventArgs) Handles Me.Shown
 
-        GetCanvas().Visible = True
+        PbxDrawing.Visible = True
 
     End Sub
 
@@ -474,12 +476,12 @@ Partial Public Class FrmMain
         '-------------------------------------------------------------------------------------------------------------
         If ModelFileIO.LoadModel(ModelAndAnalysis.CurrentModel, AppState.Scale, True, fileName, False, String.Empty) = True Then
             PrepareForNewFileOpenFile()
-            ViewRenderer.RenderToPictureBox(GetCanvas(), AppState.Scale, AppState.ResultKind)
+            ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         Else
             ' Unsuccessful Load, restore the previous Model Structure
             '-----------------------------------------------------------------------------------------
             ModelAndAnalysis.CurrentModel = ModelAndAnalysis.DeepCopy(AppState.PreviousModel)
-            ViewRenderer.RenderToPictureBox(GetCanvas(), AppState.Scale, AppState.ResultKind)
+            ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         End If
 
         ' RELEASE PREVIOUS MEMORY FOR GARBAGE COLLECTION
@@ -515,13 +517,13 @@ Partial Public Class FrmMain
 
                 Case Keys.Y
                     ' REDO
-                    If GetRedoButton().Enabled = True Then
+                    If BtnRedo.Enabled = True Then
                         AppUtilities.Redo()
                     End If
                     e.Handled = True
                 Case Keys.Z
                     ' UNDO
-                    If GetUndoButton().Enabled = True Then
+                    If BtnUndo.Enabled = True Then
                         AppUtilities.Undo()
                     End If
                     e.Handled = True
@@ -536,37 +538,37 @@ Partial Public Class FrmMain
             Case Keys.Escape
                 ' ESCAPE FROM ANY CURRENT ACTION
                 AppState.SelectionMode = DrawMode.None
-                GetCanvas().Cursor = Cursors.Cross
+                PbxDrawing.Cursor = Cursors.Cross
                 e.Handled = True
 
             Case Keys.F3
                 My.Settings.DrawGeneral_SnapToNodeOption = Not My.Settings.DrawGeneral_SnapToNodeOption
                 If My.Settings.DrawGeneral_SnapToNodeOption = True Then
-                    GetSnapToNodeButton().ForeColor = SystemColors.ControlText
+                    LblSnapToNode.ForeColor = SystemColors.ControlText
                 Else
-                    GetSnapToNodeButton().ForeColor = SystemColors.InactiveCaption
+                    LblSnapToNode.ForeColor = SystemColors.InactiveCaption
                 End If
-                ViewRenderer.RenderToPictureBox(GetCanvas(), AppState.Scale, AppState.ResultKind)
+                ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
                 e.Handled = True
                 Exit Sub
 
             Case Keys.F7
                 My.Settings.DrawGeneral_ShowGrid = Not My.Settings.DrawGeneral_ShowGrid
                 If My.Settings.DrawGeneral_ShowGrid = True Then
-                    GetGridButton().ForeColor = SystemColors.ControlText
+                    LblGrid.ForeColor = SystemColors.ControlText
                 Else
-                    GetGridButton().ForeColor = SystemColors.InactiveCaption
+                    LblGrid.ForeColor = SystemColors.InactiveCaption
                 End If
-                ViewRenderer.RenderToPictureBox(GetCanvas(), AppState.Scale, AppState.ResultKind)
+                ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
                 e.Handled = True
                 Exit Sub
 
             Case Keys.F9
                 My.Settings.DrawGeneral_SnapModeOption = Not My.Settings.DrawGeneral_SnapModeOption
                 If My.Settings.DrawGeneral_SnapModeOption = True Then
-                    GetSnapModeButton().ForeColor = SystemColors.ControlText
+                    LblSnapMode.ForeColor = SystemColors.ControlText
                 Else
-                    GetSnapModeButton().ForeColor = SystemColors.InactiveCaption
+                    LblSnapMode.ForeColor = SystemColors.InactiveCaption
                 End If
                 ' F9 only changes the setting and the button colour, with no redraw, unlike F3
                 ' and F7.
@@ -599,7 +601,7 @@ Partial Public Class FrmMain
         End Select
 
         ' CALCULATE DIAGONAL OF DRAWING FIELD
-        diagonal = Math.Sqrt(Math.Pow(GetCanvas().Width, 2) + Math.Pow(GetCanvas().Height, 2))
+        diagonal = Math.Sqrt(Math.Pow(PbxDrawing.Width, 2) + Math.Pow(PbxDrawing.Height, 2))
 
         ' CURRENT MAXIMUM FORCES
         If AppState.ResultKind <> ResultKind2.Model Then
@@ -616,62 +618,62 @@ Partial Public Class FrmMain
         '-------------------------------------------
         Select Case AppState.ResultKind
 
-            Case ResultKind2.Model, ResultKind2.Reactions
-                ' Model and Reactions change ModelScale by 30 screen pixels per click. With
-                ' ScaleFactor 80 that is 0.375 per click. Math.Max keeps every scale at zero
+            Case ResultKind2.Model, ResultKind2.SupportReactions
+                ' Model and Reactions change SymbolSize by 30 screen pixels per click. With
+                ' View.Scale 80 that is 0.375 per click. Math.Max keeps every scale at zero
                 ' or above.
-                AppState.Scale.Diagrams.ModelScale = Math.Max(0, AppState.Scale.Diagrams.ModelScale + direction * 30 / AppState.Scale.Picture.ScaleFactor)
+                AppState.Scale.Scales.SymbolSize = Math.Max(0, AppState.Scale.Scales.SymbolSize + direction * 30 / AppState.Scale.View.Scale)
 
             Case ResultKind2.AxialForce
                 If direction = 1 AndAlso maxAxial <> 0 Then
                     ' Each click moves the largest axial ordinate by 15 screen pixels. With
-                    ' ScaleFactor 80 and maxAxial 200 the step is 15 / 80 / 200 = 0.0009375. A
+                    ' View.Scale 80 and maxAxial 200 the step is 15 / 80 / 200 = 0.0009375. A
                     ' zero maximum leaves the scale unchanged and avoids dividing by zero.
-                    AppState.Scale.Diagrams.AxialScale = Math.Max(0, AppState.Scale.Diagrams.AxialScale + direction * 15 / AppState.Scale.Picture.ScaleFactor / maxAxial)
+                    AppState.Scale.Scales.AxialScale = Math.Max(0, AppState.Scale.Scales.AxialScale + direction * 15 / AppState.Scale.View.Scale / maxAxial)
                 ElseIf direction = -1 AndAlso maxAxial <> 0 Then
                     ' First see if the diagram still fits the drawing field
-                    If (maxAxial * AppState.Scale.Picture.ScaleFactor * AppState.Scale.Diagrams.AxialScale) < diagonal Then
-                        AppState.Scale.Diagrams.AxialScale = Math.Max(0, AppState.Scale.Diagrams.AxialScale + direction * 15 / AppState.Scale.Picture.ScaleFactor / maxAxial)
+                    If (maxAxial * AppState.Scale.View.Scale * AppState.Scale.Scales.AxialScale) < diagonal Then
+                        AppState.Scale.Scales.AxialScale = Math.Max(0, AppState.Scale.Scales.AxialScale + direction * 15 / AppState.Scale.View.Scale / maxAxial)
                     Else
                         ' Set the value automatically
-                        AppState.Scale.Diagrams.AxialScale = diagonal / AppState.Scale.Picture.ScaleFactor / maxAxial
+                        AppState.Scale.Scales.AxialScale = diagonal / AppState.Scale.View.Scale / maxAxial
                     End If
                 End If
 
             Case ResultKind2.ShearForce
                 If direction = 1 AndAlso maxShear <> 0 Then
-                    AppState.Scale.Diagrams.ShearScale = Math.Max(0, AppState.Scale.Diagrams.ShearScale + direction * 15 / AppState.Scale.Picture.ScaleFactor / maxShear)
+                    AppState.Scale.Scales.ShearScale = Math.Max(0, AppState.Scale.Scales.ShearScale + direction * 15 / AppState.Scale.View.Scale / maxShear)
                 ElseIf direction = -1 AndAlso maxShear <> 0 Then
                     ' First see if the diagram still fits the drawing field
-                    If (maxShear * AppState.Scale.Picture.ScaleFactor * AppState.Scale.Diagrams.ShearScale) < diagonal Then
-                        AppState.Scale.Diagrams.ShearScale = Math.Max(0, AppState.Scale.Diagrams.ShearScale + direction * 15 / AppState.Scale.Picture.ScaleFactor / maxShear)
+                    If (maxShear * AppState.Scale.View.Scale * AppState.Scale.Scales.ShearScale) < diagonal Then
+                        AppState.Scale.Scales.ShearScale = Math.Max(0, AppState.Scale.Scales.ShearScale + direction * 15 / AppState.Scale.View.Scale / maxShear)
                     Else
                         ' Set the value automatically
-                        AppState.Scale.Diagrams.ShearScale = diagonal / AppState.Scale.Picture.ScaleFactor / maxShear
+                        AppState.Scale.Scales.ShearScale = diagonal / AppState.Scale.View.Scale / maxShear
                     End If
                 End If
 
             Case ResultKind2.BendingMoment
                 If direction = 1 AndAlso maxMoment <> 0 Then
-                    AppState.Scale.Diagrams.MomentScale = Math.Max(0, AppState.Scale.Diagrams.MomentScale + direction * 15 / AppState.Scale.Picture.ScaleFactor / maxMoment)
+                    AppState.Scale.Scales.MomentScale = Math.Max(0, AppState.Scale.Scales.MomentScale + direction * 15 / AppState.Scale.View.Scale / maxMoment)
                 ElseIf direction = -1 AndAlso maxMoment <> 0 Then
                     ' First see if the diagram still fits the drawing field
-                    If (maxMoment * AppState.Scale.Picture.ScaleFactor * AppState.Scale.Diagrams.MomentScale) < diagonal Then
-                        AppState.Scale.Diagrams.MomentScale = Math.Max(0, AppState.Scale.Diagrams.MomentScale + direction * 15 / AppState.Scale.Picture.ScaleFactor / maxMoment)
+                    If (maxMoment * AppState.Scale.View.Scale * AppState.Scale.Scales.MomentScale) < diagonal Then
+                        AppState.Scale.Scales.MomentScale = Math.Max(0, AppState.Scale.Scales.MomentScale + direction * 15 / AppState.Scale.View.Scale / maxMoment)
                     Else
                         ' Set the value automatically
-                        AppState.Scale.Diagrams.MomentScale = diagonal / AppState.Scale.Picture.ScaleFactor / maxMoment
+                        AppState.Scale.Scales.MomentScale = diagonal / AppState.Scale.View.Scale / maxMoment
                     End If
                 End If
 
-            Case ResultKind2.Displacement
+            Case ResultKind2.Deflection
                 maxDisplacement = ModelAndAnalysis.CurrentModel.MaxDisplacementInUnits()
                 If Not maxDisplacement = 0 Then
-                    AppState.Scale.Diagrams.DisplacementScale = Math.Max(0, AppState.Scale.Diagrams.DisplacementScale + direction * 15 / AppState.Scale.Picture.ScaleFactor / maxDisplacement)
+                    AppState.Scale.Scales.DeflectionScale = Math.Max(0, AppState.Scale.Scales.DeflectionScale + direction * 15 / AppState.Scale.View.Scale / maxDisplacement)
                 End If
 
         End Select
-        ViewRenderer.RenderToPictureBox(GetCanvas(), AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
 
     End Sub
 
@@ -684,18 +686,13 @@ Partial Public Class FrmMain
 
         ' Set the default picture scale settings
         '--------------------------------------------------------
-        AppState.Scale.Picture.ScaleFactor = 80.0
+        AppState.Scale.View.Scale = 80.0
 
-        AppState.Scale.Picture.ZoomMax = 100
-
-        ' The lower limit of the Zoom
-        AppState.Scale.Picture.ZoomMin = -100
-
-        AppState.Scale.Diagrams.ModelScale = 2.0
-        AppState.Scale.Diagrams.MomentScale = 0.3
-        AppState.Scale.Diagrams.ShearScale = 0.3
-        AppState.Scale.Diagrams.AxialScale = 0.3
-        AppState.Scale.Diagrams.DisplacementScale = 0.3
+        AppState.Scale.Scales.SymbolSize = 2.0
+        AppState.Scale.Scales.MomentScale = 0.3
+        AppState.Scale.Scales.ShearScale = 0.3
+        AppState.Scale.Scales.AxialScale = 0.3
+        AppState.Scale.Scales.DeflectionScale = 0.3
 
     End Sub
 
@@ -709,14 +706,14 @@ Partial Public Class FrmMain
 
         ' Write the drawing to the Clipboard (Ctrl+C)
         '----------------------------------------------
-        ViewRenderer.RenderBackBuffer(GetCanvas(), AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderBackBuffer(PbxDrawing, AppState.Scale, AppState.ResultKind)
 
         Try
             Dim image As Bitmap = AppState.Canvas
             System.Windows.Forms.Clipboard.SetImage(image)
-            AnalysisController.ShowMessage(GetMessageLabel(), ResourceStrings.Lookup(-418967630), MessageKind.Information, 4)
+            AnalysisController.ShowMessage(LblMessages, ResourceStrings.Lookup(-418967630), MessageKind.Information, 4)
         Catch ex As System.Runtime.InteropServices.ExternalException
-            AnalysisController.ShowMessage(GetMessageLabel(), ResourceStrings.Lookup(-418952797) & ex.Message, MessageKind.Error, 4)
+            AnalysisController.ShowMessage(LblMessages, ResourceStrings.Lookup(-418952797) & ex.Message, MessageKind.Error, 4)
         End Try
 
         ' Be able to dispose it in the garbage collection
@@ -761,6 +758,7 @@ Partial Public Class FrmMain
         ' must be set before the menu is used. Edit dialogs neither redraw nor clear results
         ' here.
         AppState.SelectedNode = _selectedIndex
+        My.Forms.FrmNodeProperties.NodeNumber = _selectedIndex
         My.Forms.FrmNodeProperties.ShowDialog()
 
     End Sub
@@ -769,7 +767,7 @@ Partial Public Class FrmMain
 
         ' Commands that change the model redraw and then clear the analysis results.
         ModelAndAnalysis.CurrentModel.DeleteNode(_selectedIndex, False)
-        ViewRenderer.RenderToPictureBox(GetCanvas(), AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         AnalysisController.ClearResults()
 
     End Sub
@@ -777,29 +775,30 @@ Partial Public Class FrmMain
     Private Sub OnEditSectionClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
         AppState.SelectedNode = _selectedIndex
-        My.Forms.FrmNodalLoad.ShowDialog()
+        My.Forms.FrmNodeProperties.NodeNumber = _selectedIndex
+        My.Forms.FrmNodeProperties.ShowDialog()
 
     End Sub
 
     Private Sub OnRemoveSectionClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
         ModelAndAnalysis.CurrentModel.ClearNodalLoad(_selectedIndex)
-        ViewRenderer.RenderToPictureBox(GetCanvas(), AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         AnalysisController.ClearResults()
 
     End Sub
 
     Private Sub OnEditItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        AppState.SelectedElement = _currentStep
-        My.Forms.FrmElementProperties.ShowDialog()
+        AppState.LastElementId = _currentStep
+        My.Forms.FrmElements.ShowDialog()
 
     End Sub
 
     Private Sub OnRemoveItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
         ModelAndAnalysis.CurrentModel.FlipElement(_currentStep)
-        ViewRenderer.RenderToPictureBox(GetCanvas(), AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         AnalysisController.ClearResults()
 
     End Sub
@@ -807,7 +806,7 @@ Partial Public Class FrmMain
     Private Sub OnMoveItemUpClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
         ModelAndAnalysis.CurrentModel.DeleteElement(_currentStep)
-        ViewRenderer.RenderToPictureBox(GetCanvas(), AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         AnalysisController.ClearResults()
 
     End Sub
@@ -815,6 +814,7 @@ Partial Public Class FrmMain
     Private Sub OnEditGroupClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
         AppState.SelectedElement = _currentStep
+        My.Forms.FrmElementalLoad.ElementNumber = _currentStep
         My.Forms.FrmElementalLoad.ShowDialog()
 
     End Sub
@@ -822,7 +822,7 @@ Partial Public Class FrmMain
     Private Sub OnRemoveGroupClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
         ModelAndAnalysis.CurrentModel.ClearElementalLoad(_currentStep)
-        ViewRenderer.RenderToPictureBox(GetCanvas(), AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         AnalysisController.ClearResults()
 
     End Sub

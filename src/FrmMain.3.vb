@@ -23,8 +23,8 @@ Partial Public Class FrmMain
 
             ' The suggested name is the project file name without its extension plus a suffix.
             ' With no project name, only the result-kind part below is used.
-            If AppState.ProjectFileName <> String.Empty Then
-                imageName = System.IO.Path.GetFileNameWithoutExtension(AppState.ProjectFileName) & ResourceStrings.Lookup(-418953341)
+            If AppState.CurrentFilePath <> String.Empty Then
+                imageName = System.IO.Path.GetFileNameWithoutExtension(AppState.CurrentFilePath) & ResourceStrings.Lookup(-418953341)
             Else
                 imageName = String.Empty
             End If
@@ -35,8 +35,8 @@ Partial Public Class FrmMain
                 Case AppState.ResultKind2.AxialForce : dialogFilt = ResourceStrings.Lookup(-418968382)
                 Case AppState.ResultKind2.ShearForce : dialogFilt = ResourceStrings.Lookup(-418968412)
                 Case AppState.ResultKind2.BendingMoment : dialogFilt = ResourceStrings.Lookup(-418968434)
-                Case AppState.ResultKind2.Deformation : dialogFilt = ResourceStrings.Lookup(-418969194)
-                Case AppState.ResultKind2.StrainEnergy : dialogFilt = ResourceStrings.Lookup(-418954380)
+                Case AppState.ResultKind2.Deflection : dialogFilt = ResourceStrings.Lookup(-418969194)
+                Case AppState.ResultKind2.SupportReactions : dialogFilt = ResourceStrings.Lookup(-418954380)
             End Select
 
             SaveFileDialog1.FileName = imageName & dialogFilt
@@ -126,9 +126,9 @@ Partial Public Class FrmMain
             ' vals keeps one view per row: column 0 is zoom, 1 is X offset and 2 is Y offset.
             ' countundo is decremented first, so with countundo = 3 row 2 is restored and the
             ' button stays enabled, while reaching 0 disables it.
-            AppState.Scale.ViewAxis.Zoom = AppState.vals(AppState.countundo, 0)
-            AppState.Scale.ViewAxis.OffsetX = CInt(AppState.vals(AppState.countundo, 1))
-            AppState.Scale.ViewAxis.OffsetY = CInt(AppState.vals(AppState.countundo, 2))
+            AppState.Scale.View.Scale = AppState.vals(AppState.countundo, 0)
+            AppState.Scale.View.OffsetX = CInt(AppState.vals(AppState.countundo, 1))
+            AppState.Scale.View.OffsetY = CInt(AppState.vals(AppState.countundo, 2))
             ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
             If AppState.countundo = 0 Then
                 BTTOOL_UNDO.Enabled = False
@@ -145,75 +145,75 @@ Partial Public Class FrmMain
         PbxDrawing.Cursor = System.Windows.Forms.Cursors.Cross
     End Sub
     Private Sub ShowUDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        FrmSave.ShowDialog()
+        SaveCurrentFile()
     End Sub
     Private Sub OpenMainDialogWithSavePrompt(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' The result plot is cleared before the prompt, so it stays off even when the user
         ' cancels.
         AppState.ResultKind = AppState.ResultKind2.None
-        If ModelAndAnalysis.AnalysisModel.IsModelDefined() Then
-            If Not AppState.ModelSaved Then
-                ' Yes opens FrmSave and then the new-model dialog whatever the save dialog
+        If Not ModelAndAnalysis.AnalysisModel.IsEmpty() Then
+            If ModelFileIO.HasModelChanged() Then
+                ' Yes saves the current file and then starts a new model whatever the save
                 ' returns. No skips saving, and Cancel or any other result opens nothing. The
                 ' three other save-prompt handlers follow the same rule.
                 Dim result As DialogResult = PromptSaveChanges()
                 If result = Windows.Forms.DialogResult.Cancel Then
                     Exit Sub
                 ElseIf result = Windows.Forms.DialogResult.No Then
-                    FrmNewModel.ShowDialog()
+                    NewModel()
                     Exit Sub
                 ElseIf result = Windows.Forms.DialogResult.Yes Then
-                    FrmSave.ShowDialog()
-                    FrmNewModel.ShowDialog()
+                    SaveCurrentFile()
+                    NewModel()
                     Exit Sub
                 Else
                     Exit Sub
                 End If
             End If
         End If
-        FrmNewModel.ShowDialog()
+        NewModel()
     End Sub
     Private Sub OpenSecondaryDialogWithSavePrompt(ByVal sender As System.Object, ByVal e As System.EventArgs)
         AppState.ResultKind = AppState.ResultKind2.None
-        If ModelAndAnalysis.AnalysisModel.IsModelDefined() Then
-            If Not AppState.ModelSaved Then
+        If Not ModelAndAnalysis.AnalysisModel.IsEmpty() Then
+            If ModelFileIO.HasModelChanged() Then
                 Dim result As DialogResult = PromptSaveChanges()
                 If result = Windows.Forms.DialogResult.Cancel Then
                     Exit Sub
                 ElseIf result = Windows.Forms.DialogResult.No Then
-                    FrmImport.ShowDialog()
+                    My.Forms.frmImportMatSec.ShowDialog()
                     Exit Sub
                 ElseIf result = Windows.Forms.DialogResult.Yes Then
-                    FrmSave.ShowDialog()
-                    FrmImport.ShowDialog()
+                    SaveCurrentFile()
+                    My.Forms.frmImportMatSec.ShowDialog()
                     Exit Sub
                 Else
                     Exit Sub
                 End If
             End If
         End If
-        FrmImport.ShowDialog()
+        My.Forms.frmImportMatSec.ShowDialog()
     End Sub
     Private Sub OpenTertiaryDialogWithSavePrompt(ByVal sender As System.Object, ByVal e As System.EventArgs)
         AppState.ResultKind = AppState.ResultKind2.None
-        If ModelAndAnalysis.AnalysisModel.IsModelDefined() Then
-            If Not AppState.ModelSaved Then
+        If Not ModelAndAnalysis.AnalysisModel.IsEmpty() Then
+            If ModelFileIO.HasModelChanged() Then
                 Dim result As DialogResult = PromptSaveChanges()
                 If result = Windows.Forms.DialogResult.Cancel Then
                     Exit Sub
                 ElseIf result = Windows.Forms.DialogResult.No Then
-                    FrmOpenModel.ShowDialog()
+                    SaveModel(String.Empty)
                     Exit Sub
                 ElseIf result = Windows.Forms.DialogResult.Yes Then
-                    FrmSave.ShowDialog()
-                    FrmOpenModel.ShowDialog()
+                    SaveCurrentFile()
+                    SaveModel(String.Empty)
                     Exit Sub
                 Else
                     Exit Sub
                 End If
             End If
         End If
-        FrmOpenModel.ShowDialog()
+        SaveModel(String.Empty)
     End Sub
     Private Sub CheckMaterialsAndSectionsAndOpenDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Each combination of missing materials and sections gets its own message. The result plot
@@ -233,13 +233,14 @@ Partial Public Class FrmMain
     End Sub
     Private Sub CheckNodesAndOpenDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Node constraints need at least one node to edit.
-        If ModelAndAnalysis.AnalysisModel.NumNODES = 0 Then
+        If ModelAndAnalysis.AnalysisModel.NodeCount() = 0 Then
             AnalysisController.ShowMessage(LblMessages, ResourceStrings.Lookup(-418971173), AnalysisController.MessageKind.Error, 4)
             Exit Sub
         End If
 
         AppState.ResultKind = AppState.ResultKind2.None
-        FrmNodeCons.ShowDialog()
+        My.Forms.FrmNodeProperties.NodeNumber = 1
+        My.Forms.FrmNodeProperties.ShowDialog()
     End Sub
     Private Sub CheckElementsAndOpenDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Loads need at least one element to act on.
@@ -249,28 +250,29 @@ Partial Public Class FrmMain
         End If
 
         AppState.ResultKind = AppState.ResultKind2.None
-        FrmLoads.ShowDialog()
+        My.Forms.FrmElementalLoad.ElementNumber = 1
+        My.Forms.FrmElementalLoad.ShowDialog()
     End Sub
     Private Sub OpenFourthDialogWithSavePrompt(ByVal sender As System.Object, ByVal e As System.EventArgs)
         AppState.ResultKind = AppState.ResultKind2.None
-        If ModelAndAnalysis.AnalysisModel.IsModelDefined() Then
-            If Not AppState.ModelSaved Then
+        If Not ModelAndAnalysis.AnalysisModel.IsEmpty() Then
+            If ModelFileIO.HasModelChanged() Then
                 Dim result As DialogResult = PromptSaveChanges()
                 If result = Windows.Forms.DialogResult.Cancel Then
                     Exit Sub
                 ElseIf result = Windows.Forms.DialogResult.No Then
-                    FrmDeleteAll.ShowDialog()
+                    NewModel()
                     Exit Sub
                 ElseIf result = Windows.Forms.DialogResult.Yes Then
-                    FrmSave.ShowDialog()
-                    FrmDeleteAll.ShowDialog()
+                    SaveCurrentFile()
+                    NewModel()
                     Exit Sub
                 Else
                     Exit Sub
                 End If
             End If
         End If
-        FrmDeleteAll.ShowDialog()
+        NewModel()
     End Sub
     Private Sub CleanupInvalidEntities(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim ren() As Long
@@ -286,14 +288,14 @@ Partial Public Class FrmMain
         ' This pass only detects a zero-length element and stops at the first one; deletion waits
         ' for the user's OK.
         For i = 1 To CInt(ModelAndAnalysis.AnalysisModel.NumELEMENTS)
-            If ModelAndAnalysis.AnalysisModel.TestElementLength(i) = 0 Then
+            If ModelAndAnalysis.AnalysisModel.ElementLengthRaw(i) = 0 Then
                 RedElem = True
                 Exit For
             End If
         Next
 
         If RedElem Then
-            Dim Result As DialogResult = MessageBox.Show(ResourceStrings.Lookup(-418968694), AppState.ProgName, MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation)
+            Dim Result As DialogResult = MessageBox.Show(ResourceStrings.Lookup(-418968694), AppState.ProgramTitle, MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation)
 
             If Result = DialogResult.Cancel Then
                 Exit Sub
@@ -303,7 +305,7 @@ Partial Public Class FrmMain
                 ' only when a full pass reaches the last element without finding a zero length.
                 Do While RedElem
                     For j = 1 To CInt(ModelAndAnalysis.AnalysisModel.NumELEMENTS)
-                        If ModelAndAnalysis.AnalysisModel.TestElementLength(j) = 0 Then
+                        If ModelAndAnalysis.AnalysisModel.ElementLengthRaw(j) = 0 Then
                             ModelAndAnalysis.AnalysisModel.DeleteElement(j)
                             Exit For
                         End If
@@ -328,8 +330,8 @@ Partial Public Class FrmMain
 
         ' ren grows by one slot per unconnected node and stays unallocated when there are none; it
         ' is read only when numRedNodes > 0.
-        For i = 1 To CInt(ModelAndAnalysis.AnalysisModel.NumNODES)
-            If ModelAndAnalysis.AnalysisModel.TestNodeConnectivity(i) = False Then
+        For i = 1 To CInt(ModelAndAnalysis.AnalysisModel.NodeCount())
+            If ModelAndAnalysis.AnalysisModel.IsNodeConnected(i) = False Then
                 numRedNodes = numRedNodes + 1
                 ReDim Preserve ren(CInt(numRedNodes - 1))
                 ren(CInt(numRedNodes - 1)) = i
@@ -346,8 +348,8 @@ Partial Public Class FrmMain
                 Dim blackPen As New Pen(AppSettings.Current2.ColorsGUI_ActiveNode, 3)
                 ' ren holds 1-based node numbers while Node() is indexed from 0. For example, node
                 ' 3 is read as Node(2).
-                Dim xr As Integer = CInt(GraphDrawing.ToAxisLong(ModelAndAnalysis.AnalysisModel.Node(CInt(ren(i - 1) - 1)).X.GivenValue, AppState.Scale.ViewAxis))
-                Dim yr As Integer = CInt(GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.AnalysisModel.Node(CInt(ren(i - 1) - 1)).Y.GivenValue, AppState.Scale.ViewAxis, PbxDrawing.Height))
+                Dim xr As Integer = CInt(GraphDrawing.ToAxisLong(ModelAndAnalysis.AnalysisModel.Node(CInt(ren(i - 1) - 1)).X.GivenValue, AppState.Scale.View))
+                Dim yr As Integer = CInt(GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.AnalysisModel.Node(CInt(ren(i - 1) - 1)).Y.GivenValue, AppState.Scale.View, PbxDrawing.Height))
                 ' The 32 pixel circle is offset by half its diameter, 16, so it is centred on the
                 ' node. The fill uses alpha 60 so the node stays visible under it.
                 PbxDrawing.CreateGraphics.FillEllipse(myBrush, xr - 16, yr - 16, 32, 32)
@@ -356,25 +358,25 @@ Partial Public Class FrmMain
         End If
 
         If RedNode Then
-            Dim Result As DialogResult = MessageBox.Show(ResourceStrings.Lookup(-418966329), AppState.ProgName, MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation)
+            Dim Result As DialogResult = MessageBox.Show(ResourceStrings.Lookup(-418966329), AppState.ProgramTitle, MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation)
             ' Cancel on either prompt returns before FinalizeModification, including the case
             ' where elements were already deleted above.
             If Result = DialogResult.Cancel Then
                 Exit Sub
             ElseIf Result = DialogResult.OK Then
-                ' Same one-delete-per-pass scheme as the element loop, with the NumNODES = 0 check
+                ' Same one-delete-per-pass scheme as the element loop, with the NodeCount() = 0 check
                 ' below keeping the loop from running forever once all nodes are deleted.
                 Do While RedNode
-                    For j = 1 To CInt(ModelAndAnalysis.AnalysisModel.NumNODES)
-                        If ModelAndAnalysis.AnalysisModel.TestNodeConnectivity(j) = False Then
+                    For j = 1 To CInt(ModelAndAnalysis.AnalysisModel.NodeCount())
+                        If ModelAndAnalysis.AnalysisModel.IsNodeConnected(j) = False Then
                             ModelAndAnalysis.AnalysisModel.DeleteNode(j, False)
                             Exit For
                         End If
-                        If j = ModelAndAnalysis.AnalysisModel.NumNODES Then
+                        If j = ModelAndAnalysis.AnalysisModel.NodeCount() Then
                             RedNode = False
                         End If
                     Next
-                    If ModelAndAnalysis.AnalysisModel.NumNODES = 0 Then
+                    If ModelAndAnalysis.AnalysisModel.NodeCount() = 0 Then
                         RedNode = False
                     End If
                 Loop
@@ -400,18 +402,18 @@ Partial Public Class FrmMain
         ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
     Private Sub SetViewModeFour(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        AppState.ResultKind = AppState.ResultKind2.Deformation
+        AppState.ResultKind = AppState.ResultKind2.Deflection
         ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
     Private Sub SetViewModeFive(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        AppState.ResultKind = AppState.ResultKind2.StrainEnergy
+        AppState.ResultKind = AppState.ResultKind2.SupportReactions
         ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
     Private Sub ShowQDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
         FrmResults.ShowDialog()
     End Sub
     Private Sub ShowVDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        FrmColorBar.ShowDialog()
+        My.Forms.FrmColorBar.ShowDialog()
     End Sub
     Private Sub ToggleSecondaryPanel(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Flips the collapsed state of the second panel, then updates the toggle button to match.
@@ -419,7 +421,7 @@ Partial Public Class FrmMain
         RefreshPanelToggleButton()
     End Sub
     Private Sub ShowJDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        FrmUserMessages.ShowDialog()
+        My.Forms.FrmUserMessages.ShowDialog()
     End Sub
     Private Sub CheckAndOpenAssignmentDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Assigning properties needs at least one material and one section. Materials are checked
@@ -432,7 +434,7 @@ Partial Public Class FrmMain
             AnalysisController.ShowMessage(LblMessages, ResourceStrings.Lookup(-418966115), AnalysisController.MessageKind.Error, 4)
             Exit Sub
         End If
-        FrmAssignProperties.ShowDialog()
+        My.Forms.FrmElements.ShowDialog()
     End Sub
     Private Sub ShowHelpContents(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Help.ShowHelp(Me.ParentForm, AppSettings.Current2.App_HelpFile, HelpNavigator.TableOfContents, Nothing)
@@ -448,7 +450,7 @@ Partial Public Class FrmMain
         System.Diagnostics.Process.Start(ResourceStrings.Lookup(-418965956))
     End Sub
     Private Sub ShowDDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        UserRegistration.ShowDialog()
+        My.Forms.UserRegistration.ShowDialog()
     End Sub
 
     Public Sub SetStatusBarItems()
@@ -473,7 +475,7 @@ Partial Public Class FrmMain
             LblSnapToNode.ForeColor = SystemColors.InactiveCaption
         End If
 
-        GetStatusText.Text = ResourceStrings.Lookup(-418968034) & ModelAndAnalysis.AnalysisModel.Units.GetLabel()
+        LblUnits.Text = ResourceStrings.Lookup(-418968034) & ModelAndAnalysis.AnalysisModel.Units.UnitSystemName()
 
         ' Updating the status bar also changes the model: when materials exist but no default is
         ' set, material 1 becomes the default. The same applies to sections below.
@@ -549,7 +551,7 @@ Partial Public Class FrmMain
         End If
     End Sub
     Private Sub ShowUDialogAgain(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        FrmSave.ShowDialog()
+        SaveCurrentFile()
     End Sub
     Private Sub SetDefaultMaterial(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim title As String
@@ -564,7 +566,7 @@ Partial Public Class FrmMain
             Exit Sub
         End If
         Dim prompt As String = ResourceStrings.Lookup(-418965879)
-        title = AppState.ProgName
+        title = AppState.ProgramTitle
         Dim answer As String = InputBox(prompt, title, CStr(ModelAndAnalysis.AnalysisModel.DefaultMaterial))
         ' InputBox returns an empty string on Cancel, so both Cancel and an empty entry leave the
         ' default unchanged.

@@ -6,12 +6,12 @@ Partial Public Class FrmMain
         ' A prompt is only shown when there are at least two sections, because with none or one
         ' there is nothing to choose.
         If ModelAndAnalysis.CurrentModel.NumSECTIONS = 0 Then
-            AnalysisController.ShowMessage(GetStatusLabel(), ResourceStrings.Lookup(-418965706), AnalysisController.MessageKind.Information, 4.0F)
+            AnalysisController.ShowMessage(LblMessages, ResourceStrings.Lookup(-418965706), AnalysisController.MessageKind.Information, 4.0F)
         ElseIf ModelAndAnalysis.CurrentModel.NumSECTIONS = 1 Then
-            AnalysisController.ShowMessage(GetStatusLabel(), ResourceStrings.Lookup(-418965748), AnalysisController.MessageKind.Information, 4.0F)
+            AnalysisController.ShowMessage(LblMessages, ResourceStrings.Lookup(-418965748), AnalysisController.MessageKind.Information, 4.0F)
         Else
             Dim strMessage As String = ResourceStrings.Lookup(-418965532)
-            Dim strTitle As String = AppState.Program_Program
+            Dim strTitle As String = AppState.ProgramTitle
 
             'show prompt
             Dim response As String
@@ -28,7 +28,7 @@ Partial Public Class FrmMain
                     ModelAndAnalysis.CurrentModel.DefaultSection = CLng(Val(response))
                     SetStatusBarItems()
                 Else
-                    AnalysisController.ShowMessage(GetStatusLabel(), ResourceStrings.Lookup(-418965569), AnalysisController.MessageKind.Warning, 4.0F)
+                    AnalysisController.ShowMessage(LblMessages, ResourceStrings.Lookup(-418965569), AnalysisController.MessageKind.Warning, 4.0F)
                 End If
             End If
 
@@ -46,26 +46,26 @@ Partial Public Class FrmMain
 
             ' The model is snapshotted before loading so a failed load can restore the previous
             ' model in place of leaving a partial one.
-            AppState.ModelToUndo = ModelAndAnalysis.DeepCopy(Of ModelAndAnalysis.ModelStructure)(ModelAndAnalysis.CurrentModel)
+            AppState.PreviousModel = ModelAndAnalysis.DeepCopy(Of ModelAndAnalysis.ModelStructure)(ModelAndAnalysis.CurrentModel)
             If ModelFileIO.LoadModel(ModelAndAnalysis.CurrentModel, AppState.Scale, True, String.Empty, False, strFileName) Then
 
                 PrepareForNewFileOpenFile()
 
-                ViewRenderer.RenderToPictureBox(GetDrawingPictureBox(), AppState.Scale, AppState.ResultKind)
+                ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
             Else
-                ModelAndAnalysis.CurrentModel = ModelAndAnalysis.DeepCopy(Of ModelAndAnalysis.ModelStructure)(AppState.ModelToUndo)
-                ViewRenderer.RenderToPictureBox(GetDrawingPictureBox(), AppState.Scale, AppState.ResultKind)
+                ModelAndAnalysis.CurrentModel = ModelAndAnalysis.DeepCopy(Of ModelAndAnalysis.ModelStructure)(AppState.PreviousModel)
+                ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
             End If
             ' The snapshot is released on both the success and failure paths, so
-            ' AppState.ModelToUndo never outlives this call.
-            AppState.ModelToUndo.Reset()
+            ' AppState.PreviousModel never outlives this call.
+            AppState.PreviousModel.Reset()
 
         End If
 
     End Sub
 
     Private Sub SaveCurrentFile()
-        ModelFileIO.SaveModel(AppState.FileNameWithPath)
+        ModelFileIO.SaveModel(AppState.CurrentFilePath)
         SetMainFormText()
     End Sub
 
@@ -91,14 +91,14 @@ Partial Public Class FrmMain
 
         Dim iResult As DialogResult
 
-        iResult = MessageBox.Show(ResourceStrings.Lookup(-418965609) & AppUtilities.GetFileNameOnWindowsTitleBar() & ResourceStrings.Lookup(-418967449), AppState.Program_Program, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Exclamation)
+        iResult = MessageBox.Show(ResourceStrings.Lookup(-418965609) & AppUtilities.GetFileTitle() & ResourceStrings.Lookup(-418967449), AppState.ProgramTitle, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Exclamation)
 
         If iResult = DialogResult.Cancel Then
             Return False
         ElseIf iResult = DialogResult.Yes Then
             ' Yes only proceeds when the save reports success, so a failed or abandoned save keeps
             ' the current model instead of discarding it.
-            If ModelFileIO.SaveModel(AppState.FileNameWithPath) Then
+            If ModelFileIO.SaveModel(AppState.CurrentFilePath) Then
                 Return True
             Else
                 Return False
@@ -125,17 +125,16 @@ Partial Public Class FrmMain
         AppState.SelectionMode = AppState.DrawMode.None
 
         'reset to initial state
-        GetDrawingPictureBox().Cursor = Cursors.Cross
+        PbxDrawing.Cursor = Cursors.Cross
 
         'Remove Warnings
-        AnalysisController.ClearAllWarnings()
-        AnalysisController.ClearAllMessages()
+        AnalysisController.ClearMessages()
 
-        ' Undo is enabled only when AppState.NumFILESinSTACK is nonzero.
-        If AppState.NumFILESinSTACK = 0 Then
-            GetUndoButton().Enabled = False
+        ' Undo is enabled only when AppState.History holds a step before the current one.
+        If AppState.HistoryIndex <= 0 Then
+            BtnUndo.Enabled = False
         Else
-            GetUndoButton().Enabled = True
+            BtnUndo.Enabled = True
         End If
 
         'Set main form text
@@ -174,13 +173,14 @@ Partial Public Class FrmMain
             LoadDefaultPictureScaleSettings()
 
             'New Filename
-            AppState.FileNameWithPath = String.Empty
+            AppState.CurrentFilePath = String.Empty
 
             'New File
             PrepareForNewFileOpenFile()
+            ModelFileIO.CaptureModelState()
 
             'redraw the drawing
-            ViewRenderer.RenderToPictureBox(GetDrawingPictureBox(), AppState.Scale, AppState.ResultKind)
+            ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
 
         End If
 
@@ -192,31 +192,31 @@ Partial Public Class FrmMain
 #Region "Info Panel"
 
     Private Sub HideInfoPanelMenuClick(sender As Object, e As EventArgs)
-        GetDebugCheckBox().Checked = False
+        DebugCheckBox.Checked = False
         ' The setting is written before UpdateInfoPanelVisibility because that method reads the
         ' setting, not the checkbox.
-        AppSettings.Current2().Program_ShowInfoPanel = GetDebugCheckBox().Checked
+        AppSettings.Current2().Program_ShowInfoPanel = DebugCheckBox.Checked
         UpdateInfoPanelVisibility()
     End Sub
 
     Private Sub UpdateInfoPanelVisibility()
 
         If AppSettings.Current2().Program_ShowInfoPanel Then
-            GetInfoPanel().Enabled = True
-            GetInfoPanel().Visible = True
+            PnlInfo.Enabled = True
+            PnlInfo.Visible = True
         Else
             ' The panel is disabled as well as hidden so it receives no mouse input while it is
             ' not shown.
-            GetInfoPanel().Enabled = False
-            GetInfoPanel().Visible = False
+            PnlInfo.Enabled = False
+            PnlInfo.Visible = False
         End If
 
     End Sub
 
     Public Sub InfoPanelClear()
-        GetSizeLabel().Text = ResourceStrings.Lookup(-418967464)
-        GetPositionLabel().Text = String.Empty
-        GetCursorLabel().Text = String.Empty
+        LblInfoTitle.Text = ResourceStrings.Lookup(-418967464)
+        LblInfoCaptions.Text = String.Empty
+        LblInfoValues.Text = String.Empty
     End Sub
 
     Private Sub InfoPanelMouseDown(sender As Object, e As MouseEventArgs)
@@ -225,14 +225,14 @@ Partial Public Class FrmMain
         ' Left, but only differences are used, so the constant gap between the two coordinate
         ' systems cancels out. With the cursor at X 500 and Left at 120 the offset is 380; moving
         ' the cursor to 530 puts Left at 150, keeping the grabbed point under the cursor.
-        _dragOffsetX = System.Windows.Forms.Cursor.Position.X - GetInfoPanel().Left
-        _dragOffsetY = System.Windows.Forms.Cursor.Position.Y - GetInfoPanel().Top
+        _dragOffsetX = System.Windows.Forms.Cursor.Position.X - PnlInfo.Left
+        _dragOffsetY = System.Windows.Forms.Cursor.Position.Y - PnlInfo.Top
     End Sub
 
     Private Sub InfoPanelMouseMove(sender As Object, e As MouseEventArgs)
         If _isDragging Then
-            GetInfoPanel().Top = System.Windows.Forms.Cursor.Position.Y - _dragOffsetY
-            GetInfoPanel().Left = System.Windows.Forms.Cursor.Position.X - _dragOffsetX
+            PnlInfo.Top = System.Windows.Forms.Cursor.Position.Y - _dragOffsetY
+            PnlInfo.Left = System.Windows.Forms.Cursor.Position.X - _dragOffsetX
         End If
     End Sub
 
@@ -306,8 +306,8 @@ Partial Public Class FrmMain
             strRestrainCode = ResourceStrings.Lookup(-418967549)
         End If
 
-        GetSizeLabel().Text = ResourceStrings.Lookup(-418967310) & strNodeNumber
-        GetPositionLabel().Text = ResourceStrings.Lookup(-418967322)
+        LblInfoTitle.Text = ResourceStrings.Lookup(-418967310) & strNodeNumber
+        LblInfoCaptions.Text = ResourceStrings.Lookup(-418967322)
 
         ' Zero values are shown as empty fields, but the separators are still appended below, so
         ' every field keeps its place in the text.
@@ -350,7 +350,7 @@ Partial Public Class FrmMain
         Else
             strResult = String.Empty
         End If
-        GetCursorLabel().Text = NumericMath.FormatFixedDecimals(ModelAndAnalysis.CurrentModel.Node(iNodeNum - 1).X.GivenValue, ModelAndAnalysis.CurrentModel.Decimals.Coordinates) & AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Coordinates) & ResourceStrings.Lookup(-418953302) &
+        LblInfoValues.Text = NumericMath.FormatFixedDecimals(ModelAndAnalysis.CurrentModel.Node(iNodeNum - 1).X.GivenValue, ModelAndAnalysis.CurrentModel.Decimals.Coordinates) & AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Coordinates) & ResourceStrings.Lookup(-418953302) &
                              NumericMath.FormatFixedDecimals(ModelAndAnalysis.CurrentModel.Node(iNodeNum - 1).Y.GivenValue, ModelAndAnalysis.CurrentModel.Decimals.Coordinates) & AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Coordinates) & ResourceStrings.Lookup(-418953302) &
                              strRestrainCode & ResourceStrings.Lookup(-418952749) & strRestrain & ResourceStrings.Lookup(-418967192) & strKXStif & ResourceStrings.Lookup(-418953302) & strKYStif & ResourceStrings.Lookup(-418953302) & strKZStif & ResourceStrings.Lookup(-418953302) & strFX & ResourceStrings.Lookup(-418953302) & strFY & ResourceStrings.Lookup(-418953302) & strMZ & ResourceStrings.Lookup(-418953302) & strResult
 
@@ -371,22 +371,22 @@ Partial Public Class FrmMain
         Dim iRNode As Long = ModelAndAnalysis.CurrentModel.Element(iElementNum - 1).NodeJ
         Dim iMaterialNum As Long = ModelAndAnalysis.CurrentModel.Element(iElementNum - 1).Material
         Dim iMaterialValue As Double = ModelAndAnalysis.CurrentModel.Material(iMaterialNum - 1).E.GivenValue
-        ModelAndAnalysis.CurrentModel.Material(iMaterialNum - 1).E.ConvertToDisplayUnits(ModelAndAnalysis.QuantityKind.ElasticModulus, ModelAndAnalysis.CurrentModel.Units)
-        Dim dDensity As Double = ModelAndAnalysis.CurrentModel.Material(iMaterialNum - 1).Density.GivenValue
-        Dim dDensityDisplay As Double = ModelAndAnalysis.CurrentModel.Material(iMaterialNum - 1).Density.ConvertToDisplayUnits(ModelAndAnalysis.QuantityKind.Density, ModelAndAnalysis.CurrentModel.Units)
+        ModelAndAnalysis.CurrentModel.Material(iMaterialNum - 1).E.ValueInUnits(ModelAndAnalysis.QuantityKind.ElasticModulus, ModelAndAnalysis.CurrentModel.Units)
+        Dim dDensity As Double = ModelAndAnalysis.CurrentModel.Material(iMaterialNum - 1).d.GivenValue
+        Dim dDensityDisplay As Double = ModelAndAnalysis.CurrentModel.Material(iMaterialNum - 1).d.ValueInUnits(ModelAndAnalysis.QuantityKind.Density, ModelAndAnalysis.CurrentModel.Units)
         Dim iSectionNum As Long = ModelAndAnalysis.CurrentModel.Element(iElementNum - 1).Section
         Dim iSectionValue As Double = ModelAndAnalysis.CurrentModel.Section(iSectionNum - 1).Area.GivenValue
-        Dim dAreaDisplay As Double = ModelAndAnalysis.CurrentModel.Section(iSectionNum - 1).Area.ConvertToDisplayUnits(ModelAndAnalysis.QuantityKind.Area, ModelAndAnalysis.CurrentModel.Units)
+        Dim dAreaDisplay As Double = ModelAndAnalysis.CurrentModel.Section(iSectionNum - 1).Area.ValueInUnits(ModelAndAnalysis.QuantityKind.Area, ModelAndAnalysis.CurrentModel.Units)
         Dim iSectionMomentOfInertia As Double = ModelAndAnalysis.CurrentModel.Section(iSectionNum - 1).I.GivenValue
-        ModelAndAnalysis.CurrentModel.Section(iSectionNum - 1).I.ConvertToDisplayUnits(ModelAndAnalysis.QuantityKind.MomentOfInertia, ModelAndAnalysis.CurrentModel.Units)
+        ModelAndAnalysis.CurrentModel.Section(iSectionNum - 1).I.ValueInUnits(ModelAndAnalysis.QuantityKind.MomentOfInertia, ModelAndAnalysis.CurrentModel.Units)
 
         'Length and angle
         Dim LNODE_GEOMETRY As New MathGeometry.TwoDPoint
-        LNODE_GEOMETRY.X = ModelAndAnalysis.CurrentModel.Node(iLNode - 1).X.ConvertToDisplayUnits(ModelAndAnalysis.QuantityKind.Coordinates, ModelAndAnalysis.CurrentModel.Units)
-        LNODE_GEOMETRY.Y = ModelAndAnalysis.CurrentModel.Node(iLNode - 1).Y.ConvertToDisplayUnits(ModelAndAnalysis.QuantityKind.Coordinates, ModelAndAnalysis.CurrentModel.Units)
+        LNODE_GEOMETRY.X = ModelAndAnalysis.CurrentModel.Node(iLNode - 1).X.ValueInUnits(ModelAndAnalysis.QuantityKind.Coordinates, ModelAndAnalysis.CurrentModel.Units)
+        LNODE_GEOMETRY.Y = ModelAndAnalysis.CurrentModel.Node(iLNode - 1).Y.ValueInUnits(ModelAndAnalysis.QuantityKind.Coordinates, ModelAndAnalysis.CurrentModel.Units)
         Dim RNODE_GEOMETRY As MathGeometry.TwoDPoint
-        RNODE_GEOMETRY.X = ModelAndAnalysis.CurrentModel.Node(iRNode - 1).X.ConvertToDisplayUnits(ModelAndAnalysis.QuantityKind.Coordinates, ModelAndAnalysis.CurrentModel.Units)
-        RNODE_GEOMETRY.Y = ModelAndAnalysis.CurrentModel.Node(iRNode - 1).Y.ConvertToDisplayUnits(ModelAndAnalysis.QuantityKind.Coordinates, ModelAndAnalysis.CurrentModel.Units)
+        RNODE_GEOMETRY.X = ModelAndAnalysis.CurrentModel.Node(iRNode - 1).X.ValueInUnits(ModelAndAnalysis.QuantityKind.Coordinates, ModelAndAnalysis.CurrentModel.Units)
+        RNODE_GEOMETRY.Y = ModelAndAnalysis.CurrentModel.Node(iRNode - 1).Y.ValueInUnits(ModelAndAnalysis.QuantityKind.Coordinates, ModelAndAnalysis.CurrentModel.Units)
         ' Length is computed from display-unit coordinates and then converted to base units. Nodes
         ' at (0,0) and (3,4) give 5.
         Dim LENGTH As Double = Math.Sqrt(((LNODE_GEOMETRY.X - RNODE_GEOMETRY.X) ^ 2) + ((LNODE_GEOMETRY.Y - RNODE_GEOMETRY.Y) ^ 2))
@@ -401,12 +401,12 @@ Partial Public Class FrmMain
         ' The vector runs from NodeI to NodeJ, so swapping the element's end nodes changes the
         ' angle by half a turn.
         Dim elementVector As New Geometry2.Vector2(RNODE_GEOMETRY.X - LNODE_GEOMETRY.X, RNODE_GEOMETRY.Y - LNODE_GEOMETRY.Y)
-        Dim angle As Double = elementVector.AngleWithRespectToXAxis()
-        NumericMath.RadiansToDegrees(angle)
+        Dim angle As Double = elementVector.Angle()
+        angle = NumericMath.RadiansToDegrees(angle)
         Dim dAngle As Double = UnitConversion.ConvertToBase(angle, ModelAndAnalysis.QuantityKind.Angle, ModelAndAnalysis.CurrentModel.Units)
 
-        GetSizeLabel().Text = ResourceStrings.Lookup(-418944879) & ModelAndAnalysis.FormatElementLabel(iElementNum)
-        GetPositionLabel().Text = ResourceStrings.Lookup(-418967198)
+        LblInfoTitle.Text = ResourceStrings.Lookup(-418944879) & ModelAndAnalysis.FormatElementLabel(iElementNum)
+        LblInfoCaptions.Text = ResourceStrings.Lookup(-418967198)
 
         'Density
         Dim strDensity As String
@@ -422,7 +422,7 @@ Partial Public Class FrmMain
             strMass = String.Empty
         End If
         Dim strMomentOFIntertia As String = NumericMath.FormatFixedDecimals(iSectionMomentOfInertia, ModelAndAnalysis.CurrentModel.Decimals.MomentOfInertia)
-        GetCursorLabel().Text = ModelAndAnalysis.FormatNodeLabel(iLNode) & ResourceStrings.Lookup(-418969474) & ModelAndAnalysis.FormatNodeLabel(iRNode) & ResourceStrings.Lookup(-418953302) &
+        LblInfoValues.Text = ModelAndAnalysis.FormatNodeLabel(iLNode) & ResourceStrings.Lookup(-418969474) & ModelAndAnalysis.FormatNodeLabel(iRNode) & ResourceStrings.Lookup(-418953302) &
                             iMaterialNum & ResourceStrings.Lookup(-418944950) & ModelAndAnalysis.CurrentModel.Material(iMaterialNum - 1).Name & ResourceStrings.Lookup(-418953302) & strDensity & ResourceStrings.Lookup(-418953302) & NumericMath.FormatFixedDecimals(iMaterialValue, ModelAndAnalysis.CurrentModel.Decimals.ElasticModulus) & ResourceStrings.Lookup(-418953341) & ModelAndAnalysis.CurrentModel.Units.ElasticModulus & ResourceStrings.Lookup(-418953302) &
                             iSectionNum & ResourceStrings.Lookup(-418944950) & ModelAndAnalysis.CurrentModel.Section(iSectionNum - 1).Name & ResourceStrings.Lookup(-418953302) & NumericMath.FormatFixedDecimals(iSectionValue, ModelAndAnalysis.CurrentModel.Decimals.Area) & ResourceStrings.Lookup(-418953341) & ModelAndAnalysis.CurrentModel.Units.Area & ResourceStrings.Lookup(-418953302) & strMomentOFIntertia & ResourceStrings.Lookup(-418953341) & ModelAndAnalysis.CurrentModel.Units.MomentOfInertia & ResourceStrings.Lookup(-418953302) &
                             NumericMath.FormatFixedDecimals(dLength, ModelAndAnalysis.CurrentModel.Decimals.Length1) & ResourceStrings.Lookup(-418953341) & ModelAndAnalysis.CurrentModel.Units.Length1 & ResourceStrings.Lookup(-418953302) & NumericMath.FormatFixedDecimals(dAngle, ModelAndAnalysis.CurrentModel.Decimals.Angle) & ResourceStrings.Lookup(-418953341) & ModelAndAnalysis.CurrentModel.Units.Angle & ResourceStrings.Lookup(-418953302) &
@@ -439,43 +439,43 @@ Partial Public Class FrmMain
 
     Private Sub InfoPanelPaint(sender As Object, e As PaintEventArgs)
         ' The border is drawn on every paint, so it follows the panel's current client size.
-        ControlPaint.DrawBorder(e.Graphics, GetInfoPanel().ClientRectangle,
+        ControlPaint.DrawBorder(e.Graphics, PnlInfo.ClientRectangle,
                                 System.Drawing.Color.LightGray, ButtonBorderStyle.Solid)
     End Sub
 
     Public Sub MakeSureInfoPanelIsInDrawing()
 
         'Horizontally check if info panel exists inside drawing and does not go outside to the left or right
-        Dim iDrawingLeft As Integer = GetDrawingPictureBox().Left
-        Dim iDrawingWidth As Integer = GetDrawingPictureBox().Width
-        Dim iDrawingRight As Integer = iDrawingWidth + GetDrawingPictureBox().Left
-        Dim iInfoPanelWidth As Integer = GetInfoPanel().Width
+        Dim iDrawingLeft As Integer = PbxDrawing.Left
+        Dim iDrawingWidth As Integer = PbxDrawing.Width
+        Dim iDrawingRight As Integer = iDrawingWidth + PbxDrawing.Left
+        Dim iInfoPanelWidth As Integer = PnlInfo.Width
         Dim iInfoPanelMinLeft As Integer = iDrawingLeft
         ' The max clamp runs after the min clamp, so a panel wider than the drawing ends up
         ' right-aligned and extends past the drawing's left edge. With the drawing at Left 10 and
         ' Width 800 (right edge 810) and a panel 200 wide, Left is kept between 10 and 610.
         Dim iInfoPanelMaxLeft As Integer = iDrawingRight - iInfoPanelWidth
-        If GetInfoPanel().Left < iInfoPanelMinLeft Then GetInfoPanel().Left = iInfoPanelMinLeft
-        If GetInfoPanel().Left > iInfoPanelMaxLeft Then GetInfoPanel().Left = iInfoPanelMaxLeft
+        If PnlInfo.Left < iInfoPanelMinLeft Then PnlInfo.Left = iInfoPanelMinLeft
+        If PnlInfo.Left > iInfoPanelMaxLeft Then PnlInfo.Left = iInfoPanelMaxLeft
 
         'Vertically check if info panel exists inside drawing and does not go outside to up or down
-        Dim iDrawingTop As Integer = GetDrawingPictureBox().Top
-        Dim iDrawingHeight As Integer = GetDrawingPictureBox().Height
-        Dim iDrawingBottom As Integer = iDrawingHeight + GetDrawingPictureBox().Top
-        Dim iInfoPanelHeight As Integer = GetInfoPanel().Height
+        Dim iDrawingTop As Integer = PbxDrawing.Top
+        Dim iDrawingHeight As Integer = PbxDrawing.Height
+        Dim iDrawingBottom As Integer = iDrawingHeight + PbxDrawing.Top
+        Dim iInfoPanelHeight As Integer = PnlInfo.Height
         Dim iInfoPanelMinTop As Integer = iDrawingTop
         ' Vertical clamping follows the same rule as horizontal: the max check wins when the panel
         ' is taller than the drawing, so the bottom edges line up.
         Dim iInfoPanelMaxTop As Integer = iDrawingBottom - iInfoPanelHeight
-        If GetInfoPanel().Top < iInfoPanelMinTop Then GetInfoPanel().Top = iInfoPanelMinTop
-        If GetInfoPanel().Top > iInfoPanelMaxTop Then GetInfoPanel().Top = iInfoPanelMaxTop
+        If PnlInfo.Top < iInfoPanelMinTop Then PnlInfo.Top = iInfoPanelMinTop
+        If PnlInfo.Top > iInfoPanelMaxTop Then PnlInfo.Top = iInfoPanelMaxTop
 
     End Sub
 
     Private Sub RedrawDrawingArea(sender As Object, e As EventArgs)
         ' Invalidate only queues a repaint, so the picture box is redrawn on its next paint cycle
         ' rather than immediately.
-        GetDrawingPictureBox().Invalidate()
+        PbxDrawing.Invalidate()
     End Sub
 
 #End Region

@@ -7,7 +7,7 @@ Partial Public Class FrmMain
         If _canvasFocusPending = True Then
             ' The panel gets focus only when _canvasFocusPending is set, and _canvasHovered is set
             ' only here, so zooming needs that flag on entry.
-            PanelMain.Focus()
+            PbxDrawing.Focus()
             _canvasHovered = True
         End If
     End Sub
@@ -24,35 +24,35 @@ Partial Public Class FrmMain
         Dim scrX As Integer = e.X
         Dim scrY As Integer = e.Y
         Dim currentCursor As Cursor
-        currentCursor = PanelMain.Cursor
+        currentCursor = PbxDrawing.Cursor
         ' The zoom cursor shows only while this handler runs; the saved cursor is put back at the
         ' end.
-        PanelMain.Cursor = New Cursor(Me.GetType(), "ZoomCursor.ico")
+        PbxDrawing.Cursor = New Cursor(Me.GetType(), "ZoomCursor.ico")
 
         If _canvasHovered Then
             ' The world point under the cursor is taken before the scale changes, so it can be
             ' projected back afterwards.
-            Dim realX As Double = GraphDrawing.ToAxisValue(scrX, AppState.Scale.m_ScreenCoordSystem)
-            Dim realY1 As Double = GraphDrawing.ToAxisValueWithOffset(scrY, AppState.Scale.m_ScreenCoordSystem, PanelMain.Height)
+            Dim realX As Double = GraphDrawing.ToAxisValue(scrX, AppState.Scale.View)
+            Dim realY1 As Double = GraphDrawing.ToAxisValueWithOffset(scrY, AppState.Scale.View, PbxDrawing.Height)
             ' Scales by 1 + Delta*0.0015, so one notch of Delta 120 gives a factor of 1.18 and
             ' Delta -120 gives 0.82.
-            AppState.Scale.m_ScreenCoordSystem.m_MetresPerPixel *= 1 + (e.Delta * 0.0015F)
+            AppState.Scale.View.Scale *= 1 + (e.Delta * 0.0015F)
 
             ' The clamp must come before the point is projected back, or the origin shift would
             ' use a scale that is then overridden.
             ViewRenderer.ClampViewScale(AppState.Scale)
 
-            Dim newRealX As Double = GraphDrawing.ToAxisLong(realX, AppState.Scale.m_ScreenCoordSystem)
-            Dim realY2 As Double = GraphDrawing.ToAxisLongWithOffset(realY1, AppState.Scale.m_ScreenCoordSystem, PanelMain.Height)
+            Dim newRealX As Double = GraphDrawing.ToAxisLong(realX, AppState.Scale.View)
+            Dim realY2 As Double = GraphDrawing.ToAxisLongWithOffset(realY1, AppState.Scale.View, PbxDrawing.Height)
             ' Moving the origin by the gap between the projected point and the cursor keeps that
             ' world point under the cursor after the zoom.
-            AppState.Scale.m_ScreenCoordSystem.m_ScreenHorizontalOriginInPixels = CInt(AppState.Scale.m_ScreenCoordSystem.m_ScreenHorizontalOriginInPixels + (newRealX - scrX))
-            AppState.Scale.m_ScreenCoordSystem.m_ScreenVerticalOriginInPixels = CInt(AppState.Scale.m_ScreenCoordSystem.m_ScreenVerticalOriginInPixels + (realY2 - scrY))
+            AppState.Scale.View.OffsetX = CInt(AppState.Scale.View.OffsetX + (newRealX - scrX))
+            AppState.Scale.View.OffsetY = CInt(AppState.Scale.View.OffsetY + (realY2 - scrY))
 
-            ViewRenderer.RenderToPictureBox(PanelMain, AppState.Scale, AppState.ResultKind)
+            ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         End If
-        AnalysisController.CallToUpdateGraphics()
-        PanelMain.Cursor = currentCursor
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
+        PbxDrawing.Cursor = currentCursor
     End Sub
 
     Private Sub CycleNodeConstraint(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -92,7 +92,7 @@ Partial Public Class FrmMain
                 ModelAndAnalysis.CurrentModel.Constraint(_selectedIndex - 1).RZCon = False
             End If
             ' The display list is rebuilt so the new support symbol is drawn.
-            AnalysisController.BuildDefaultDisplayList()
+            ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         End If
     End Sub
 
@@ -103,8 +103,8 @@ Partial Public Class FrmMain
         Dim scrY As Integer = e.Y
         Dim realX As Double
         Dim realY As Double
-        realX = GraphDrawing.ToAxisValue(scrX, AppState.Scale.m_ScreenCoordSystem)
-        realY = GraphDrawing.ToAxisValueWithOffset(scrY, AppState.Scale.m_ScreenCoordSystem, PanelMain.Height)
+        realX = GraphDrawing.ToAxisValue(scrX, AppState.Scale.View)
+        realY = GraphDrawing.ToAxisValueWithOffset(scrY, AppState.Scale.View, PbxDrawing.Height)
         _mouseDownX = e.X
         _mouseDownY = e.Y
         Dim stringNumberToDisplay As String
@@ -112,20 +112,20 @@ Partial Public Class FrmMain
         If e.Button = Windows.Forms.MouseButtons.Middle Then
             ' A middle double-click calls AnimateView; a single middle press only starts a pan.
             If e.Clicks = 2 Then
-                ViewRenderer.AnimateView(PanelMain, AppState.Scale, True, True, AppState.ResultKind)
+                ViewRenderer.AnimateView(PbxDrawing, AppState.Scale, True, True, AppState.ResultKind)
             End If
         End If
 
         If e.Button = Windows.Forms.MouseButtons.Middle OrElse (e.Button = Windows.Forms.MouseButtons.Left AndAlso AppState.SelectionMode = AppState.DrawMode.ZoomMode) Then
-            PanelMain.Cursor = New Cursor(Me.GetType(), "ZoomCursor.ico")
+            PbxDrawing.Cursor = New Cursor(Me.GetType(), "ZoomCursor.ico")
         End If
 
         ' Zoom, select and window-zoom modes get the general canvas menu; other modes get the
         ' drawing menu.
         If AppState.SelectionMode = AppState.DrawMode.ZoomMode OrElse AppState.SelectionMode = AppState.DrawMode.SelectMode OrElse AppState.SelectionMode = AppState.DrawMode.ZoomWindowMode Then
-            PanelMain.ContextMenuStrip = CMSPaintCanvas
+            PbxDrawing.ContextMenuStrip = CMSPaintCanvas
         Else
-            PanelMain.ContextMenuStrip = CMSPaintCanvasWhileDrawingLines
+            PbxDrawing.ContextMenuStrip = CMSPaintCanvasWhileDrawingLines
         End If
 
         ' Node items appear only in drawing mode with no results shown.
@@ -142,7 +142,7 @@ Partial Public Class FrmMain
                 stringNumberToDisplay = CStr(_selectedIndex)
             End If
             ' Edit is offered only when the node already has a support or restraint.
-            If ModelAndAnalysis.CurrentModel.bIsASupportOrConstraint(CLng(_selectedIndex)) Then
+            If (ModelAndAnalysis.CurrentModel.IsNodeConstrained(CLng(_selectedIndex)) OrElse ModelAndAnalysis.CurrentModel.HasSpring(CLng(_selectedIndex))) Then
                 SupportEditSupport.Visible = True
             Else
                 SupportEditSupport.Visible = False
@@ -151,7 +151,7 @@ Partial Public Class FrmMain
             NodeCopy.Text = "Move " & stringNumberToDisplay & "..."
             NodeRotate.Text = "Rotate " & stringNumberToDisplay
             NodeDelete.Text = "Delete " & stringNumberToDisplay
-            If ModelAndAnalysis.CurrentModel.bIsASupportOrConstraint(CLng(_selectedIndex)) Then
+            If (ModelAndAnalysis.CurrentModel.IsNodeConstrained(CLng(_selectedIndex)) OrElse ModelAndAnalysis.CurrentModel.HasSpring(CLng(_selectedIndex))) Then
                 SupportDeleteSupport.Text = "Delete " & stringNumberToDisplay & "..."
                 SupportEditSupport.Text = "Edit " & stringNumberToDisplay
             Else
@@ -230,8 +230,8 @@ Partial Public Class FrmMain
 
         If e.Button = Windows.Forms.MouseButtons.Middle OrElse (e.Button = Windows.Forms.MouseButtons.Left AndAlso AppState.SelectionMode = AppState.DrawMode.ZoomMode) Then
             ' Pan start stores origin plus cursor position. Exit Sub also skips SetToolStripItems.
-            Me._dragStartX = AppState.Scale.m_ScreenCoordSystem.m_ScreenHorizontalOriginInPixels + scrX
-            Me._dragStartY = AppState.Scale.m_ScreenCoordSystem.m_ScreenVerticalOriginInPixels + scrY
+            Me._dragStartX = AppState.Scale.View.OffsetX + scrX
+            Me._dragStartY = AppState.Scale.View.OffsetY + scrY
             Exit Sub
         Else
             Dim currentx As Double
@@ -245,7 +245,7 @@ Partial Public Class FrmMain
             If e.Button = Windows.Forms.MouseButtons.Left AndAlso AppState.SelectionMode = AppState.DrawMode.DrawingMode AndAlso AppState.ResultKind = AppState.ResultKind2.None Then
                 ' While results exist, a drawing click asks first; no bar is started on this
                 ' click.
-                If ModelAndAnalysis.CurrentModel.HasResults() = True AndAlso AppState.m_bEscaped = False Then
+                If ModelAndAnalysis.CurrentModel.Analyzed = True AndAlso AppState.m_bEscaped = False Then
                     Dim ResultHinge As DialogResult = PromptSaveChanges()
                     ' No sets m_bEscaped, so later clicks draw without asking again.
                     If ResultHinge = Windows.Forms.DialogResult.No Then AppState.m_bEscaped = True
@@ -253,15 +253,15 @@ Partial Public Class FrmMain
                         Exit Sub
                     End If
                     ' After Yes, this form opens and the click ends here.
-                    AppHost.Forms.FrmDeleteHingeEnd.ShowDialog()
+                    My.Forms.FrmDeleteHingeEnd.ShowDialog()
                     Exit Sub
                 End If
                 _isDimensioning = True
 
                 ' Starting on an existing node anchors the bar at that node's stored coordinates.
                 If _hasSelectedNode = True Then
-                    _anchorScreenX = CInt(GraphDrawing.ToAxisLong(ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).X.GivenValue, AppState.Scale.m_ScreenCoordSystem))
-                    _anchorScreenY = CInt(GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).Y.GivenValue, AppState.Scale.m_ScreenCoordSystem, PanelMain.Height))
+                    _anchorScreenX = CInt(GraphDrawing.ToAxisLong(ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).X.GivenValue, AppState.Scale.View))
+                    _anchorScreenY = CInt(GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).Y.GivenValue, AppState.Scale.View, PbxDrawing.Height))
                     _anchorWorldX = ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).X.GivenValue
                     _anchorWorldY = ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).Y.GivenValue
                     _mouseDownX2 = _selectedIndex
@@ -275,21 +275,21 @@ Partial Public Class FrmMain
                         _anchorScreenY = _selectionCount
                         _anchorWorldX = currentx
                         _anchorWorldY = Currenty
-                        ModelAndAnalysis.CurrentModel.AddNewNode(currentx, Currenty)
-                        _mouseDownX2 = CInt(ModelAndAnalysis.CurrentModel.LastNodeNumber())
+                        ModelAndAnalysis.CurrentModel.AddNode(currentx, Currenty)
+                        _mouseDownX2 = CInt(ModelAndAnalysis.CurrentModel.NodeCount())
                         _hasDimensionEnd = True
                     Else
                         _anchorScreenX = e.X
                         _anchorScreenY = e.Y
                         _anchorWorldX = realX
                         _anchorWorldY = realY
-                        ModelAndAnalysis.CurrentModel.AddNewNode(realX, realY)
-                        _mouseDownX2 = CInt(ModelAndAnalysis.CurrentModel.LastNodeNumber())
+                        ModelAndAnalysis.CurrentModel.AddNode(realX, realY)
+                        _mouseDownX2 = CInt(ModelAndAnalysis.CurrentModel.NodeCount())
                         _hasDimensionEnd = True
                     End If
-                    AnalysisController.BuildDefaultDisplayList()
+                    ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
                 End If
-                PanelMain.Invalidate()
+                PbxDrawing.Invalidate()
             End If
         End If
         SetToolStripItems()
@@ -301,29 +301,29 @@ Partial Public Class FrmMain
         Dim Ney As Double
         Dim scrX As Integer = e.X
         Dim scrY As Integer = e.Y
-        Dim realX As Double = GraphDrawing.ToAxisValue(scrX, AppState.Scale.m_ScreenCoordSystem)
-        Dim realY As Double = GraphDrawing.ToAxisValueWithOffset(scrY, AppState.Scale.m_ScreenCoordSystem, PanelMain.Height)
+        Dim realX As Double = GraphDrawing.ToAxisValue(scrX, AppState.Scale.View)
+        Dim realY As Double = GraphDrawing.ToAxisValueWithOffset(scrY, AppState.Scale.View, PbxDrawing.Height)
 
 
         ' _isModelDirty is set by a left press in window-zoom mode and marks that a zoom window is
         ' being dragged.
         If _isModelDirty AndAlso (e.Button = Windows.Forms.MouseButtons.Left AndAlso AppState.SelectionMode = AppState.DrawMode.ZoomWindowMode) Then
 
-            PanelMain.Invalidate()
+            PbxDrawing.Invalidate()
             _isModelDirty = False
 
             ' A click with no movement would give a zero-size window, so it falls through instead
             ' of fitting the view.
             If (_mouseDownX <> _cursorPoint.X OrElse _mouseDownY <> _cursorPoint.Y) Then
                 Dim PStartRealWorld As MathGeometry.TwoDPoint
-                PStartRealWorld.X = GraphDrawing.ToAxisValue(_mouseDownX, AppState.Scale.m_ScreenCoordSystem)
-                PStartRealWorld.Y = GraphDrawing.ToAxisValueWithOffset(_mouseDownY, AppState.Scale.m_ScreenCoordSystem, PanelMain.Height)
+                PStartRealWorld.X = GraphDrawing.ToAxisValue(_mouseDownX, AppState.Scale.View)
+                PStartRealWorld.Y = GraphDrawing.ToAxisValueWithOffset(_mouseDownY, AppState.Scale.View, PbxDrawing.Height)
 
                 Dim PEndRealWorld As MathGeometry.TwoDPoint
-                PEndRealWorld.X = GraphDrawing.ToAxisValue(_cursorPoint.X, AppState.Scale.m_ScreenCoordSystem)
-                PEndRealWorld.Y = GraphDrawing.ToAxisValueWithOffset(_cursorPoint.Y, AppState.Scale.m_ScreenCoordSystem, PanelMain.Height)
+                PEndRealWorld.X = GraphDrawing.ToAxisValue(_cursorPoint.X, AppState.Scale.View)
+                PEndRealWorld.Y = GraphDrawing.ToAxisValueWithOffset(_cursorPoint.Y, AppState.Scale.View, PbxDrawing.Height)
 
-                ViewRenderer.FitViewToPoints(PanelMain, AppState.Scale, PStartRealWorld, PEndRealWorld, AppState.ResultKind2.None, False, True)
+                ViewRenderer.FitViewToPoints(PbxDrawing, AppState.Scale, PStartRealWorld, PEndRealWorld, AppState.ResultKind2.None, False, True)
                 Exit Sub
             End If
         End If
@@ -334,11 +334,11 @@ Partial Public Class FrmMain
             Ney = SnapToGrid(realY)
             ' The snapped screen position is kept for the next press, which uses it as the anchor
             ' when snap is on.
-            _mouseDownY2 = CInt(GraphDrawing.ToAxisLong(nex, AppState.Scale.m_ScreenCoordSystem))
-            _selectionCount = CInt(GraphDrawing.ToAxisLongWithOffset(Ney, AppState.Scale.m_ScreenCoordSystem, PanelMain.Height))
+            _mouseDownY2 = CInt(GraphDrawing.ToAxisLong(nex, AppState.Scale.View))
+            _selectionCount = CInt(GraphDrawing.ToAxisLongWithOffset(Ney, AppState.Scale.View, PbxDrawing.Height))
         End If
 
-        AnalysisController.CallToUpdateGraphics()
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
 
         If e.Button = Windows.Forms.MouseButtons.Left Then  ' If LeftButton pressed...
             ' Drawing ends with no bar when the press created its own start node, or when the
@@ -368,7 +368,7 @@ Partial Public Class FrmMain
                     End If
 
                     If ResultMaterial = Windows.Forms.DialogResult.No Then
-                        AppHost.Forms.FrmAddMaterialProperty.ShowDialog()
+                        My.Forms.FrmAddMaterialProperty.ShowDialog()
                     End If
                     If ResultMaterial = Windows.Forms.DialogResult.Cancel Then
                         _isDimensioning = False
@@ -392,7 +392,7 @@ Partial Public Class FrmMain
                     End If
 
                     If ResultSection = Windows.Forms.DialogResult.No Then
-                        AppHost.Forms.FrmAddMaterialProperty.ShowDialog()
+                        My.Forms.FrmAddMaterialProperty.ShowDialog()
                     End If
                     If ResultSection = Windows.Forms.DialogResult.Cancel Then
                         _isDimensioning = False
@@ -404,13 +404,13 @@ Partial Public Class FrmMain
                 ' more.
                 If _isDimensioning AndAlso ModelAndAnalysis.CurrentModel.NumMATERIALS = 0 Then
                     If MessageBox.Show("No material is active. Do you want to define a material now?", AppState.strWarning, MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = DialogResult.OK Then
-                        AppHost.Forms.FrmAddMaterialProperty.ShowDialog()
+                        My.Forms.FrmAddMaterialProperty.ShowDialog()
                     End If
                 End If
                 ' A section is asked for only after a material exists.
                 If _isDimensioning AndAlso ModelAndAnalysis.CurrentModel.NumSECTIONS = 0 AndAlso ModelAndAnalysis.CurrentModel.NumMATERIALS >= 1 Then
                     If MessageBox.Show("No section is active. Do you want to define a section now?", AppState.strWarning, MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = DialogResult.OK Then
-                        AppHost.Forms.FrmAddPrimarySectionProperty_RectangularSection.ShowDialog()
+                        My.Forms.FrmSectionsEditor.ShowDialog()
                     End If
                 End If
 
@@ -419,7 +419,7 @@ Partial Public Class FrmMain
                     ' the bar is dropped and a 4-second warning is shown.
                     If (ModelAndAnalysis.CurrentModel.NumMATERIALS < 1) OrElse (ModelAndAnalysis.CurrentModel.NumSECTIONS < 1) Then
                         'Must be at least one material and one section in the model
-                        AnalysisController.ShowTimedMessage(PanelMessage, "Section and material properties are required in order to draw elements.", AnalysisController.MessageKind.Warning, 4.0F)
+                        AnalysisController.ShowMessage(LblMessages, "Section and material properties are required in order to draw elements.", AnalysisController.MessageKind.Warning, 4.0F)
                         _isDimensioning = False
                         Exit Sub
                     End If
@@ -437,25 +437,24 @@ Partial Public Class FrmMain
 
                 ' Releasing over a node other than the start node joins the two with a bar.
                 If _hasSelectedNode AndAlso _selectedIndex <> _mouseDownX2 Then
-                    ModelAndAnalysis.CurrentModel.AddNewElement(ModelAndAnalysis.CurrentModel.DefaultMaterial, ModelAndAnalysis.CurrentModel.DefaultSection, CLng(_mouseDownX2), CLng(_selectedIndex), False, False)
+                    ModelAndAnalysis.CurrentModel.AddElement(ModelAndAnalysis.CurrentModel.DefaultMaterial, ModelAndAnalysis.CurrentModel.DefaultSection, CLng(_mouseDownX2), CLng(_selectedIndex), False, False)
                 End If
 
                 ' Releasing over empty space creates the end node, snapped or raw, and joins it to
                 ' the start node.
                 If Not (_hasSelectedNode) Then
                     If (AppSettings.Current2().DrawGeneral_SnapModeOption) Then
-                        ModelAndAnalysis.CurrentModel.AddNewNode(nex, Ney)
+                        ModelAndAnalysis.CurrentModel.AddNode(nex, Ney)
                     Else
-                        ModelAndAnalysis.CurrentModel.AddNewNode(realX, realY)
+                        ModelAndAnalysis.CurrentModel.AddNode(realX, realY)
                     End If
-                    ModelAndAnalysis.CurrentModel.AddNewElement(ModelAndAnalysis.CurrentModel.DefaultMaterial, ModelAndAnalysis.CurrentModel.DefaultSection, CLng(_mouseDownX2), ModelAndAnalysis.CurrentModel.LastNodeNumber(), False, False)
+                    ModelAndAnalysis.CurrentModel.AddElement(ModelAndAnalysis.CurrentModel.DefaultMaterial, ModelAndAnalysis.CurrentModel.DefaultSection, CLng(_mouseDownX2), ModelAndAnalysis.CurrentModel.NodeCount(), False, False)
                 End If
 
                 _isDimensioning = False
                 _isModelDirty = False
 
-                ViewRenderer.RenderToPictureBox(PanelMain, AppState.Scale, AppState.ResultKind)
-                AnalysisController.BuildDefaultDisplayList()
+                ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
                 SetToolStripItems()
             End If
         End If
@@ -468,7 +467,7 @@ Partial Public Class FrmMain
 
         ' Image 0 shows while Panel2 is collapsed and image 1 while it is shown; the menu check
         ' follows the same state.
-        If Spl.Panel2Collapsed = True Then
+        If SplitMain.Panel2Collapsed = True Then
             Me.BtnShowHideLeftPanel.Image = Me.ImageList1.Images(0)
             MnuViewLeftPanel.Checked = False
         Else

@@ -21,10 +21,10 @@ Partial Public Class FrmMain
             TextBox_GeneralSnapSize.Text = AppSettings.Current2.DrawGeneral_SnapSize
             CheckBox_GeneralSnapToNode.Checked = AppSettings.Current2.DrawGeneral_SnapToNodeOption
 
-            GetDebugCheckBox().Checked = AppSettings.Current2.Program_ShowInfoPanel
-            GetSoundCheckBox().Checked = AppSettings.Current2.DrawGeneral_PanelShowNodeProperties
-            GetMusicCheckBox().Checked = AppSettings.Current2.DrawGeneral_PanelShowElementProperties
-            GetCollisionCheckBox().Checked = AppSettings.Current2.DrawGeneral_ShowFrame2DIcon
+            DebugCheckBox.Checked = AppSettings.Current2.Program_ShowInfoPanel
+            CheckBox_GeneralPanelShowNodeProperties.Checked = AppSettings.Current2.DrawGeneral_PanelShowNodeProperties
+            CheckBox_GeneralPanelShowElementProperties.Checked = AppSettings.Current2.DrawGeneral_PanelShowElementProperties
+            CheckBox_GeneralShowFrame2DIcon.Checked = AppSettings.Current2.DrawGeneral_ShowFrame2DIcon
 
             CheckBox_GeneralProgramAllowToCheckForUpdates.Checked = AppSettings.Current2.Program_AllowToCheckForUpdates
 
@@ -33,143 +33,143 @@ Partial Public Class FrmMain
         'TAB DRAWING 2D MODEL *******************************************
         If TabID = 2 OrElse TabID = 0 Then
 
-            CheckBox_D2MNodeShowNodes.Checked = AppSettings.Current2.DrawModel_NodShowNodes
-            CheckBox_D2MNodeShowNodeNum.Checked = AppSettings.Current2.DrawModel_NodShowNum
-            GetShowGridCheckBox().Checked = AppSettings.Current2.DrawModel_NodABCNumbering
-            CheckBox_D2MNodeShowConstraints.Checked = AppSettings.Current2.DrawModel_NodShowConstraints
-            CheckBox_D2MNodeShowCoordX.Checked = AppSettings.Current2.DrawModel_NodShowXCoord
-            CheckBox_D2MNodeShowCoordY.Checked = AppSettings.Current2.DrawModel_NodShowYCoord
-            CheckBox_D2MNodeShowSprings.Checked = AppSettings.Current2.DrawModel_NodShowSprings
-            CheckBox_D2MNodeShowSpringValues.Checked = AppSettings.Current2.DrawModel_NodShowSpringValues
+            Chk_ShowNodes.Checked = AppSettings.Current2.DrawModel_NodShowNodes
+            Chk_ShowNodeNumber.Checked = AppSettings.Current2.DrawModel_NodShowNum
+            Chk_NodeABCNum.Checked = AppSettings.Current2.DrawModel_NodABCNumbering
+            Chk_ShowNodeConst.Checked = AppSettings.Current2.DrawModel_NodShowConstraints
+            Chk_ShowNodeX.Checked = AppSettings.Current2.DrawModel_NodShowXCoord
+            Chk_ShowNodeY.Checked = AppSettings.Current2.DrawModel_NodShowYCoord
+            Chk_ShowNodeSpr.Checked = AppSettings.Current2.DrawModel_NodShowSprings
+            Chk_ShowNodeSprValue.Checked = AppSettings.Current2.DrawModel_NodShowSpringValues
 
-            CheckBox_D2MShowElementLines.Checked = AppSettings.Current2.DrawModel_EleShowLines
-            CheckBox_D2MEleShowElemNum.Checked = AppSettings.Current2.DrawModel_EleShowNum
-            GetShowBoundsCheckBox().Checked = AppSettings.Current2.DrawModel_EleABCNumbering
-            CheckBox_D2MEleShowHinges.Checked = AppSettings.Current2.DrawModel_EleShowHinges
-            CheckBox_D2MEleShowOrientation.Checked = AppSettings.Current2.DrawModel_EleShowOrientation
-            CheckBox_D2MEleShowMaterial.Checked = AppSettings.Current2.DrawModel_EleShowMaterials
-            CheckBox_D2MEleShowSection.Checked = AppSettings.Current2.DrawModel_EleShowSections
-            CheckBox_D2MEleShowLengths.Checked = AppSettings.Current2.DrawModel_EleShowLengths
-            CheckBox_D2MEleShowAngles.Checked = AppSettings.Current2.DrawModel_EleShowAngles
+            Chk_ShowELines.Checked = AppSettings.Current2.DrawModel_EleShowLines
+            Chk_ShowENum.Checked = AppSettings.Current2.DrawModel_EleShowNum
+            Chk_ElemABCNum.Checked = AppSettings.Current2.DrawModel_EleABCNumbering
+            Chk_ShowEHinges.Checked = AppSettings.Current2.DrawModel_EleShowHinges
+            Chk_ShowEOrientation.Checked = AppSettings.Current2.DrawModel_EleShowOrientation
+            Chk_ShowEMaterials.Checked = AppSettings.Current2.DrawModel_EleShowMaterials
+            Chk_ShowESections.Checked = AppSettings.Current2.DrawModel_EleShowSections
+            Chk_ShowELengths.Checked = AppSettings.Current2.DrawModel_EleShowLengths
+            Chk_ShowEAngles.Checked = AppSettings.Current2.DrawModel_EleShowAngles
             ' NumericUpDown.Value throws ArgumentOutOfRangeException when the stored value lies
             ' outside the control's Minimum and Maximum. The same applies to every Value
             ' assignment below.
-            GetZoomUpDown().Value = AppSettings.Current2.DrawModel_EleWidth
+            NumericUpDown_D2MEleWidth.Value = AppSettings.Current2.DrawModel_EleWidth
 
-            CheckBox_D2MLoadsShowNodal.Checked = AppSettings.Current2.DrawModel_LoadsShowNodal
-            CheckBox_D2MLoadsNodalValues.Checked = AppSettings.Current2.DrawModel_LoadsShowNodalValues
-            CheckBox_D2MLoadsNodalResultantForces.Checked = AppSettings.Current2.DrawModel_LoadsResultantForcesOption
+            Chk_ShowLNodal.Checked = AppSettings.Current2.DrawModel_LoadsShowNodal
+            Chk_ShowLnodalValues.Checked = AppSettings.Current2.DrawModel_LoadsShowNodalValues
+            Chk_ActResForces.Checked = AppSettings.Current2.DrawModel_LoadsResultantForcesOption
             ' Both boxes come from one flag, so after loading exactly one of resultant or
             ' decomposed is checked.
             CheckBox_D2MLoadsNodalDecomposedForces.Checked = Not AppSettings.Current2.DrawModel_LoadsResultantForcesOption
 
-            CheckBox_D2MLoadsShowElemental.Checked = AppSettings.Current2.DrawModel_LoadsShowElemental
-            CheckBox_D2MLoadsElementalValues.Checked = AppSettings.Current2.DrawModel_LoadsShowElementalValues
-            CheckBox_D2MLoadsShowAccel.Checked = AppSettings.Current2.DrawModel_AccelShowVectors
-            CheckBox_D2MLoadsShowAccelValues.Checked = AppSettings.Current2.DrawModel_AccelShowValues
+            Chk_ShowLElementals.Checked = AppSettings.Current2.DrawModel_LoadsShowElemental
+            Chk_ShowLelementalValues.Checked = AppSettings.Current2.DrawModel_LoadsShowElementalValues
+            Chk_ShowAcceleration.Checked = AppSettings.Current2.DrawModel_AccelShowVectors
+            Chk_ShowAccelerationValue.Checked = AppSettings.Current2.DrawModel_AccelShowValues
 
-            GetPauseCheckBox().Checked = AppSettings.Current2.DrawModel_ShowUnitsOnDrawing
+            Chk_ShowUnits.Checked = AppSettings.Current2.DrawModel_ShowUnitsOnDrawing
 
         End If
 
         'TAB ANALIYSE NVM (Nodal Values Methods) ************************************************
         If TabID = 3 OrElse TabID = 0 Then
 
-            GetCheckBox4().Checked = AppSettings.Current2.DrawNVM_ShowNodalValues
-            GetCheckBoxFirst().Checked = AppSettings.Current2.DrawNVM_ShowMinMaxValues
-            GetCheckBoxSecond().Checked = AppSettings.Current2.DrawNVM_ShowZeroValues
-            GetCheckBox3().Checked = AppSettings.Current2.DrawNVM_ShowIntermediateValues
-            GetCheckBox2().Checked = AppSettings.Current2.DrawNVM_ShowIntermediateLines
-            GetCheckBox1().Checked = AppSettings.Current2.DrawNVM_ShowFill
-            CheckBox_NVMAllPositiveDirectionBottomFiber.Checked = AppSettings.Current2.DrawNVM_ALLPositiveDirectionBottomFiber
+            Chk_NVMShowLabels.Checked = AppSettings.Current2.DrawNVM_ShowNodalValues
+            Chk_NVMShowExtremes.Checked = AppSettings.Current2.DrawNVM_ShowMinMaxValues
+            Chk_NVMShowZeroes.Checked = AppSettings.Current2.DrawNVM_ShowZeroValues
+            Chk_NVMShowIntermediatePoints.Checked = AppSettings.Current2.DrawNVM_ShowIntermediateValues
+            Chk_NVMShowIntermediateLines.Checked = AppSettings.Current2.DrawNVM_ShowIntermediateLines
+            Chk_NVMShowFill.Checked = AppSettings.Current2.DrawNVM_ShowFill
+            Rad_NVM_Signs_P.Checked = AppSettings.Current2.DrawNVM_ALLPositiveDirectionBottomFiber
             ' Each radio pair below is loaded from a single boolean, so one button of each pair is
             ' always checked.
-            GetRadioButton12().Checked = Not AppSettings.Current2.DrawNVM_ALLPositiveDirectionBottomFiber
-            GetRadioButton8().Checked = AppSettings.Current2.DrawNVM_AxialPositiveInTension
-            GetRadioButton7().Checked = Not AppSettings.Current2.DrawNVM_AxialPositiveInTension
-            GetRadioButton6().Checked = AppSettings.Current2.DrawNVM_ShearPositiveClockwise
-            GetRadioButton5().Checked = Not AppSettings.Current2.DrawNVM_ShearPositiveClockwise
-            GetRadioButton4().Checked = AppSettings.Current2.DrawNVM_MomentPositiveBottomFiberTension
-            GetRadioButton3().Checked = Not AppSettings.Current2.DrawNVM_MomentPositiveBottomFiberTension
+            Rad_NVM_Signs_N.Checked = Not AppSettings.Current2.DrawNVM_ALLPositiveDirectionBottomFiber
+            Rad_NVM_Signs_Nn.Checked = AppSettings.Current2.DrawNVM_AxialPositiveInTension
+            Rad_NVM_Signs_Nt.Checked = Not AppSettings.Current2.DrawNVM_AxialPositiveInTension
+            Rad_NVM_Signs_Vh.Checked = AppSettings.Current2.DrawNVM_ShearPositiveClockwise
+            Rad_NVM_Signs_Vc.Checked = Not AppSettings.Current2.DrawNVM_ShearPositiveClockwise
+            Rad_NVM_Signs_Mt.Checked = AppSettings.Current2.DrawNVM_MomentPositiveBottomFiberTension
+            Rad_NVM_Signs_Mb.Checked = Not AppSettings.Current2.DrawNVM_MomentPositiveBottomFiberTension
 
         End If
 
         'TAB DRAWING COLORS *********************************************
         If TabID = 4 OrElse TabID = 0 Then
 
-            GetPictureBox52().BackColor = AppSettings.Current2.ColorsGeneral_Axes
-            GetPictureBox6().BackColor = AppSettings.Current2.ColorsGeneral_Grid
-            GetPictureBox42().BackColor = AppSettings.Current2.ColorsGeneral_Background
+            PicColor_Axes.BackColor = AppSettings.Current2.ColorsGeneral_Axes
+            PicColor_Grid.BackColor = AppSettings.Current2.ColorsGeneral_Grid
+            PicColor_Background.BackColor = AppSettings.Current2.ColorsGeneral_Background
 
-            Panel_ColorD2MAccelerations.BackColor = AppSettings.Current2.ColorsModel_Acceleration
-            GetPictureBox32().BackColor = AppSettings.Current2.ColorsModel_ElementalLoads
-            Panel_ColorD2MElements.BackColor = AppSettings.Current2.ColorsModel_Elements
-            GetPictureBox22().BackColor = AppSettings.Current2.ColorsModel_NodalLoads
-            GetPictureBox8().BackColor = AppSettings.Current2.ColorsModel_Nodes
+            PicColor_Acceleration.BackColor = AppSettings.Current2.ColorsModel_Acceleration
+            PicColor_ElementalLoads.BackColor = AppSettings.Current2.ColorsModel_ElementalLoads
+            PicColor_Elements.BackColor = AppSettings.Current2.ColorsModel_Elements
+            PicColor_NodalLoads.BackColor = AppSettings.Current2.ColorsModel_NodalLoads
+            PicColor_Nodes.BackColor = AppSettings.Current2.ColorsModel_Nodes
 
-            GetPictureImageThree().BackColor = AppSettings.Current2.ColorsGUI_ActiveElement
-            GetPictureImageFour().BackColor = AppSettings.Current2.ColorsGUI_ActiveNode
-            Panel_ColorsGUICursorValues.BackColor = AppSettings.Current2.ColorsGUI_CursorValues
-            GetPictureImageTwo().BackColor = AppSettings.Current2.ColorsGUI_SnapRectangle
-            GetPictureTileFive().BackColor = AppSettings.Current2.ColorsGUI_ZoomWindow
+            PicColors_ActiveElement.BackColor = AppSettings.Current2.ColorsGUI_ActiveElement
+            PicColors_ActiveNode.BackColor = AppSettings.Current2.ColorsGUI_ActiveNode
+            PicColors_CursorValues.BackColor = AppSettings.Current2.ColorsGUI_CursorValues
+            PicColors_SnapRectangle.BackColor = AppSettings.Current2.ColorsGUI_SnapRectangle
+            PicColors_ZoomWindow.BackColor = AppSettings.Current2.ColorsGUI_ZoomWindow
 
-            GetPictureBox4().BackColor = AppSettings.Current2.ColorsNVM_AxialForce
-            GetPictureBox62().BackColor = AppSettings.Current2.ColorsNVM_BendingMoment
-            GetPictureBox5().BackColor = AppSettings.Current2.ColorsNVM_ShearForce
-            GetNumericUpDown32().Value = AppSettings.Current2.ColorsNVM_FillTransparencyAxialForce
-            GetNumericUpDown2().Value = AppSettings.Current2.ColorsNVM_FillTransparencyShearForce
-            GetNumericUpDown1().Value = AppSettings.Current2.ColorsNVM_FillTransparencyBendingMoment
+            PicColors_N.BackColor = AppSettings.Current2.ColorsNVM_AxialForce
+            PicColors_M.BackColor = AppSettings.Current2.ColorsNVM_BendingMoment
+            PicColors_V.BackColor = AppSettings.Current2.ColorsNVM_ShearForce
+            Num_ColorsFillTransparencyFa.Value = AppSettings.Current2.ColorsNVM_FillTransparencyAxialForce
+            Num_ColorsFillTransparencyFv.Value = AppSettings.Current2.ColorsNVM_FillTransparencyShearForce
+            Num_ColorsFillTransparencyMm.Value = AppSettings.Current2.ColorsNVM_FillTransparencyBendingMoment
 
-            GetPictureImageOne().BackColor = AppSettings.Current2.ColorsD_DeformedModel
-            GetPictureTileThree().BackColor = AppSettings.Current2.ColorsF_SupportReactions
-            GetPictureTileTwo().BackColor = AppSettings.Current2.ColorsF_ElementEndForces
-            GetPictureTileOne().BackColor = AppSettings.Current2.ColorsF_EquilibriumCalculations
+            PicColor_DeformedModel.BackColor = AppSettings.Current2.ColorsD_DeformedModel
+            PicColors_Forces.BackColor = AppSettings.Current2.ColorsF_SupportReactions
+            PicColors_Strains.BackColor = AppSettings.Current2.ColorsF_ElementEndForces
+            PicColors_Displacements.BackColor = AppSettings.Current2.ColorsF_EquilibriumCalculations
 
         End If
 
         'TAB FONT SIZE **************************************************************
         If TabID = 6 OrElse TabID = 0 Then
 
-            GetNumericUpDown22().Value = AppSettings.Current2.FontSize_PictureTitle
+            NumericUpDownModelPictureTitle.Value = AppSettings.Current2.FontSize_PictureTitle
 
-            GetNumericUpDown12().Value = AppSettings.Current2.FontSize_Axes
-            GetNumericUpDown4().Value = AppSettings.Current2.FontSize_Nodes
-            GetNumericUpDown5().Value = AppSettings.Current2.FontSize_Elements
-            GetNumericUpDown8().Value = AppSettings.Current2.FontSize_NodalLoads
-            GetNumericUpDown7().Value = AppSettings.Current2.FontSize_ElementalLoads
-            GetNumericUpDown6().Value = AppSettings.Current2.FontSize_Acceleration
+            NumericUpDownModelAxes.Value = AppSettings.Current2.FontSize_Axes
+            NumericUpDownModelNodes.Value = AppSettings.Current2.FontSize_Nodes
+            NumericUpDownModelElements.Value = AppSettings.Current2.FontSize_Elements
+            NumericUpDownModelNodalLoads.Value = AppSettings.Current2.FontSize_NodalLoads
+            NumericUpDownModelElementalLoads.Value = AppSettings.Current2.FontSize_ElementalLoads
+            NumericUpDownModelAcceleration.Value = AppSettings.Current2.FontSize_Acceleration
 
-            GetNumericUpDown3().Value = AppSettings.Current2.FontSize_NVMNodalValues
-            GetNumericThird().Value = AppSettings.Current2.FontSize_NVMIntermediateValues
+            NumericUpDownNvmNodalValues.Value = AppSettings.Current2.FontSize_NVMNodalValues
+            NumericUpDownNvmIntermediateValues.Value = AppSettings.Current2.FontSize_NVMIntermediateValues
             ' CDec converts explicitly because NumericUpDown.Value is a Decimal.
-            GetNumericFifth().Value = CDec(AppSettings.Current2.FontSize_NVMDFCursorPositions)
-            NumericUpDown_FontSizeNVMDFCursorValues.Value = AppSettings.Current2.FontSize_NVMDFCursorValues
+            NumericUpDownNvmCursorPositions.Value = CDec(AppSettings.Current2.FontSize_NVMDFCursorPositions)
+            NumericUpDownNvmCursorValues.Value = AppSettings.Current2.FontSize_NVMDFCursorValues
 
-            GetNumericFirst().Value = AppSettings.Current2.FontSize_FSupportReactions
-            GetNumericSixth().Value = CDec(AppSettings.Current2.FontSize_FElementEndForces)
-            GetNumericFourth().Value = AppSettings.Current2.FontSize_FEquilibriumCalculations
+            NumericUpDownFSupportReactions.Value = AppSettings.Current2.FontSize_FSupportReactions
+            NumericUpDownFElementEndForces.Value = CDec(AppSettings.Current2.FontSize_FElementEndForces)
+            NumericUpDownFEquilibriumCalculations.Value = AppSettings.Current2.FontSize_FEquilibriumCalculations
 
         End If
 
         'TABA RESULTS ***************************************************************
         If TabID = 7 OrElse TabID = 0 Then
 
-            GetRadioOptionA().Checked = AppSettings.Current2.Results_ElementLocalForcesAsDiagrams
+            RadioButton_ResultsElementLocalForcesAsDiagrams.Checked = AppSettings.Current2.Results_ElementLocalForcesAsDiagrams
             CheckBox_ResultsElementLocalForcesAsValues.Checked = Not AppSettings.Current2.Results_ElementLocalForcesAsDiagrams
-            GetRadioButton1().Checked = AppSettings.Current2.Results_AnalysisReportUseColors
-            GetRadioButton2().Checked = Not AppSettings.Current2.Results_AnalysisReportUseColors
+            RadioButton_ResultsReportUseColors.Checked = AppSettings.Current2.Results_AnalysisReportUseColors
+            RadioButton_ResultsReportNoColors.Checked = Not AppSettings.Current2.Results_AnalysisReportUseColors
 
-            CheckBox_ResultsDRPDisplacements.Checked = AppSettings.Current2.Results_Displacements_Checked
-            CheckBox_ResultsDRPElementLocalForces.Checked = AppSettings.Current2.Results_ElemForces_Checked
-            CheckBox_ResultsDRPConstrReactions.Checked = AppSettings.Current2.Results_ConstrReactions_Checked
+            checkBoxResultsDisplacements.Checked = AppSettings.Current2.Results_Displacements_Checked
+            checkBoxResultsElemForces.Checked = AppSettings.Current2.Results_ElemForces_Checked
+            checkBoxResultsConstrReactions.Checked = AppSettings.Current2.Results_ConstrReactions_Checked
 
-            CheckBox_ResultsDRPModel.Checked = AppSettings.Current2.Results_Model_Checked
-            CheckBox_ResultsDRPNormalForce.Checked = AppSettings.Current2.Results_N_Checked
-            CheckBox_ResultsDRPShearForce.Checked = AppSettings.Current2.Results_V_Checked
-            CheckBox_ResultsDRPBendingMoment.Checked = AppSettings.Current2.Results_M_Checked
-            CheckBox_ResultsDRPDeformedShape.Checked = AppSettings.Current2.Results_D_Checked
+            checkBoxResultsModel.Checked = AppSettings.Current2.Results_Model_Checked
+            checkBoxResultsN.Checked = AppSettings.Current2.Results_N_Checked
+            checkBoxResultsV.Checked = AppSettings.Current2.Results_V_Checked
+            checkBoxResultsM.Checked = AppSettings.Current2.Results_M_Checked
+            checkBoxResultsD.Checked = AppSettings.Current2.Results_D_Checked
 
-            CheckBox_ResultsDRPFreeBodyDiagram.Checked = AppSettings.Current2.Results_FBD_Checked
+            checkBoxResultsFBD.Checked = AppSettings.Current2.Results_FBD_Checked
             ' Converted explicitly because the box holds text.
             TextBox_ResultsDRPPictSize.Text = CStr(AppSettings.Current2.Results_PictSize)
 
@@ -190,7 +190,7 @@ Partial Public Class FrmMain
         ' After the defaults are restored, the info panel, drawing and status bar are refreshed so
         ' they show the new values.
         UpdateInfoPanelVisibility()
-        ViewRenderer.RenderToPictureBox(GetMainPictureBox, AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         SetStatusBarItems()
         '&End: Restore Defaults Settings multiple Forms
     End Sub
@@ -219,10 +219,10 @@ Partial Public Class FrmMain
                 ' Each control here must be paired with the same setting as in
                 ' ApplySettingsToControls. Otherwise a box would show one setting but change
                 ' another.
-                Case ResourceStrings.Lookup(-418963279) : AppSettings.Current2.Program_ShowInfoPanel = GetDebugCheckBox().Checked
-                Case ResourceStrings.Lookup(-418963304) : AppSettings.Current2.DrawGeneral_PanelShowNodeProperties = GetSoundCheckBox().Checked
-                Case ResourceStrings.Lookup(-418963328) : AppSettings.Current2.DrawGeneral_PanelShowElementProperties = GetMusicCheckBox().Checked
-                Case ResourceStrings.Lookup(-418963093) : AppSettings.Current2.DrawGeneral_ShowFrame2DIcon = GetCollisionCheckBox().Checked
+                Case ResourceStrings.Lookup(-418963279) : AppSettings.Current2.Program_ShowInfoPanel = DebugCheckBox.Checked
+                Case ResourceStrings.Lookup(-418963304) : AppSettings.Current2.DrawGeneral_PanelShowNodeProperties = CheckBox_GeneralPanelShowNodeProperties.Checked
+                Case ResourceStrings.Lookup(-418963328) : AppSettings.Current2.DrawGeneral_PanelShowElementProperties = CheckBox_GeneralPanelShowElementProperties.Checked
+                Case ResourceStrings.Lookup(-418963093) : AppSettings.Current2.DrawGeneral_ShowFrame2DIcon = CheckBox_GeneralShowFrame2DIcon.Checked
 
                 Case ResourceStrings.Lookup(-418963131) : AppSettings.Current2.Program_AllowToCheckForUpdates = CheckBox_GeneralProgramAllowToCheckForUpdates.Checked
             End Select
@@ -231,7 +231,7 @@ Partial Public Class FrmMain
             SetStatusBarItems()
 
             UpdateInfoPanelVisibility()
-            ViewRenderer.RenderToPictureBox(GetMainPictureBox, AppState.Scale, AppState.ResultKind)
+            ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         End If
 
     End Sub
@@ -285,7 +285,7 @@ Partial Public Class FrmMain
             ' replaces it.
             e.Cancel = True
             TextBox.Select(0, TextBox.Text.Length)
-            ErrorProvider_FrmMain.SetError(TextBox, ResourceStrings.Lookup(-418963163) & 0.00001)
+            ErrorProvider_FrmMain.SetError(TextBox, ResourceStrings.Lookup(-418963163) & "0.00001")
             TextBox.BackColor = Color.LightCoral
         ElseIf Val(TextBox.Text) > 100000 Then
             e.Cancel = True
@@ -323,15 +323,15 @@ Partial Public Class FrmMain
                 ' whatever the culture. For example, "2.5" gives 2.5. This is why
                 ' OnDecimalTextChanged turns commas into periods.
                 AppSettings.Current2.DrawGeneral_GridSize = Val(TextBox_GeneralGridSize.Text)
-                AnalysisController.ShowStatusMessage(StatusMessageLabel, ResourceStrings.Lookup(-418962860) & AppSettings.Current2.DrawGeneral_GridSize, AnalysisController.MessageKind.Info, 4)
+                AnalysisController.ShowMessage(LblMessages, ResourceStrings.Lookup(-418962860) & AppSettings.Current2.DrawGeneral_GridSize, AnalysisController.MessageKind.Info, 4)
             Case ResourceStrings.Lookup(-418963070) : AppSettings.Current2.DrawGeneral_SnapSize = Val(TextBox_GeneralSnapSize.Text)
-                AnalysisController.ShowStatusMessage(StatusMessageLabel, ResourceStrings.Lookup(-418962884) & AppSettings.Current2.DrawGeneral_SnapSize, AnalysisController.MessageKind.Info, 4)
+                AnalysisController.ShowMessage(LblMessages, ResourceStrings.Lookup(-418962884) & AppSettings.Current2.DrawGeneral_SnapSize, AnalysisController.MessageKind.Info, 4)
             Case ResourceStrings.Lookup(-418962836) : AppSettings.Current2.Results_PictSize = Val(TextBox_ResultsDRPPictSize.Text)
-                AnalysisController.ShowStatusMessage(StatusMessageLabel, ResourceStrings.Lookup(-418962908) & AppSettings.Current2.Results_PictSize, AnalysisController.MessageKind.Info, 4)
+                AnalysisController.ShowMessage(LblMessages, ResourceStrings.Lookup(-418962908) & AppSettings.Current2.Results_PictSize, AnalysisController.MessageKind.Info, 4)
         End Select
 
         ' The model is redrawn on every Leave, even when the box name matches none of the cases.
-        ViewRenderer.RenderToPictureBox(GetMainPictureBox, AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
 
     ''' <summary>
@@ -341,7 +341,7 @@ Partial Public Class FrmMain
         '&Begin: Restore Defaults Settings multiple Forms
         RestoreDefaultSettings(2)
         ' Unlike the general reset, this does not refresh the info panel visibility.
-        ViewRenderer.RenderToPictureBox(GetMainPictureBox, AppState.Scale, AppState.ResultKind)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         SetStatusBarItems()
         '&End: Restore Defaults Settings multiple Forms
     End Sub

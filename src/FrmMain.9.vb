@@ -18,7 +18,7 @@ Partial Public Class FrmMain
 
             Case "Chk_ShowNodes" : AppSettings.Current2.DrawModel_NodShowNodes = Chk_ShowNodes.Checked
             Case "Chk_ShowNodeNumber" : AppSettings.Current2.DrawModel_NodShowNum = Chk_ShowNodeNumber.Checked
-            Case "Chk_NodeABCNum" : AppSettings.Current2.DrawModel_NodABCNumbering = GetShowGridCheckBox.Checked
+            Case "Chk_NodeABCNum" : AppSettings.Current2.DrawModel_NodABCNumbering = Chk_NodeABCNum.Checked
             Case "Chk_ShowNodeConst" : AppSettings.Current2.DrawModel_NodShowConstraints = Chk_ShowNodeConst.Checked
             Case "Chk_ShowNodeX" : AppSettings.Current2.DrawModel_NodShowXCoord = Chk_ShowNodeX.Checked
             Case "Chk_ShowNodeY" : AppSettings.Current2.DrawModel_NodShowYCoord = Chk_ShowNodeY.Checked
@@ -27,7 +27,7 @@ Partial Public Class FrmMain
 
             Case "Chk_ShowELines" : AppSettings.Current2.DrawModel_EleShowLines = Chk_ShowELines.Checked
             Case "Chk_ShowENum" : AppSettings.Current2.DrawModel_EleShowNum = Chk_ShowENum.Checked
-            Case "Chk_ElemABCNum" : AppSettings.Current2.DrawModel_EleABCNumbering = GetShowBoundsCheckBox.Checked
+            Case "Chk_ElemABCNum" : AppSettings.Current2.DrawModel_EleABCNumbering = Chk_ElemABCNum.Checked
             Case "Chk_ShowEHinges" : AppSettings.Current2.DrawModel_EleShowHinges = Chk_ShowEHinges.Checked
             Case "Chk_ShowEOrientation" : AppSettings.Current2.DrawModel_EleShowOrientation = Chk_ShowEOrientation.Checked
             Case "Chk_ShowEMaterials" : AppSettings.Current2.DrawModel_EleShowMaterials = Chk_ShowEMaterials.Checked
@@ -43,12 +43,12 @@ Partial Public Class FrmMain
             Case "Chk_ShowAcceleration" : AppSettings.Current2.DrawModel_AccelShowVectors = Chk_ShowAcceleration.Checked
             Case "Chk_ShowAccelerationValue" : AppSettings.Current2.DrawModel_AccelShowValues = Chk_ShowAccelerationValue.Checked
 
-            Case "Chk_ShowUnits" : AppSettings.Current2.DrawModel_ShowUnitsOnDrawing = GetPauseCheckBox.Checked
+            Case "Chk_ShowUnits" : AppSettings.Current2.DrawModel_ShowUnitsOnDrawing = Chk_ShowUnits.Checked
 
         End Select
 
         '----------------------------------
-        Call ViewRenderer.RenderToPictureBox(Pic_Drawing, AppState.Scale, AppState.ResultKind)
+        Call ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         '----------------------------------
     End Sub
 
@@ -61,8 +61,8 @@ Partial Public Class FrmMain
         '-------------------------------------------------------
         If DoNotUpdateSettingsFromControls Then Exit Sub
         '-------------------------------------------------------
-        AppSettings.Current2.DrawModel_EleWidth = System.Convert.ToInt32(GetZoomUpDown.Value)
-        Call ViewRenderer.RenderToPictureBox(Pic_Drawing, AppState.Scale, AppState.ResultKind)
+        AppSettings.Current2.DrawModel_EleWidth = System.Convert.ToInt32(NumericUpDown_D2MEleWidth.Value)
+        Call ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
 
     ''' <summary>
@@ -99,13 +99,13 @@ Partial Public Class FrmMain
         If DoNotUpdateSettingsFromControls Then Exit Sub
         '-------------------------------------------------------
         AppSettings.Current2.DrawModel_LoadsResultantForcesOption = Chk_ActResForces.Checked
-        Call ViewRenderer.RenderToPictureBox(Pic_Drawing, AppState.Scale, AppState.ResultKind)
+        Call ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
 
     Private Sub ResetModelDefaults(ByVal sender As Object, ByVal e As System.EventArgs)
         ' The restore comes first so that the redraw and the status bar show the restored values.
         Call RestoreDefaultSettings(3)
-        Call ViewRenderer.RenderToPictureBox(Pic_Drawing, AppState.Scale, AppState.ResultKind)
+        Call ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         Call SetStatusBarItems()
     End Sub
 
@@ -114,15 +114,15 @@ Partial Public Class FrmMain
         If DoNotUpdateSettingsFromControls Then Exit Sub
         '-------------------------------------------------------
         Select Case CType(sender, CheckBox).Name
-            Case "Chk_NVMShowLabels" : AppSettings.Current2.DrawNVM_ShowNodalValues = GetCheckBox4.Checked
-            Case "Chk_NVMShowExtremes" : AppSettings.Current2.DrawNVM_ShowMinMaxValues = GetCheckBoxFirst.Checked
-            Case "Chk_NVMShowZeroes" : AppSettings.Current2.DrawNVM_ShowZeroValues = GetCheckBoxSecond.Checked
-            Case "Chk_NVMShowIntermediatePoints" : AppSettings.Current2.DrawNVM_ShowIntermediateValues = GetCheckBox3.Checked
-            Case "Chk_NVMShowIntermediateLines" : AppSettings.Current2.DrawNVM_ShowIntermediateLines = GetCheckBox2.Checked
-            Case "Chk_NVMShowFill" : AppSettings.Current2.DrawNVM_ShowFill = GetCheckBox1.Checked
+            Case "Chk_NVMShowLabels" : AppSettings.Current2.DrawNVM_ShowNodalValues = Chk_NVMShowLabels.Checked
+            Case "Chk_NVMShowExtremes" : AppSettings.Current2.DrawNVM_ShowMinMaxValues = Chk_NVMShowExtremes.Checked
+            Case "Chk_NVMShowZeroes" : AppSettings.Current2.DrawNVM_ShowZeroValues = Chk_NVMShowZeroes.Checked
+            Case "Chk_NVMShowIntermediatePoints" : AppSettings.Current2.DrawNVM_ShowIntermediateValues = Chk_NVMShowIntermediatePoints.Checked
+            Case "Chk_NVMShowIntermediateLines" : AppSettings.Current2.DrawNVM_ShowIntermediateLines = Chk_NVMShowIntermediateLines.Checked
+            Case "Chk_NVMShowFill" : AppSettings.Current2.DrawNVM_ShowFill = Chk_NVMShowFill.Checked
         End Select
         '----------------------------------
-        Call ViewRenderer.RenderToPictureBox(Pic_Drawing, AppState.Scale, AppState.ResultKind)
+        Call ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         '----------------------------------
     End Sub
 
@@ -147,9 +147,9 @@ Partial Public Class FrmMain
                 End If
                 ' The overall sign picture uses the small image list at index 0 or 1. The other
                 ' three pairs share the large list.
-                Pic_signs_All.Image = GetImageListSmall.Images(butNum - 1)
+                Pic_signs_All.Image = imageListSmall.Images(butNum - 1)
             Case "Rad_NVM_Signs_Nn", "Rad_NVM_Signs_Nt"
-                If GetRadioButton8.Checked Then
+                If Rad_NVM_Signs_Nn.Checked Then
                     butNum = 1
                 Else
                     butNum = 2
@@ -157,21 +157,21 @@ Partial Public Class FrmMain
                 ' Each pair owns two slots in the large list. Axial uses indices 0-1, shear 2-3
                 ' and moment 4-5. For example, when the Vh button is checked, butNum is 3 and
                 ' Images(2) is shown.
-                GetPictureBox3.Image = GetImageListLarge.Images(butNum - 1)
+                Pic_signs_N.Image = imageListLarge.Images(butNum - 1)
             Case "Rad_NVM_Signs_Vh", "Rad_NVM_Signs_Vc"
-                If GetRadioButton6.Checked Then
+                If Rad_NVM_Signs_Vh.Checked Then
                     butNum = 3
                 Else
                     butNum = 4
                 End If
-                GetPictureBox2.Image = GetImageListLarge.Images(butNum - 1)
+                Pic_signs_V.Image = imageListLarge.Images(butNum - 1)
             Case "Rad_NVM_Signs_Mt", "Rad_NVM_Signs_Mb"
-                If GetRadioButton4.Checked Then
+                If Rad_NVM_Signs_Mt.Checked Then
                     butNum = 5
                 Else
                     butNum = 6
                 End If
-                GetPictureBox1.Image = GetImageListLarge.Images(butNum - 1)
+                Pic_signs_M.Image = imageListLarge.Images(butNum - 1)
         End Select
 
         ' Only the stored setting and the redraw are held back by the flag. The picture updates
@@ -181,18 +181,18 @@ Partial Public Class FrmMain
             ' Each setting stores True when the first button of its pair is checked. Any other
             ' state, including neither button checked, stores False.
             Case "Rad_NVM_Signs_P", "Rad_NVM_Signs_N" : AppSettings.Current2.DrawNVM_ALLPositiveDirectionBottomFiber = Rad_NVM_Signs_P.Checked
-            Case "Rad_NVM_Signs_Nn", "Rad_NVM_Signs_Nt" : AppSettings.Current2.DrawNVM_AxialPositiveInTension = GetRadioButton8.Checked
-            Case "Rad_NVM_Signs_Vh", "Rad_NVM_Signs_Vc" : AppSettings.Current2.DrawNVM_ShearPositiveClockwise = GetRadioButton6.Checked
-            Case "Rad_NVM_Signs_Mt", "Rad_NVM_Signs_Mb" : AppSettings.Current2.DrawNVM_MomentPositiveBottomFiberTension = GetRadioButton4.Checked
+            Case "Rad_NVM_Signs_Nn", "Rad_NVM_Signs_Nt" : AppSettings.Current2.DrawNVM_AxialPositiveInTension = Rad_NVM_Signs_Nn.Checked
+            Case "Rad_NVM_Signs_Vh", "Rad_NVM_Signs_Vc" : AppSettings.Current2.DrawNVM_ShearPositiveClockwise = Rad_NVM_Signs_Vh.Checked
+            Case "Rad_NVM_Signs_Mt", "Rad_NVM_Signs_Mb" : AppSettings.Current2.DrawNVM_MomentPositiveBottomFiberTension = Rad_NVM_Signs_Mt.Checked
         End Select
         '----------------------------------
-        Call ViewRenderer.RenderToPictureBox(Pic_Drawing, AppState.Scale, AppState.ResultKind)
+        Call ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         '----------------------------------
     End Sub
 
     Private Sub ResetNvmDefaults(ByVal sender As Object, ByVal e As System.EventArgs)
         Call RestoreDefaultSettings(4)
-        Call ViewRenderer.RenderToPictureBox(Pic_Drawing, AppState.Scale, AppState.ResultKind)
+        Call ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         Call SetStatusBarItems()
     End Sub
 
@@ -236,7 +236,7 @@ Partial Public Class FrmMain
             Case "PicColors_Displacements" : AppSettings.Current2.ColorsF_EquilibriumCalculations = ColorPicker.BackColor
         End Select
         '----------------------------------
-        Call ViewRenderer.RenderToPictureBox(Pic_Drawing, AppState.Scale, AppState.ResultKind)
+        Call ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         '----------------------------------
     End Sub
 
@@ -280,7 +280,7 @@ Partial Public Class FrmMain
             Case "Num_ColorsFillTransparencyMm" : AppSettings.Current2.ColorsNVM_FillTransparencyBendingMoment = valueSetter.Value
         End Select
         '----------------------------------
-        Call ViewRenderer.RenderToPictureBox(Pic_Drawing, AppState.Scale, AppState.ResultKind)
+        Call ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         '----------------------------------
     End Sub
 

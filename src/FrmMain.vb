@@ -1,4 +1,4 @@
-Imports MathGeometry
+Imports PelsaNex.MathGeometry
 Imports System.ComponentModel
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
@@ -284,9 +284,9 @@ Partial Public Class FrmMain
         DoNotUpdateSettingsFromControls = False
         ' The greeting wraps the application title between two looked-up strings. The last
         ' argument is passed as a Single, with 10.0F here and 6.0F in ShowRegistrationWelcome.
-        AnalysisController.Splash(GetMessageHost(), ResourceStrings.Lookup(-418971454) & My.Application.Info.Title & ResourceStrings.Lookup(-418971491), AnalysisController.MessageKind.Welcome, 10.0F)
-        ' ApplicationTitle is built once, from the assembly title plus a looked-up suffix.
-        AppState.ApplicationTitle = My.Application.Info.Title & ResourceStrings.Lookup(-418971296)
+        AnalysisController.ShowMessage(LblMessages, ResourceStrings.Lookup(-418971454) & My.Application.Info.Title & ResourceStrings.Lookup(-418971491), AnalysisController.MessageKind.Welcome, 10.0F)
+        ' ProgramTitle is built once, from the assembly title plus a looked-up suffix.
+        AppState.ProgramTitle = My.Application.Info.Title & ResourceStrings.Lookup(-418971296)
     End Sub
 
 #Region "Launching Functions"
@@ -308,7 +308,7 @@ Partial Public Class FrmMain
     End Sub
     Public Sub ShowRegistrationWelcome()
         'Show Welcome message with the registration name
-        AnalysisController.Splash(GetMessageHost(), ResourceStrings.Lookup(-418971308) & My.Settings.Registration_RegistrationName, AnalysisController.MessageKind.Welcome, 6.0F)
+        AnalysisController.ShowMessage(LblMessages, ResourceStrings.Lookup(-418971308) & My.Settings.Registration_RegistrationName, AnalysisController.MessageKind.Welcome, 6.0F)
     End Sub
     ''' <summary>
     ''' Hides the splash screen
@@ -350,7 +350,7 @@ Partial Public Class FrmMain
         End If
         ' Supports, node deactivation, joint loads and node changes all act on existing nodes, so
         ' they stay disabled while the model has no nodes.
-        If ModelAndAnalysis.CurrentModel.GetNumNodes() = 0 Then
+        If ModelAndAnalysis.CurrentModel.NodeCount() = 0 Then
             Me.cmdAddSupports.Enabled = False
             Me.cmdAddSupports.ToolTipText = ResourceStrings.Lookup(-418971173)
             Me.cmdDeActivateNode.Enabled = False
@@ -377,7 +377,7 @@ Partial Public Class FrmMain
         End If
 
         ' Every result command below follows CurrentModel.Analyzed directly. So does the save
-        ' button and menu item returned by GetSaveToolButton and GetSaveMenuItem. They are
+        ' colour-bar button and the results-table menu item. They are
         ' refreshed only when SetToolStripItems runs, so it must be called again after the model
         ' or its analysis state changes.
         Me.cmdComputeAndShowreactions.Enabled = ModelAndAnalysis.CurrentModel.Analyzed
@@ -386,14 +386,14 @@ Partial Public Class FrmMain
         Me.cmdEndShearsAllLoads.Enabled = ModelAndAnalysis.CurrentModel.Analyzed
         Me.cmdEndBMsAllLoads.Enabled = ModelAndAnalysis.CurrentModel.Analyzed
         Me.cmdPrintJRA.Enabled = ModelAndAnalysis.CurrentModel.Analyzed
-        GetSaveToolButton().Enabled = ModelAndAnalysis.CurrentModel.Analyzed
+        BtnColorBar.Enabled = ModelAndAnalysis.CurrentModel.Analyzed
         Me.cmdShowDispatSelectedNodeMonitor.Enabled = ModelAndAnalysis.CurrentModel.Analyzed
         Me.cmdPrintJDR.Enabled = ModelAndAnalysis.CurrentModel.Analyzed
         Me.cmdPrintMPZM.Enabled = ModelAndAnalysis.CurrentModel.Analyzed
         Me.cmdPrintStabilityAnalysisSummary.Enabled = ModelAndAnalysis.CurrentModel.Analyzed
         Me.cmdEndStressesAllLoads.Enabled = ModelAndAnalysis.CurrentModel.Analyzed
         Me.cmdResultsExtra.Enabled = ModelAndAnalysis.CurrentModel.Analyzed
-        GetSaveMenuItem().Enabled = ModelAndAnalysis.CurrentModel.Analyzed
+        MnuResultsTable.Enabled = ModelAndAnalysis.CurrentModel.Analyzed
         ' Only the first seven commands switch tooltips with the analysis state. The other result
         ' commands keep whatever tooltip they already have.
         If Not ModelAndAnalysis.CurrentModel.Analyzed Then
@@ -403,7 +403,7 @@ Partial Public Class FrmMain
             Me.cmdEndShearsAllLoads.ToolTipText = ResourceStrings.Lookup(-418970653)
             Me.cmdEndBMsAllLoads.ToolTipText = ResourceStrings.Lookup(-418970722)
             Me.cmdPrintJRA.ToolTipText = ResourceStrings.Lookup(-418968489)
-            GetSaveToolButton().ToolTipText = ResourceStrings.Lookup(-418968561)
+            BtnColorBar.ToolTipText = ResourceStrings.Lookup(-418968561)
         Else
             Me.cmdComputeAndShowreactions.ToolTipText = ResourceStrings.Lookup(-418968382)
             Me.cmdAnalysisSummary.ToolTipText = ResourceStrings.Lookup(-418968412)
@@ -411,7 +411,7 @@ Partial Public Class FrmMain
             Me.cmdEndShearsAllLoads.ToolTipText = ResourceStrings.Lookup(-418968205)
             Me.cmdEndBMsAllLoads.ToolTipText = ResourceStrings.Lookup(-418954380)
             Me.cmdPrintJRA.ToolTipText = ResourceStrings.Lookup(-418968227)
-            GetSaveToolButton().ToolTipText = ResourceStrings.Lookup(-418968252)
+            BtnColorBar.ToolTipText = ResourceStrings.Lookup(-418968252)
         End If
         ' LoadCaseCount is used here as the index of the current load case. Previous is enabled
         ' only when there is a case before it: at 0 it is off, at 1 or higher it is on.

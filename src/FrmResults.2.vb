@@ -25,56 +25,55 @@ Partial Public Class FrmResults
         Dim YText As String
 
         'Give the columns their headings
-        Me.dgwNodesDisplacements.Columns.Item(0).HeaderText = NodeDisplCol0Text & AlphabetLabel.UnitsName(CurrentModel.Units.Displacement)
-        Me.dgwNodesDisplacements.Columns.Item(1).HeaderText = NodeDisplCol1Text & AlphabetLabel.UnitsName(CurrentModel.Units.Displacement)
-        Me.dgwNodesDisplacements.Columns.Item(2).HeaderText = NodeDisplCol2Text & AlphabetLabel.UnitsName(CurrentModel.Units.Rotation)
+        Me.dgvNodoBeta.Columns.Item(0).HeaderText = NodeDisplCol0Text & AlphabetLabel.UnitSuffix(CurrentModel.Units.Displacement)
+        Me.dgvNodoBeta.Columns.Item(1).HeaderText = NodeDisplCol1Text & AlphabetLabel.UnitSuffix(CurrentModel.Units.Displacement)
+        Me.dgvNodoBeta.Columns.Item(2).HeaderText = NodeDisplCol2Text & AlphabetLabel.UnitSuffix(CurrentModel.Units.Rotation)
         ' Clearing before filling keeps row J - 1 matched to node J.
-        Me.dgwNodesDisplacements.Rows.Clear()
+        Me.dgvNodoBeta.Rows.Clear()
 
         'Fill the DGV
-        For J As Integer = 1 To CurrentModel.NumNodes()
+        For J As Integer = 1 To CurrentModel.NodeCount()
 
             ' Matrix row J - 1 holds node J. Columns 0, 1 and 2 are x, y and rotation.
-            Dim x As Double = UnitConversion.ConvertToBase(CurrentModel.RESULTSNodesDisplacementsMAT.Item(J - 1, 0), QuantityKind.Displacements, CurrentModel.Units)
-            Dim y As Double = UnitConversion.ConvertToBase(CurrentModel.RESULTSNodesDisplacementsMAT.Item(J - 1, 1), QuantityKind.Displacements, CurrentModel.Units)
-            Dim Rz As Double = UnitConversion.ConvertToBase(CurrentModel.RESULTSNodesDisplacementsMAT.Item(J - 1, 2), QuantityKind.Rotations, CurrentModel.Units)
+            Dim x As Double = UnitConversion.ConvertToBase(CurrentModel.RESULTSNodesDisplacementsMAT.Item(J - 1, 0), QuantityKind.Displacement, CurrentModel.Units)
+            Dim y As Double = UnitConversion.ConvertToBase(CurrentModel.RESULTSNodesDisplacementsMAT.Item(J - 1, 1), QuantityKind.Displacement, CurrentModel.Units)
+            Dim Rz As Double = UnitConversion.ConvertToBase(CurrentModel.RESULTSNodesDisplacementsMAT.Item(J - 1, 2), QuantityKind.Rotation, CurrentModel.Units)
 
             XText = NumericMath.FormatFixedDecimals(x, CurrentModel.Decimals.Displacement)
             YText = NumericMath.FormatFixedDecimals(y, CurrentModel.Decimals.Displacement)
             Dim RzText As String = NumericMath.FormatFixedDecimals(Rz, CurrentModel.Decimals.Rotation)
-            ' The node number J is kept as a fourth cell value of the row.
-            Me.dgwNodesDisplacements.Rows.Add(XText, YText, RzText, J)
-            Me.dgwNodesDisplacements.Rows.Item(J - 1).HeaderCell.Value = FormatNodeLabel(J)
+            Me.dgvNodoBeta.Rows.Add(XText, YText, RzText)
+            Me.dgvNodoBeta.Rows.Item(J - 1).HeaderCell.Value = FormatNodeLabel(J)
 
             If CurrentModel.Spring(J - 1).KXStif.GivenValue <> 0 Then
-                Me.dgwNodesDisplacements.Item(0, J - 1).Style.BackColor = My.Settings.App_ColorSpringDOF
+                Me.dgvNodoBeta.Item(0, J - 1).Style.BackColor = My.Settings.App_ColorSpringDOF
             End If
             If CurrentModel.Spring(J - 1).KYStif.GivenValue <> 0 Then
-                Me.dgwNodesDisplacements.Item(1, J - 1).Style.BackColor = My.Settings.App_ColorSpringDOF
+                Me.dgvNodoBeta.Item(1, J - 1).Style.BackColor = My.Settings.App_ColorSpringDOF
             End If
             If CurrentModel.Spring(J - 1).KZStif.GivenValue <> 0 Then
-                Me.dgwNodesDisplacements.Item(2, J - 1).Style.BackColor = My.Settings.App_ColorSpringDOF
+                Me.dgvNodoBeta.Item(2, J - 1).Style.BackColor = My.Settings.App_ColorSpringDOF
             End If
             ' Constraint colours are applied after spring colours, so a DOF that has both shows as
             ' constrained.
             If CurrentModel.Constraint(J - 1).DXCon = True Then
-                Me.dgwNodesDisplacements.Item(0, J - 1).Style.BackColor = My.Settings.App_ColorConstrainedDOF
+                Me.dgvNodoBeta.Item(0, J - 1).Style.BackColor = My.Settings.App_ColorConstrainedDOF
             End If
             If CurrentModel.Constraint(J - 1).DYCon = True Then
-                Me.dgwNodesDisplacements.Item(1, J - 1).Style.BackColor = My.Settings.App_ColorConstrainedDOF
+                Me.dgvNodoBeta.Item(1, J - 1).Style.BackColor = My.Settings.App_ColorConstrainedDOF
             End If
             If CurrentModel.Constraint(J - 1).RZCon = True Then
-                Me.dgwNodesDisplacements.Item(2, J - 1).Style.BackColor = My.Settings.App_ColorConstrainedDOF
+                Me.dgvNodoBeta.Item(2, J - 1).Style.BackColor = My.Settings.App_ColorConstrainedDOF
             End If
 
         Next
 
         'Manage grid rows
-        dgwNodesDisplacements.TopLeftHeaderCell.Value = LANG.LANG_Node
+        dgvNodoBeta.TopLeftHeaderCell.Value = LANG.LANG_Node
         ' Rows are refilled in node order, so any old sort arrow would be misleading.
-        If Not dgwNodesDisplacements.SortedColumn Is Nothing Then dgwNodesDisplacements.SortedColumn.HeaderCell.SortGlyphDirection = SortOrder.None
+        If Not dgvNodoBeta.SortedColumn Is Nothing Then dgvNodoBeta.SortedColumn.HeaderCell.SortGlyphDirection = SortOrder.None
         ' Setting RowCount to 0 empties the grid whenever it holds more than 10 rows.
-        If dgwNodesDisplacements.RowCount > 10 Then dgwNodesDisplacements.RowCount = 0 'Hide tables data if too many rows
+        If dgvNodoBeta.RowCount > 10 Then dgvNodoBeta.RowCount = 0 'Hide tables data if too many rows
 
     End Sub
 
@@ -88,17 +87,17 @@ Partial Public Class FrmResults
         Dim MomText As String
 
         'Manage DGV Columns and rows and headers
-        Me.dgwReactions.Rows.Clear()
+        Me.dgvJointSection.Rows.Clear()
         ' Clearing first keeps RowsCounter in step with the grid's row indices.
-        Me.dgwReactions.Columns.Item(0).HeaderText = ReactionsCol0Text & AlphabetLabel.UnitsName(CurrentModel.Units.Force)
-        Me.dgwReactions.Columns.Item(1).HeaderText = ReactionsCol1Text & AlphabetLabel.UnitsName(CurrentModel.Units.Force)
-        Me.dgwReactions.Columns.Item(2).HeaderText = ReactionsCol2Text & AlphabetLabel.UnitsName(CurrentModel.Units.Moment)
+        Me.dgvJointSection.Columns.Item(0).HeaderText = ReactionsCol0Text & AlphabetLabel.UnitSuffix(CurrentModel.Units.Force)
+        Me.dgvJointSection.Columns.Item(1).HeaderText = ReactionsCol1Text & AlphabetLabel.UnitSuffix(CurrentModel.Units.Force)
+        Me.dgvJointSection.Columns.Item(2).HeaderText = ReactionsCol2Text & AlphabetLabel.UnitSuffix(CurrentModel.Units.Moment)
         Dim J As Integer
-        For J = 1 To CurrentModel.NumNodes()
+        For J = 1 To CurrentModel.NodeCount()
 
-            Dim X As Double = UnitConversion.ConvertToBase(CurrentModel.RESULTSConstraintSpringReactionsMAT.Item(J - 1, 0), QuantityKind.Forces, CurrentModel.Units)
-            Dim Y As Double = UnitConversion.ConvertToBase(CurrentModel.RESULTSConstraintSpringReactionsMAT.Item(J - 1, 1), QuantityKind.Forces, CurrentModel.Units)
-            Dim Mom As Double = UnitConversion.ConvertToBase(CurrentModel.RESULTSConstraintSpringReactionsMAT.Item(J - 1, 2), QuantityKind.Moments, CurrentModel.Units)
+            Dim X As Double = UnitConversion.ConvertToBase(CurrentModel.RESULTSConstraintSpringReactionsMAT.Item(J - 1, 0), QuantityKind.Force, CurrentModel.Units)
+            Dim Y As Double = UnitConversion.ConvertToBase(CurrentModel.RESULTSConstraintSpringReactionsMAT.Item(J - 1, 1), QuantityKind.Force, CurrentModel.Units)
+            Dim Mom As Double = UnitConversion.ConvertToBase(CurrentModel.RESULTSConstraintSpringReactionsMAT.Item(J - 1, 2), QuantityKind.Moment, CurrentModel.Units)
 
             ' A reaction is shown only for a DOF that is constrained or has a nonzero spring.
             ' Other DOFs stay blank, and a node with no such DOF gets no row at all.
@@ -123,38 +122,38 @@ Partial Public Class FrmResults
             ' Rows are numbered by RowsCounter, not by J, because unrestrained nodes are skipped.
             If XText <> String.Empty OrElse YText <> String.Empty OrElse MomText <> String.Empty Then 'only add the row if there is one of the constrained DOF in it
                 RowsCounter += 1
-                dgwReactions.Rows.Add(XText, YText, MomText)
-                dgwReactions.Rows.Item(RowsCounter - 1).HeaderCell.Value = FormatNodeLabel(J)
+                dgvJointSection.Rows.Add(XText, YText, MomText)
+                dgvJointSection.Rows.Item(RowsCounter - 1).HeaderCell.Value = FormatNodeLabel(J)
             End If
 
             ' These colour tests are narrower than the row test above, so whenever one is true a
             ' row has just been added and RowsCounter - 1 points at it.
             If CurrentModel.Spring(J - 1).KXStif.GivenValue <> 0 Then
-                Me.dgwReactions.Item(0, RowsCounter - 1).Style.BackColor = My.Settings.App_ColorSpringDOF
+                Me.dgvJointSection.Item(0, RowsCounter - 1).Style.BackColor = My.Settings.App_ColorSpringDOF
             End If
             If CurrentModel.Spring(J - 1).KYStif.GivenValue <> 0 Then
-                Me.dgwReactions.Item(1, RowsCounter - 1).Style.BackColor = My.Settings.App_ColorSpringDOF
+                Me.dgvJointSection.Item(1, RowsCounter - 1).Style.BackColor = My.Settings.App_ColorSpringDOF
             End If
             If CurrentModel.Spring(J - 1).KZStif.GivenValue <> 0 Then
-                Me.dgwReactions.Item(2, RowsCounter - 1).Style.BackColor = My.Settings.App_ColorSpringDOF
+                Me.dgvJointSection.Item(2, RowsCounter - 1).Style.BackColor = My.Settings.App_ColorSpringDOF
             End If
             If CurrentModel.Constraint(J - 1).DXCon = True Then
-                Me.dgwReactions.Item(0, RowsCounter - 1).Style.BackColor = My.Settings.App_ColorConstrainedDOF
+                Me.dgvJointSection.Item(0, RowsCounter - 1).Style.BackColor = My.Settings.App_ColorConstrainedDOF
             End If
             If CurrentModel.Constraint(J - 1).DYCon = True Then
-                Me.dgwReactions.Item(1, RowsCounter - 1).Style.BackColor = My.Settings.App_ColorConstrainedDOF
+                Me.dgvJointSection.Item(1, RowsCounter - 1).Style.BackColor = My.Settings.App_ColorConstrainedDOF
             End If
             If CurrentModel.Constraint(J - 1).RZCon = True Then
-                Me.dgwReactions.Item(2, RowsCounter - 1).Style.BackColor = My.Settings.App_ColorConstrainedDOF
+                Me.dgvJointSection.Item(2, RowsCounter - 1).Style.BackColor = My.Settings.App_ColorConstrainedDOF
             End If
 
         Next
 
         'End row management
-        dgwReactions.TopLeftHeaderCell.Value = LANG.LANG_Node
-        If Not dgwReactions.SortedColumn Is Nothing Then dgwReactions.SortedColumn.HeaderCell.SortGlyphDirection = SortOrder.None
+        dgvJointSection.TopLeftHeaderCell.Value = LANG.LANG_Node
+        If Not dgvJointSection.SortedColumn Is Nothing Then dgvJointSection.SortedColumn.HeaderCell.SortGlyphDirection = SortOrder.None
         ' Counts the reaction rows actually added, not the nodes.
-        If dgwReactions.RowCount > 10 Then dgwReactions.RowCount = 0 'Hide tables data if too many rows
+        If dgvJointSection.RowCount > 10 Then dgvJointSection.RowCount = 0 'Hide tables data if too many rows
 
     End Sub
 
@@ -174,12 +173,12 @@ Partial Public Class FrmResults
         Dim Column6Value As Double
         ' Results matrix row is ElementCounter - 1. CInt throws for counters beyond the Integer
         ' range.
-        Column1Value = UnitConversion.ConvertToBase(CurrentModel.RESULTSElementLocalForcesMAT.Item(CInt(ElementCounter - 1), 0), QuantityKind.Forces, CurrentModel.Units)
-        Column2Value = UnitConversion.ConvertToBase(CurrentModel.RESULTSElementLocalForcesMAT.Item(CInt(ElementCounter - 1), 1), QuantityKind.Forces, CurrentModel.Units)
-        Column3Value = UnitConversion.ConvertToBase(CurrentModel.RESULTSElementLocalForcesMAT.Item(CInt(ElementCounter - 1), 2), QuantityKind.Moments, CurrentModel.Units)
-        Column4Value = UnitConversion.ConvertToBase(CurrentModel.RESULTSElementLocalForcesMAT.Item(CInt(ElementCounter - 1), 3), QuantityKind.Forces, CurrentModel.Units)
-        Column5Value = UnitConversion.ConvertToBase(CurrentModel.RESULTSElementLocalForcesMAT.Item(CInt(ElementCounter - 1), 4), QuantityKind.Forces, CurrentModel.Units)
-        Column6Value = UnitConversion.ConvertToBase(CurrentModel.RESULTSElementLocalForcesMAT.Item(CInt(ElementCounter - 1), 5), QuantityKind.Moments, CurrentModel.Units)
+        Column1Value = UnitConversion.ConvertToBase(CurrentModel.RESULTSElementLocalForcesMAT.Item(CInt(ElementCounter - 1), 0), QuantityKind.Force, CurrentModel.Units)
+        Column2Value = UnitConversion.ConvertToBase(CurrentModel.RESULTSElementLocalForcesMAT.Item(CInt(ElementCounter - 1), 1), QuantityKind.Force, CurrentModel.Units)
+        Column3Value = UnitConversion.ConvertToBase(CurrentModel.RESULTSElementLocalForcesMAT.Item(CInt(ElementCounter - 1), 2), QuantityKind.Moment, CurrentModel.Units)
+        Column4Value = UnitConversion.ConvertToBase(CurrentModel.RESULTSElementLocalForcesMAT.Item(CInt(ElementCounter - 1), 3), QuantityKind.Force, CurrentModel.Units)
+        Column5Value = UnitConversion.ConvertToBase(CurrentModel.RESULTSElementLocalForcesMAT.Item(CInt(ElementCounter - 1), 4), QuantityKind.Force, CurrentModel.Units)
+        Column6Value = UnitConversion.ConvertToBase(CurrentModel.RESULTSElementLocalForcesMAT.Item(CInt(ElementCounter - 1), 5), QuantityKind.Moment, CurrentModel.Units)
 
         If My.Settings.Results_ElementLocalForcesAsDiagrams Then 'if requested, use the sign convention of the diagrams
             ' One end of each force pair is negated, and the setting picks which end. E.g. with
@@ -209,10 +208,10 @@ Partial Public Class FrmResults
         Dim NodeJ As Long
 
         'Manage headers
-        Me.dgwElemForces.Columns.Item(1).HeaderText = ElemCol1Text & AlphabetLabel.UnitsName(CurrentModel.Units.Force)
-        Me.dgwElemForces.Columns.Item(2).HeaderText = ElemCol2Text & AlphabetLabel.UnitsName(CurrentModel.Units.Force)
-        Me.dgwElemForces.Columns.Item(3).HeaderText = ElemCol3Text & AlphabetLabel.UnitsName(CurrentModel.Units.Moment)
-        Me.dgwElemForces.Rows.Clear()
+        Me.DataGridView6.Columns.Item(1).HeaderText = ElemCol1Text & AlphabetLabel.UnitSuffix(CurrentModel.Units.Force)
+        Me.DataGridView6.Columns.Item(2).HeaderText = ElemCol2Text & AlphabetLabel.UnitSuffix(CurrentModel.Units.Force)
+        Me.DataGridView6.Columns.Item(3).HeaderText = ElemCol3Text & AlphabetLabel.UnitSuffix(CurrentModel.Units.Moment)
+        Me.DataGridView6.Rows.Clear()
 
         ' Two rows per element: end i first, then end j.
         For K As Integer = 1 To CurrentModel.NumELEMENTS
@@ -222,39 +221,39 @@ Partial Public Class FrmResults
 
             resulttextstring = GetElementForceTexts(K) 'the texts of the end forces of the element
 
-            Me.dgwElemForces.Rows.Add(FormatNodeLabel(NodeI), resulttextstring(0), resulttextstring(1), resulttextstring(2))
-            Me.dgwElemForces.Rows.Add(FormatNodeLabel(NodeJ), resulttextstring(3), resulttextstring(4), resulttextstring(5))
+            Me.DataGridView6.Rows.Add(FormatNodeLabel(NodeI), resulttextstring(0), resulttextstring(1), resulttextstring(2))
+            Me.DataGridView6.Rows.Add(FormatNodeLabel(NodeJ), resulttextstring(3), resulttextstring(4), resulttextstring(5))
 
             ' Element K owns rows 2K-2 and 2K-1, e.g. K = 3 uses rows 4 and 5. This holds only
             ' because the rows were cleared and each pass adds exactly two.
-            Me.dgwElemForces.Rows.Item(2 * K - 2).HeaderCell.Value = FormatElementLabel(K) & LANG_i
-            Me.dgwElemForces.Rows.Item(2 * K - 1).HeaderCell.Value = FormatElementLabel(K) & LANG_j
+            Me.DataGridView6.Rows.Item(2 * K - 2).HeaderCell.Value = FormatElementLabel(K) & LANG_i
+            Me.DataGridView6.Rows.Item(2 * K - 1).HeaderCell.Value = FormatElementLabel(K) & LANG_j
 
             ' A hinge colours only the moment cell of that end's row.
             If CurrentModel.Element(K - 1).HingeI Then
-                Me.dgwElemForces.Item(3, 2 * K - 2).Style.BackColor = My.Settings.App_ColorHingeDOF
+                Me.DataGridView6.Item(3, 2 * K - 2).Style.BackColor = My.Settings.App_ColorHingeDOF
             End If
             If CurrentModel.Element(K - 1).HingeJ Then
-                Me.dgwElemForces.Item(3, 2 * K - 1).Style.BackColor = My.Settings.App_ColorHingeDOF
+                Me.DataGridView6.Item(3, 2 * K - 1).Style.BackColor = My.Settings.App_ColorHingeDOF
             End If
 
         Next
 
         'Manage rows
-        dgwElemForces.TopLeftHeaderCell.Value = LANG.LANG_Element & LANG.LANG_SideNoSpace & LANG.LANG_Node
-        If Not dgwElemForces.SortedColumn Is Nothing Then dgwElemForces.SortedColumn.HeaderCell.SortGlyphDirection = SortOrder.None
+        DataGridView6.TopLeftHeaderCell.Value = LANG.LANG_Element & LANG.LANG_SideNoSpace & LANG.LANG_Node
+        If Not DataGridView6.SortedColumn Is Nothing Then DataGridView6.SortedColumn.HeaderCell.SortGlyphDirection = SortOrder.None
         ' Tested on the node count, not on this grid's row count.
-        If CurrentModel.NumNodes() > 10 Then dgwElemForces.RowCount = 0 'Hide tables data if too many rows
+        If CurrentModel.NodeCount() > 10 Then DataGridView6.RowCount = 0 'Hide tables data if too many rows
 
     End Sub
 
-    Private Sub PaintAlternateRowBorders(ByVal sender As System.Object, e As System.Windows.Forms.DataGridViewCellPaintingEventArgs)
+    Private Sub PaintAlternateRowBorders(ByVal sender As System.Object, e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles DataGridView6.CellPainting
         'The two rows of an element are shown as one: odd rows are painted without their top border
         If e.RowIndex / 2 <> Int(e.RowIndex / 2) Then
             e.Paint(e.CellBounds, DataGridViewPaintParts.Background Or DataGridViewPaintParts.Border Or DataGridViewPaintParts.ContentForeground Or DataGridViewPaintParts.ErrorIcon Or DataGridViewPaintParts.Focus Or DataGridViewPaintParts.SelectionBackground)
             ' The 2-pixel bottom line under each odd (j-end) row separates one element's pair of
             ' rows from the next. Handled stops the default painting from drawing over it.
-            ControlPaint.DrawBorder(e.Graphics, e.CellBounds, Me.dgwElemForces.GridColor, 0, ButtonBorderStyle.Solid, Me.dgwElemForces.GridColor, 0, ButtonBorderStyle.Solid, Me.dgwElemForces.GridColor, 0, ButtonBorderStyle.Solid, Me.dgwElemForces.GridColor, 2, ButtonBorderStyle.Solid)
+            ControlPaint.DrawBorder(e.Graphics, e.CellBounds, Me.DataGridView6.GridColor, 0, ButtonBorderStyle.Solid, Me.DataGridView6.GridColor, 0, ButtonBorderStyle.Solid, Me.DataGridView6.GridColor, 0, ButtonBorderStyle.Solid, Me.DataGridView6.GridColor, 2, ButtonBorderStyle.Solid)
             e.Handled = True
         End If
     End Sub
@@ -263,29 +262,29 @@ Partial Public Class FrmResults
 
 #Region "REFRESH TABLES AND HELP"
 
-    Private Sub RefreshDisplacementsGrid(sender As System.Object, e As System.EventArgs) Handles Me.KeyDown, Me.FormClosed
+    Private Sub RefreshDisplacementsGrid(sender As System.Object, e As System.EventArgs) Handles Button67.Click
         FillDisplacementsGrid()
-        If Me.dgwNodesDisplacements.SortedColumn IsNot Nothing Then Me.dgwNodesDisplacements.SortedColumn.HeaderCell.SortGlyphDirection = SortOrder.None
+        If Me.dgvNodoBeta.SortedColumn IsNot Nothing Then Me.dgvNodoBeta.SortedColumn.HeaderCell.SortGlyphDirection = SortOrder.None
 
     End Sub
 
-    Private Sub RefreshReactionsGrid(sender As System.Object, e As System.EventArgs)
+    Private Sub RefreshReactionsGrid(sender As System.Object, e As System.EventArgs) Handles btnSelectJoint.Click
         FillReactionsGrid()
-        If Me.dgwReactions.SortedColumn IsNot Nothing Then Me.dgwReactions.SortedColumn.HeaderCell.SortGlyphDirection = SortOrder.None
+        If Me.dgvJointSection.SortedColumn IsNot Nothing Then Me.dgvJointSection.SortedColumn.HeaderCell.SortGlyphDirection = SortOrder.None
     End Sub
 
     'Help buttons
-    Private Sub ShowDisplacementsHelp(sender As System.Object, e As System.EventArgs)
+    Private Sub ShowDisplacementsHelp(sender As System.Object, e As System.EventArgs) Handles Button68.Click
         Help.ShowHelp(Me.ParentForm, My.Settings.App_HelpFile, HelpNavigator.Topic, SECTION_FRMRESULTS_DISPLACEMENTS)
     End Sub
-    Private Sub ShowReactionsHelp(sender As System.Object, e As System.EventArgs)
+    Private Sub ShowElementForcesHelp(sender As System.Object, e As System.EventArgs) Handles btnHelp.Click
         Help.ShowHelp(Me.ParentForm, My.Settings.App_HelpFile, HelpNavigator.Topic, SECTION_FRMRESULTS_ELEMFORCES)
     End Sub
 
-    Private Sub ShowElementForcesHelp(sender As System.Object, e As System.EventArgs)
+    Private Sub ShowReactionsHelp(sender As System.Object, e As System.EventArgs) Handles Button71.Click
         Help.ShowHelp(Me.ParentForm, My.Settings.App_HelpFile, HelpNavigator.Topic, SECTION_FRMRESULTS_CONSTRAINTSREACTIONS)
     End Sub
-    Private Sub ShowModelHelp(sender As System.Object, e As System.EventArgs)
+    Private Sub ShowModelHelp(sender As System.Object, e As System.EventArgs) Handles Button72.Click
         Help.ShowHelp(Me.ParentForm, My.Settings.App_HelpFile, HelpNavigator.Topic, SECTION_FRMRESULTS_CONFIGURATION)
     End Sub
 
@@ -295,7 +294,7 @@ Partial Public Class FrmResults
 #Region "CONTEXT MENU OPERATIONS"
 
     'Keyboard shortcuts on the grids
-    Private Sub HandleGridKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub HandleGridKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles dgvNodoBeta.KeyDown, dgvJointSection.KeyDown, DataGridView6.KeyDown
 
         Dim dgv As DataGridView = CType(sender, DataGridView)
 
@@ -305,7 +304,7 @@ Partial Public Class FrmResults
             Select Case e.KeyCode
 
                 Case Keys.C 'Copy to clipboard
-                    AnalysisController.DisplayMessageAsLabelTempinStatusStripandForm(lblHelpInfoLabel, LANG_Copied, AnalysisController.MessageKind.Info, 4.0F)
+                    AnalysisController.ShowMessage(Label209, LANG_Copied, AnalysisController.MessageKind.Info, 4.0F)
 
                 Case Keys.A 'Select A
                     dgv.SelectAll()
@@ -315,31 +314,42 @@ Partial Public Class FrmResults
 
         End If
     End Sub
-    Private Sub UpdateCopyMenuState(sender As Object, e As DataGridViewCellMouseEventArgs)
+    Private Sub UpdateCopyMenuState(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvNodoBeta.CellMouseDown, dgvJointSection.CellMouseDown, DataGridView6.CellMouseDown
         Dim dgv As DataGridView = CType(sender, DataGridView)
         ' A header click has index -1. Copy is enabled only when the clicked cell is part of the
         ' selection.
         If e.RowIndex <> -1 AndAlso e.ColumnIndex <> -1 AndAlso dgv.SelectedCells.Contains(dgv.Rows.Item(e.RowIndex).Cells(e.ColumnIndex)) Then
-            mnuCopy.Enabled = True
+            SortToolStripMenuItem11.Enabled = True
         Else
-            mnuCopy.Enabled = False
+            SortToolStripMenuItem11.Enabled = False
         End If
     End Sub
 
     'Main context menu click
-    Private Sub CopyFocusedGridToClipboard(sender As System.Object, e As System.EventArgs)
+    Private Sub CopyFocusedGridToClipboard(sender As System.Object, e As System.EventArgs) Handles SortToolStripMenuItem11.Click
 
         ' Only the grid that has focus is copied; when none has focus nothing happens.
-        If Me.dgwNodesDisplacements.Focused Then
-            CopyDgvSelectionToClipboard(dgwNodesDisplacements)
-        ElseIf Me.dgwElemForces.Focused Then
-            CopyDgvSelectionToClipboard(dgwElemForces)
-        ElseIf Me.dgwReactions.Focused Then
-            CopyDgvSelectionToClipboard(dgwReactions)
+        If Me.dgvNodoBeta.Focused Then
+            CopyDgvSelectionToClipboard(dgvNodoBeta)
+        ElseIf Me.DataGridView6.Focused Then
+            CopyDgvSelectionToClipboard(DataGridView6)
+        ElseIf Me.dgvJointSection.Focused Then
+            CopyDgvSelectionToClipboard(dgvJointSection)
         End If
 
     End Sub
 
+    'Copy the selected cells of a grid to the clipboard
+    Private Sub CopyDgvSelectionToClipboard(ByVal dgv As DataGridView)
+        If dgv.GetCellCount(DataGridViewElementStates.Selected) > 0 Then
+            Try
+                Clipboard.SetDataObject(dgv.GetClipboardContent)
+                AnalysisController.ShowMessage(Label209, LANG_Copied, AnalysisController.MessageKind.Info, 4.0F)
+            Catch ex As System.Runtime.InteropServices.ExternalException
+                AnalysisController.ShowMessage(Label209, ex.Message, AnalysisController.MessageKind.Error, 4.0F)
+            End Try
+        End If
+    End Sub
 
 #End Region
 
@@ -357,25 +367,25 @@ Partial Public Class FrmResults
                 Dim fileName As String = saveDialog.FileName
                 Try
                     ' RichTextBox.SaveFile with only a path writes rich text format.
-                    rtbResultsReport.SaveFile(saveDialog.FileName)
-                    AnalysisController.DisplayMessageAsLabelTempinStatusStripandForm(lblHelpInfoLabel, ResourceStrings.Lookup(-418953361) & IO.Path.GetFileName(fileName) & ResourceStrings.Lookup(-418954650), AnalysisController.MessageKind.Info, 4.0F)
+                    RichTextBox5.SaveFile(saveDialog.FileName)
+                    AnalysisController.ShowMessage(Label209, ResourceStrings.Lookup(-418953361) & IO.Path.GetFileName(fileName) & ResourceStrings.Lookup(-418954650), AnalysisController.MessageKind.Info, 4.0F)
                 Catch ex As Exception
                     ' A failed save is reported both in a message box and in the status label.
                     MsgBox(ResourceStrings.Lookup(-418954680) & ex.Message, MsgBoxStyle.Critical)
-                    AnalysisController.DisplayMessageAsLabelTempinStatusStripandForm(lblHelpInfoLabel, ResourceStrings.Lookup(-418954680) & ex.Message, AnalysisController.MessageKind.Error, 4.0F)
+                    AnalysisController.ShowMessage(Label209, ResourceStrings.Lookup(-418954680) & ex.Message, AnalysisController.MessageKind.Error, 4.0F)
                 End Try
             End If
         End If
     End Sub
 
-    Private Sub OnSaveResultsClick(sender As System.Object, e As System.EventArgs)
+    Private Sub OnSaveResultsClick(sender As System.Object, e As System.EventArgs) Handles Button70.Click
         SaveResultsToFile()
     End Sub
 
 #End Region
 
 #Region "CHANGE DECIMALS AND PRECISION, REFRESH RESULTS TABLE AND COLORS"
-    Public Sub SortAllDGVByValue(ByVal sender As Object, ByVal e As DataGridViewSortCompareEventArgs)
+    Public Sub SortAllDGVByValue(ByVal sender As Object, ByVal e As DataGridViewSortCompareEventArgs) Handles dgvNodoBeta.SortCompare, dgvJointSection.SortCompare
         Try
             'get values as double for comparison 
             Dim CellVal1 As String
@@ -412,37 +422,37 @@ Partial Public Class FrmResults
         End Try
     End Sub
 
-    Private Sub ReloadResultsView(sender As System.Object, e As System.EventArgs)
+    Private Sub ReloadResultsView(sender As System.Object, e As System.EventArgs) Handles Button73.Click
         BuildResultsReport()
     End Sub
 
     'Store the state of the results check boxes in the settings
-    Private Sub OnResultsCheckBoxChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnResultsCheckBoxChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox23.CheckedChanged, CheckBox24.CheckedChanged, CheckBox25.CheckedChanged, CheckBox26.CheckedChanged, CheckBox27.CheckedChanged, CheckBox28.CheckedChanged, CheckBox29.CheckedChanged, CheckBox30.CheckedChanged, CheckBox31.CheckedChanged
         ' Suppresses saving and the status message while the check boxes are set up during
         ' loading.
         If Not JustLoadedForm Then
             ' Dispatches on the control name, so each box must keep a distinct Name.
             Select Case CType(sender, CheckBox).Name
-                Case Me.chbDispl.Name : My.Settings.Results_Displacements_Checked = Me.chbDispl.Checked
-                Case Me.chbForces.Name : My.Settings.Results_ElemForces_Checked = Me.chbForces.Checked
-                Case Me.chkReactions.Name : My.Settings.Results_ConstrReactions_Checked = Me.chkReactions.Checked
-                Case Me.chbModel.Name : My.Settings.Results_Model_Checked = Me.chbModel.Checked
-                Case Me.chbN.Name : My.Settings.Results_N_Checked = Me.chbN.Checked
-                Case Me.chbV.Name : My.Settings.Results_V_Checked = Me.chbV.Checked
-                Case Me.chbM.Name : My.Settings.Results_M_Checked = Me.chbM.Checked
-                Case Me.chbD.Name : My.Settings.Results_D_Checked = Me.chbD.Checked
-                Case Me.ChkFBD.Name : My.Settings.Results_FBD_Checked = Me.ChkFBD.Checked
+                Case Me.CheckBox31.Name : My.Settings.Results_Displacements_Checked = Me.CheckBox31.Checked
+                Case Me.CheckBox30.Name : My.Settings.Results_ElemForces_Checked = Me.CheckBox30.Checked
+                Case Me.CheckBox29.Name : My.Settings.Results_ConstrReactions_Checked = Me.CheckBox29.Checked
+                Case Me.CheckBox23.Name : My.Settings.Results_Model_Checked = Me.CheckBox23.Checked
+                Case Me.CheckBox24.Name : My.Settings.Results_N_Checked = Me.CheckBox24.Checked
+                Case Me.CheckBox25.Name : My.Settings.Results_V_Checked = Me.CheckBox25.Checked
+                Case Me.CheckBox26.Name : My.Settings.Results_M_Checked = Me.CheckBox26.Checked
+                Case Me.CheckBox27.Name : My.Settings.Results_D_Checked = Me.CheckBox27.Checked
+                Case Me.CheckBox28.Name : My.Settings.Results_FBD_Checked = Me.CheckBox28.Checked
             End Select
-            AnalysisController.DisplayMessageAsLabelTempinStatusStripandForm(lblHelpInfoLabel, LANG_DisplayParameterApplied, AnalysisController.MessageKind.Info, 4.0F)
+            AnalysisController.ShowMessage(Label209, LANG_DisplayParameterApplied, AnalysisController.MessageKind.Info, 4.0F)
         End If
     End Sub
 
-    Private Sub OnAnalysisReportColorsChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnAnalysisReportColorsChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton22.CheckedChanged
 
         If Not JustLoadedForm Then
 
-            My.Settings.Results_AnalysisReportUseColors = Me.chbUseColors.Checked
-            AnalysisController.DisplayMessageAsLabelTempinStatusStripandForm(lblHelpInfoLabel, LANG_DisplayParameterApplied, AnalysisController.MessageKind.Info, 4.0F)
+            My.Settings.Results_AnalysisReportUseColors = Me.RadioButton22.Checked
+            AnalysisController.ShowMessage(Label209, LANG_DisplayParameterApplied, AnalysisController.MessageKind.Info, 4.0F)
 
         End If
 
@@ -452,13 +462,13 @@ Partial Public Class FrmResults
 
 #Region "Picture size in model report window, checking text entered for errors"
     'MANAGE PICTURE SIZE
-    Private Sub OnPictureSizeKeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnPictureSizeKeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles TextBox29.KeyDown
         With CType(sender, TextBox)
             ' While an error is shown, the next key press clears the bad text and the error before
             ' anything else.
-            If ErrProviderPictureSize.GetError(CType(sender, TextBox)) <> String.Empty Then
+            If RTFerror.GetError(CType(sender, TextBox)) <> String.Empty Then
                 .Text = String.Empty
-                ErrProviderPictureSize.SetError(CType(sender, TextBox), String.Empty)
+                RTFerror.SetError(CType(sender, TextBox), String.Empty)
                 .BackColor = SystemColors.Window
                 e.Handled = True
             End If
@@ -470,32 +480,32 @@ Partial Public Class FrmResults
             End If
         End With
     End Sub
-    Private Sub ValidatePictureSizeText(sender As System.Object, e As CancelEventArgs)
+    Private Sub ValidatePictureSizeText(sender As System.Object, e As CancelEventArgs) Handles TextBox29.Validating
         With CType(sender, TextBox)
             ' Accepts only whole numbers from 600 to 1400, e.g. "800" passes while "800.5" and
             ' "1500" fail. Cancel keeps the focus in the box.
             If IsNumeric(.Text) = False OrElse Val(.Text) < 600 OrElse Val(.Text) > 1400 OrElse Val(.Text) <> Int(Val(.Text)) Then
                 e.Cancel = True
                 .Select(0, .Text.Length)
-                ErrProviderPictureSize.SetError(CType(sender, TextBox), LANG.LANG_ErrInputMustBeAWholeNumBetween & 600 & LANG.LANG_And & 1400)
+                RTFerror.SetError(CType(sender, TextBox), LANG.LANG_ErrInputMustBeAWholeNumBetween & 600 & LANG.LANG_And & 1400)
                 .BackColor = Color.LightCoral
                 ErrorInTxt = True
             End If
         End With
     End Sub
     'VALIDATE ENTRY ON TEXT ENTERED
-    Private Sub ApplyPictureSize(sender As System.Object, e As System.EventArgs)
+    Private Sub ApplyPictureSize(sender As System.Object, e As System.EventArgs) Handles TextBox29.Validated
         With CType(sender, TextBox)
-            ErrProviderPictureSize.SetError(CType(sender, TextBox), String.Empty)
+            RTFerror.SetError(CType(sender, TextBox), String.Empty)
             .BackColor = SystemColors.Window
             ' Validated runs only after Validating was not cancelled, so the text here is a whole
             ' number from 600 to 1400.
-            My.Settings.Results_PictSize = CInt(Val(txtPictSize.Text))
+            My.Settings.Results_PictSize = CInt(Val(TextBox29.Text))
             ' The status message appears only when the size differs from the last accepted value.
-            If txtPictSize.Text <> ValidatedTxtValue Then
-                AnalysisController.DisplayMessageAsLabelTempinStatusStripandForm(Me.lblHelpInfoLabel, LANG.LANG_ModelReportPictSizeIs & My.Settings.Results_PictSize, AnalysisController.MessageKind.Info, 4.0F)
+            If TextBox29.Text <> ValidatedTxtValue Then
+                AnalysisController.ShowMessage(Me.Label209, LANG.LANG_ModelReportPictSizeIs & My.Settings.Results_PictSize, AnalysisController.MessageKind.Info, 4.0F)
             End If
-            ValidatedTxtValue = CInt(Val(txtPictSize.Text))
+            ValidatedTxtValue = CInt(Val(TextBox29.Text))
             ErrorInTxt = False
         End With
     End Sub
@@ -504,15 +514,15 @@ Partial Public Class FrmResults
 
 #Region "TAB PAGES"
 
-    Private Sub OnDisplacementsTabShown(sender As System.Object, e As System.EventArgs)
+    Private Sub OnDisplacementsTabShown(sender As System.Object, e As System.EventArgs) Handles TabPage10.Enter
         FillDisplacementsGrid()
     End Sub
 
-    Private Sub OnElementForcesTabShown(sender As System.Object, e As System.EventArgs)
+    Private Sub OnElementForcesTabShown(sender As System.Object, e As System.EventArgs) Handles TabPage13.Enter
         FillElementForcesGrid()
     End Sub
 
-    Private Sub OnReactionsTabShown(sender As System.Object, e As System.EventArgs)
+    Private Sub OnReactionsTabShown(sender As System.Object, e As System.EventArgs) Handles TabPage11.Enter
         FillReactionsGrid()
     End Sub
 

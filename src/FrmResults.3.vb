@@ -44,10 +44,10 @@ Partial Public Class FrmResults
         ' change in one loop but not the other, the measured width no longer fits the printed
         ' cells.
         MaxStringLength = 0
-        For i = 1 To CInt(ModelAndAnalysis.CurrentModel.NumberOfNodes())
-            ValueAsString1 = NumericMath.FormatFixedDecimals(UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSNodesDisplacementsMAT.Item(i - 1, 0), QuantityKind.epForce, ModelAndAnalysis.CurrentModel.Units), ModelAndAnalysis.CurrentModel.Decimals.Displacement)
-            ValueAsString2 = NumericMath.FormatFixedDecimals(UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSNodesDisplacementsMAT.Item(i - 1, 1), QuantityKind.epForce, ModelAndAnalysis.CurrentModel.Units), ModelAndAnalysis.CurrentModel.Decimals.Displacement)
-            ValueAsString3 = NumericMath.FormatFixedDecimals(UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSNodesDisplacementsMAT.Item(i - 1, 2), QuantityKind.epMoment, ModelAndAnalysis.CurrentModel.Units), ModelAndAnalysis.CurrentModel.Decimals.Rotation)
+        For i = 1 To CInt(ModelAndAnalysis.CurrentModel.NodeCount())
+            ValueAsString1 = NumericMath.FormatFixedDecimals(UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSNodesDisplacementsMAT.Item(i - 1, 0), QuantityKind.Displacement, ModelAndAnalysis.CurrentModel.Units), ModelAndAnalysis.CurrentModel.Decimals.Displacement)
+            ValueAsString2 = NumericMath.FormatFixedDecimals(UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSNodesDisplacementsMAT.Item(i - 1, 1), QuantityKind.Displacement, ModelAndAnalysis.CurrentModel.Units), ModelAndAnalysis.CurrentModel.Decimals.Displacement)
+            ValueAsString3 = NumericMath.FormatFixedDecimals(UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSNodesDisplacementsMAT.Item(i - 1, 2), QuantityKind.Rotation, ModelAndAnalysis.CurrentModel.Units), ModelAndAnalysis.CurrentModel.Decimals.Rotation)
             MaxStringLength = Math.Max(MaxStringLength, Math.Max(ValueAsString1.Length, ValueAsString2.Length))
             MaxStringLength = Math.Max(MaxStringLength, ValueAsString3.Length)
         Next
@@ -60,16 +60,16 @@ Partial Public Class FrmResults
         NumbersWidth = Math.Max(MaxStringLength + 2, 18)
 
         AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, "node number".PadLeft(NumbersWidth) & _
-                             ("UX (+→) " & AlphabetLabel.Convert_SIUnitToUnit(ModelAndAnalysis.CurrentModel.Units.Displacement)).PadLeft(NumbersWidth) & _
-                             ("UY (+↑) " & AlphabetLabel.Convert_SIUnitToUnit(ModelAndAnalysis.CurrentModel.Units.Displacement)).PadLeft(NumbersWidth) & _
-                             ("RZ (+)  " & AlphabetLabel.Convert_SIUnitToUnit(ModelAndAnalysis.CurrentModel.Units.Rotation)).PadLeft(NumbersWidth) _
+                             ("UX (+→) " & AlphabetLabel.UnitSuffix(ModelAndAnalysis.CurrentModel.Units.Displacement)).PadLeft(NumbersWidth) & _
+                             ("UY (+↑) " & AlphabetLabel.UnitSuffix(ModelAndAnalysis.CurrentModel.Units.Displacement)).PadLeft(NumbersWidth) & _
+                             ("RZ (+)  " & AlphabetLabel.UnitSuffix(ModelAndAnalysis.CurrentModel.Units.Rotation)).PadLeft(NumbersWidth) _
                              , FONT_UnderBolded, BlackColor, TransparentColor, HorizontalAlignment.Left, True)
 
 
-        For i = 1 To CInt(ModelAndAnalysis.CurrentModel.NumberOfNodes())
-            Dim UX As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSNodesDisplacementsMAT.Item(i - 1, 0), QuantityKind.epForce, ModelAndAnalysis.CurrentModel.Units)
-            Dim UY As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSNodesDisplacementsMAT.Item(i - 1, 1), QuantityKind.epForce, ModelAndAnalysis.CurrentModel.Units)
-            Dim RZ As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSNodesDisplacementsMAT.Item(i - 1, 2), QuantityKind.epMoment, ModelAndAnalysis.CurrentModel.Units)
+        For i = 1 To CInt(ModelAndAnalysis.CurrentModel.NodeCount())
+            Dim UX As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSNodesDisplacementsMAT.Item(i - 1, 0), QuantityKind.Displacement, ModelAndAnalysis.CurrentModel.Units)
+            Dim UY As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSNodesDisplacementsMAT.Item(i - 1, 1), QuantityKind.Displacement, ModelAndAnalysis.CurrentModel.Units)
+            Dim RZ As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSNodesDisplacementsMAT.Item(i - 1, 2), QuantityKind.Rotation, ModelAndAnalysis.CurrentModel.Units)
 
             StringAUX = ModelAndAnalysis.FormatNodeLabel(i)
 
@@ -146,25 +146,23 @@ Partial Public Class FrmResults
         MyRichTextBox.AppendText(vbCrLf)
 
         If AppSettings.Current2().Results_AnalysisReportUseColors Then
-            ' Only this legend honours ChkHideColorLegend; the reaction and element legends are
-            ' written whenever report colours are on.
-            If ChkHideColorLegend.Checked = False Then
-                AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, "Text color code: ", SmallFont, BlackColor, TransparentColor, HorizontalAlignment.Left, True)
+            ' Like the reaction and element legends, this legend is written whenever report
+            ' colours are on.
+            AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, "Text color code: ", SmallFont, BlackColor, TransparentColor, HorizontalAlignment.Left, True)
 
-                AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, "non-constrained DOF", SmallFont, BlackColor, TransparentColor, HorizontalAlignment.Left, False)
+            AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, "non-constrained DOF", SmallFont, BlackColor, TransparentColor, HorizontalAlignment.Left, False)
 
-                HighlightColor = AppSettings.Current2().App_ColorConstrainedDOF
-                AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, ", constrained DOF ", SmallFont, BlackColor, HighlightColor, HorizontalAlignment.Left, False)
+            HighlightColor = AppSettings.Current2().App_ColorConstrainedDOF
+            AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, ", constrained DOF ", SmallFont, BlackColor, HighlightColor, HorizontalAlignment.Left, False)
 
-                AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, "and", SmallFont, BlackColor, TransparentColor, HorizontalAlignment.Left, False)
+            AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, "and", SmallFont, BlackColor, TransparentColor, HorizontalAlignment.Left, False)
 
-                HighlightColor = AppSettings.Current2().App_ColorSpringDOF
-                AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, " spring DOF.", SmallFont, BlackColor, HighlightColor, HorizontalAlignment.Left, False)
-                MyRichTextBox.AppendText(vbCrLf)
-            End If
+            HighlightColor = AppSettings.Current2().App_ColorSpringDOF
+            AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, " spring DOF.", SmallFont, BlackColor, HighlightColor, HorizontalAlignment.Left, False)
+            MyRichTextBox.AppendText(vbCrLf)
         End If
 
-        If ModelAndAnalysis.CurrentModel.NumberOfNodes() > 10 Then
+        If ModelAndAnalysis.CurrentModel.NodeCount() > 10 Then
             Stop
         End If
 
@@ -201,10 +199,10 @@ Partial Public Class FrmResults
         MaxStringLength = 0
         ' The widths are measured over every node, including nodes whose reactions are left blank
         ' below, so a large value at a free DOF can still widen the columns.
-        For i = 1 To CInt(ModelAndAnalysis.CurrentModel.NumberOfNodes())
-            ValueAsString1 = NumericMath.FormatFixedDecimals(UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSConstraintSpringReactionsMAT.Item(i - 1, 0), QuantityKind.epDisplacement, ModelAndAnalysis.CurrentModel.Units), ModelAndAnalysis.CurrentModel.Decimals.Force)
-            ValueAsString2 = NumericMath.FormatFixedDecimals(UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSConstraintSpringReactionsMAT.Item(i - 1, 1), QuantityKind.epDisplacement, ModelAndAnalysis.CurrentModel.Units), ModelAndAnalysis.CurrentModel.Decimals.Force)  'passing displacement to get the force as this way is easier
-            ValueAsString3 = NumericMath.FormatFixedDecimals(UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSConstraintSpringReactionsMAT.Item(i - 1, 2), QuantityKind.epRotation, ModelAndAnalysis.CurrentModel.Units), ModelAndAnalysis.CurrentModel.Decimals.Moment)
+        For i = 1 To CInt(ModelAndAnalysis.CurrentModel.NodeCount())
+            ValueAsString1 = NumericMath.FormatFixedDecimals(UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSConstraintSpringReactionsMAT.Item(i - 1, 0), QuantityKind.Force, ModelAndAnalysis.CurrentModel.Units), ModelAndAnalysis.CurrentModel.Decimals.Force)
+            ValueAsString2 = NumericMath.FormatFixedDecimals(UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSConstraintSpringReactionsMAT.Item(i - 1, 1), QuantityKind.Force, ModelAndAnalysis.CurrentModel.Units), ModelAndAnalysis.CurrentModel.Decimals.Force)
+            ValueAsString3 = NumericMath.FormatFixedDecimals(UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSConstraintSpringReactionsMAT.Item(i - 1, 2), QuantityKind.Moment, ModelAndAnalysis.CurrentModel.Units), ModelAndAnalysis.CurrentModel.Decimals.Moment)
             MaxStringLength = Math.Max(MaxStringLength, Math.Max(ValueAsString1.Length, ValueAsString2.Length))
             MaxStringLength = Math.Max(ValueAsString3.Length, MaxStringLength)
         Next
@@ -213,18 +211,18 @@ Partial Public Class FrmResults
         NumbersWidth = Math.Max(MaxStringLength + 2, 18)
 
         AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, "node number".PadLeft(NumbersWidth) & _
-                             ("FX (+→) " & AlphabetLabel.Convert_SIUnitToUnit(ModelAndAnalysis.CurrentModel.Units.Force)).PadLeft(NumbersWidth) & _
-                             ("FY (+↑) " & AlphabetLabel.Convert_SIUnitToUnit(ModelAndAnalysis.CurrentModel.Units.Force)).PadLeft(NumbersWidth) & _
-                             ("MZ (+)  " & AlphabetLabel.Convert_SIUnitToUnit(ModelAndAnalysis.CurrentModel.Units.Moment)).PadLeft(NumbersWidth) _
+                             ("FX (+→) " & AlphabetLabel.UnitSuffix(ModelAndAnalysis.CurrentModel.Units.Force)).PadLeft(NumbersWidth) & _
+                             ("FY (+↑) " & AlphabetLabel.UnitSuffix(ModelAndAnalysis.CurrentModel.Units.Force)).PadLeft(NumbersWidth) & _
+                             ("MZ (+)  " & AlphabetLabel.UnitSuffix(ModelAndAnalysis.CurrentModel.Units.Moment)).PadLeft(NumbersWidth) _
                              , FONT_UnderBolded, BlackColor, TransparentColor, HorizontalAlignment.Left, True)
 
         Dim ValueAsString_FX As String
         Dim ValueAsString_FY As String
         Dim ValueAsString_MZ As String
-        For i = 1 To CInt(ModelAndAnalysis.CurrentModel.NumberOfNodes())
-            Dim FX As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSConstraintSpringReactionsMAT.Item(i - 1, 0), QuantityKind.epDisplacement, ModelAndAnalysis.CurrentModel.Units)
-            Dim FY As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSConstraintSpringReactionsMAT.Item(i - 1, 1), QuantityKind.epDisplacement, ModelAndAnalysis.CurrentModel.Units)  'passing displacement to get the force as this way is easier
-            Dim MZ As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSConstraintSpringReactionsMAT.Item(i - 1, 2), QuantityKind.epRotation, ModelAndAnalysis.CurrentModel.Units)
+        For i = 1 To CInt(ModelAndAnalysis.CurrentModel.NodeCount())
+            Dim FX As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSConstraintSpringReactionsMAT.Item(i - 1, 0), QuantityKind.Force, ModelAndAnalysis.CurrentModel.Units)
+            Dim FY As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSConstraintSpringReactionsMAT.Item(i - 1, 1), QuantityKind.Force, ModelAndAnalysis.CurrentModel.Units)
+            Dim MZ As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSConstraintSpringReactionsMAT.Item(i - 1, 2), QuantityKind.Moment, ModelAndAnalysis.CurrentModel.Units)
 
             StringAUX = ModelAndAnalysis.FormatNodeLabel(i)
 
@@ -315,8 +313,7 @@ Partial Public Class FrmResults
 
         MyRichTextBox.AppendText(vbCrLf)
 
-        ' This legend is written whenever colours are on, whatever the state of
-        ' ChkHideColorLegend.
+        ' This legend is written whenever colours are on.
         If AppSettings.Current2().Results_AnalysisReportUseColors Then
             AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, "Text color code: ", SmallFont, BlackColor, TransparentColor, HorizontalAlignment.Left, True)
 
@@ -333,17 +330,17 @@ Partial Public Class FrmResults
 
         ' This blank line is added whether or not the legend was written.
         MyRichTextBox.AppendText(vbCrLf)
-        If ModelAndAnalysis.CurrentModel.NumberOfNodes() > 10 Then
+        If ModelAndAnalysis.CurrentModel.NodeCount() > 10 Then
             Stop
         End If
 
     End Sub
 
     ''' <summary>
-    ''' Writes two lines per element. The first line holds the label, NY_i, NY_j and VZ_i. The
-    ''' second line is underlined and holds the label with "BOT", VZ_j, MZ_i and MZ_j, so each
-    ''' element's pair of lines closes with an underline. The VZ_i cell is highlighted for a hinge
-    ''' at end i, and the MZ_j cell for a hinge at end j.
+    ''' Writes two lines per element in the columns NY, VZ and MZ. The first line holds the label,
+    ''' NY_i, VZ_i and MZ_i. The second line is underlined and holds the label with "BOT", NY_j,
+    ''' VZ_j and MZ_j, so each element's pair of lines closes with an underline. The MZ_i cell is
+    ''' highlighted for a hinge at end i, and the MZ_j cell for a hinge at end j.
     ''' </summary>
     Public Sub AddElementEndForcesToRichTextBox(ByVal MyRichTextBox As RichTextBox, ByVal MainFontSize As Integer, ByVal SmallFontSize As Integer)
 
@@ -365,19 +362,19 @@ Partial Public Class FrmResults
 
         AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, "FORCES AT ELEMENTS:" & vbCrLf, FONTLined, BlackColor, TransparentColor, HorizontalAlignment.Left, True)
 
-        Dim NYValueI As String
-        Dim NYValueJ As String
-        Dim VZValueI As String
-        Dim VZValueJ As String
-        Dim MZValueI As String
-        Dim MZValueJ As String
+        Dim NValueI As String
+        Dim VValueI As String
+        Dim MValueI As String
+        Dim NValueJ As String
+        Dim VValueJ As String
+        Dim MValueJ As String
 
         Dim MaxStringLength As Integer
         MaxStringLength = 0
         For i = 1 To CInt(ModelAndAnalysis.CurrentModel.NumELEMENTS)
             Dim arrayAUX() As String
             ' GetElementForceTexts is expected to return at least six strings, read below in the
-            ' order NY_i, NY_j, VZ_i, VZ_j, MZ_i, MZ_j. It is called again for each element when
+            ' order NY_i, VZ_i, MZ_i, NY_j, VZ_j, MZ_j. It is called again for each element when
             ' the rows are written.
             arrayAUX = GetElementForceTexts(i)
             MaxStringLength = Math.Max(MaxStringLength, Math.Max(arrayAUX(0).Length, arrayAUX(1).Length))
@@ -392,9 +389,9 @@ Partial Public Class FrmResults
         NumbersWidth = Math.Max(MaxStringLength + 2, 18)
 
         AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, ("ELEM.#").PadLeft(NumbersWidth) & _
-                             ("NY_i (+→) " & AlphabetLabel.Convert_SIUnitToUnit(ModelAndAnalysis.CurrentModel.Units.Force)).PadLeft(NumbersWidth) & _
-                             ("NY_j (+→) " & AlphabetLabel.Convert_SIUnitToUnit(ModelAndAnalysis.CurrentModel.Units.Force)).PadLeft(NumbersWidth) & _
-                             ("MZ (+)  " & AlphabetLabel.Convert_SIUnitToUnit(ModelAndAnalysis.CurrentModel.Units.Moment)).PadLeft(NumbersWidth) _
+                             ("NY (+→) " & AlphabetLabel.UnitSuffix(ModelAndAnalysis.CurrentModel.Units.Force)).PadLeft(NumbersWidth) & _
+                             ("VZ (+)  " & AlphabetLabel.UnitSuffix(ModelAndAnalysis.CurrentModel.Units.Force)).PadLeft(NumbersWidth) & _
+                             ("MZ (+)  " & AlphabetLabel.UnitSuffix(ModelAndAnalysis.CurrentModel.Units.Moment)).PadLeft(NumbersWidth) _
                              , FONT_UnderBolded, BlackColor, TransparentColor, HorizontalAlignment.Left, True)
 
         Dim StringAUX As String
@@ -404,22 +401,22 @@ Partial Public Class FrmResults
             ' PadLeft counts the tab as a single character, so this label lines up by character
             ' count, not by its displayed width.
             StringAUX = ModelAndAnalysis.FormatElementLabel(i) & vbTab
-            NYValueI = ArrayAUX(0)
-            NYValueJ = ArrayAUX(1)
-            VZValueI = ArrayAUX(2)
-            VZValueJ = ArrayAUX(3)
-            MZValueI = ArrayAUX(4)
-            MZValueJ = ArrayAUX(5)
+            NValueI = ArrayAUX(0)
+            VValueI = ArrayAUX(1)
+            MValueI = ArrayAUX(2)
+            NValueJ = ArrayAUX(3)
+            VValueJ = ArrayAUX(4)
+            MValueJ = ArrayAUX(5)
             AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, StringAUX.PadLeft(NumbersWidth), _
                                  FONT_NotLined, BlackColor, TransparentColor, HorizontalAlignment.Left, True)
 
-            AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, NYValueI.PadLeft(NumbersWidth), _
+            AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, NValueI.PadLeft(NumbersWidth), _
                                  FONT_NotLined, BlackColor, TransparentColor, HorizontalAlignment.Left, False)
 
-            AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, NYValueJ.PadLeft(NumbersWidth), _
+            AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, VValueI.PadLeft(NumbersWidth), _
                                  FONT_NotLined, BlackColor, TransparentColor, HorizontalAlignment.Left, False)
 
-            ' Only the VZ_i cell on the first line reflects HingeI; the hinge at end j is shown on
+            ' Only the MZ_i cell on the first line reflects HingeI; the hinge at end j is shown on
             ' the MZ_j cell of the second line.
             If ModelAndAnalysis.CurrentModel.Element(i - 1).HingeI = False Then
                 HighlightColor = TransparentColor
@@ -429,17 +426,17 @@ Partial Public Class FrmResults
             If AppSettings.Current2().Results_AnalysisReportUseColors = False Then
                 HighlightColor = TransparentColor
             End If
-            AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, VZValueI.PadLeft(NumbersWidth), _
+            AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, MValueI.PadLeft(NumbersWidth), _
                                  FONT_NotLined, BlackColor, HighlightColor, HorizontalAlignment.Left, False)
 
             StringAUX = ModelAndAnalysis.FormatElementLabel(i) & "BOT"
             AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, StringAUX.PadLeft(NumbersWidth), _
                                  FONT_Underlined, BlackColor, TransparentColor, HorizontalAlignment.Left, True)
 
-            AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, VZValueJ.PadLeft(NumbersWidth), _
+            AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, NValueJ.PadLeft(NumbersWidth), _
                                  FONT_Underlined, BlackColor, TransparentColor, HorizontalAlignment.Left, False)
 
-            AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, MZValueI.PadLeft(NumbersWidth), _
+            AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, VValueJ.PadLeft(NumbersWidth), _
                                  FONT_Underlined, BlackColor, TransparentColor, HorizontalAlignment.Left, False)
 
             If ModelAndAnalysis.CurrentModel.Element(i - 1).HingeJ = False Then
@@ -450,7 +447,7 @@ Partial Public Class FrmResults
             If AppSettings.Current2().Results_AnalysisReportUseColors = False Then
                 HighlightColor = TransparentColor
             End If
-            AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, MZValueJ.PadLeft(NumbersWidth), _
+            AlphabetLabel.AddTextToRichTextBox(MyRichTextBox, MValueJ.PadLeft(NumbersWidth), _
                                  FONT_Underlined, BlackColor, HighlightColor, HorizontalAlignment.Left, False)
         Next
 
@@ -494,7 +491,7 @@ Partial Public Class FrmResults
 
         MyRichTextBox.AppendText(vbCrLf)
 
-        If ModelAndAnalysis.CurrentModel.NumberOfNodes() > 10 Then
+        If ModelAndAnalysis.CurrentModel.NodeCount() > 10 Then
             MyBase.Dispose()
         End If
 

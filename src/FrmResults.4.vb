@@ -5,6 +5,12 @@ Partial Public Class FrmResults
 
     ' Public Variables, Objects, and Events as Declarations
 
+    ' The tabs of FrmMain's settings panel that ApplySettingsToControls refreshes.
+    Private Enum WindowsSection
+        Windows_FontsSizeBold = 6
+        Windows_ResultPanels = 7
+    End Enum
+
     ' Drawing and FormatRTF methods
 
     Private Sub BuildResultsReport()
@@ -33,30 +39,30 @@ Partial Public Class FrmResults
             ' Refresh repaints the form now, so the wait message shows before the long build runs
             ' on the UI thread.
             Cursor.Current = Cursors.WaitCursor
-            AnalysisController.ShowMessage(Results_Message_Label, ResourceStrings.Lookup(-418929287), AnalysisController.MessageKind.Information, 4.0F)
+            AnalysisController.ShowMessage(Label209, ResourceStrings.Lookup(-418929287), AnalysisController.MessageKind.Information, 4.0F)
             Refresh()
 
             TBox.Text = String.Empty
-            AlphabetLabel.FormatRTF_AddLine(TBox, ResourceStrings.Lookup(-418929337),
+            AlphabetLabel.AddTextToRichTextBox(TBox, ResourceStrings.Lookup(-418929337),
                      TextBoxFontBold, TextBoxFontColor, TextBoxBackColor, HorizontalAlignment.Left, False)
-            AlphabetLabel.FormatRTF_AddLine(TBox, ResourceStrings.Lookup(-418929381) & AppUtilities.GetProductNameAndVersion() & ResourceStrings.Lookup(-418929398),
+            AlphabetLabel.AddTextToRichTextBox(TBox, ResourceStrings.Lookup(-418929381) & AppUtilities.GetProductNameAndVersion() & ResourceStrings.Lookup(-418929398),
                      TextBoxFont, TextBoxFontColor, TextBoxBackColor, HorizontalAlignment.Left, True)
-            AlphabetLabel.FormatRTF_AddLine(TBox, ResourceStrings.Lookup(-418929406) & Date.Today.ToString(ResourceStrings.Lookup(-418929175)) & ResourceStrings.Lookup(-418947107),
+            AlphabetLabel.AddTextToRichTextBox(TBox, ResourceStrings.Lookup(-418929406) & Date.Today.ToString(ResourceStrings.Lookup(-418929175)) & ResourceStrings.Lookup(-418947107),
                      TextBoxFont, TextBoxFontColor, TextBoxBackColor, HorizontalAlignment.Left, True)
-            AlphabetLabel.FormatRTF_AddLine(TBox, Now.ToLongTimeString & ResourceStrings.Lookup(-418953302), TextBoxFont,
+            AlphabetLabel.AddTextToRichTextBox(TBox, Now.ToLongTimeString & ResourceStrings.Lookup(-418953302), TextBoxFont,
                      TextBoxFontColor, TextBoxBackColor, HorizontalAlignment.Left, False)
 
             'Add results to TextBox
-            If Results_Displacements_CheckBox.Checked = True Then AddNodeDisplacementsToRichTextBox(TBox, FontSize1, FontSize2)
-            If Results_ConstrReactions_CheckBox.Checked = True Then AddSupportReactionsToRichTextBox(TBox, FontSize1, FontSize2)
-            If Results_ElemForces_CheckBox.Checked = True Then AddElementEndForcesToRichTextBox(TBox, FontSize1, FontSize2)
+            If CheckBox31.Checked = True Then AddNodeDisplacementsToRichTextBox(TBox, FontSize1, FontSize2)
+            If CheckBox29.Checked = True Then AddSupportReactionsToRichTextBox(TBox, FontSize1, FontSize2)
+            If CheckBox30.Checked = True Then AddElementEndForcesToRichTextBox(TBox, FontSize1, FontSize2)
             TBox.AppendText(ResourceStrings.Lookup(-418953302))
             TBox.AppendText(ResourceStrings.Lookup(-418953302))
             TBox.AppendText(ResourceStrings.Lookup(-418953302))
 
             'Draw and add diagrams to TextBox
             Dim ImageDrawingTarget As New PictureBox
-            Dim ModelBounds As TwoDPoint() = ModelAndAnalysis.CurrentModel.GetModelBoundsXY()
+            Dim ModelBounds As TwoDPoint() = ModelAndAnalysis.CurrentModel.BoundingBoxCorners()
             Dim Pt1 As TwoDPoint = ModelBounds(0), Pt2 As TwoDPoint = ModelBounds(1) 'Bounding box
             Dim dX As Double = Pt2.X - Pt1.X
             Dim dY As Double = Pt2.Y - Pt1.Y
@@ -117,49 +123,50 @@ Partial Public Class FrmResults
             Next
             ' The report is built in an off-screen box and copied in one assignment, so the
             ' visible box changes only once.
-            Me.Results_RichTextBox.Rtf = TBox.Rtf
+            Me.RichTextBox5.Rtf = TBox.Rtf
 
             TBox.Dispose()
 
             Cursor.Current = Cursors.Default
-            Results_Message_Label.Visible = False
+            Label209.Visible = False
 
         Catch ex As Exception
             MsgBox(ResourceStrings.Lookup(-418929183) & ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
-            AnalysisController.ShowMessage(Results_Message_Label, ResourceStrings.Lookup(-418929243) & ex.Message, AnalysisController.MessageKind.Error, 4.0F)
+            AnalysisController.ShowMessage(Label209, ResourceStrings.Lookup(-418929243) & ex.Message, AnalysisController.MessageKind.Error, 4.0F)
         End Try
 
-        If ModelAndAnalysis.CurrentModel.GetModelSize() > 10 Then MyBase.Dispose()
+        If ModelAndAnalysis.CurrentModel.NodeCount() > 10 Then MyBase.Dispose()
 
     End Sub
 
-    Private Sub OnCloseClicked(sender As Object, e As EventArgs)
-        MyBase.Dispose()
+    Private Sub OnCloseClicked(sender As Object, e As EventArgs) Handles btnExit15.Click, btnExitJoint.Click, btnExitJointSection.Click, Button74.Click
+        ' Close, not Dispose, so that FormClosed passes the settings back to the main window.
+        Me.Close()
     End Sub
 
     ' Form Loading and Export to Clipboard methods
 
     Public Sub MakeControlsFromSettings()
-        Results_NodeDispl_InBkColor_Box.BackColor = AppSettings.Current2().App_ColorConstrainedDOF
-        Results_NodeDispl_FreeHingedSpringDOF_Box.BackColor = AppSettings.Current2().App_ColorSpringDOF
-        Results_Reactions_InBkColor_Box.BackColor = AppSettings.Current2().App_ColorConstrainedDOF
-        Results_Reactions_FreeHingedSpring_Box.BackColor = AppSettings.Current2().App_ColorSpringDOF
-        Results_Reactions_Hinged_Box.BackColor = AppSettings.Current2().App_ColorHingeDOF
-        Results_ElemForces_LocalAsDiagrams_Radio.Checked = AppSettings.Current2().Results_ElementLocalForcesAsDiagrams
+        Label182.BackColor = AppSettings.Current2().App_ColorConstrainedDOF
+        Label186.BackColor = AppSettings.Current2().App_ColorSpringDOF
+        Label208.BackColor = AppSettings.Current2().App_ColorConstrainedDOF
+        Label210.BackColor = AppSettings.Current2().App_ColorSpringDOF
+        Label205.BackColor = AppSettings.Current2().App_ColorHingeDOF
+        RadioButton19.Checked = AppSettings.Current2().Results_ElementLocalForcesAsDiagrams
         ' Each radio pair gets opposite values, so exactly one of the pair is checked.
-        Results_ElemForces_LocalNumeric_Radio.Checked = Not AppSettings.Current2().Results_ElementLocalForcesAsDiagrams
-        Results_UseColors_AnalysisReport.Checked = AppSettings.Current2().Results_AnalysisReportUseColors
-        Results_NoColors_AnalysisReport.Checked = Not AppSettings.Current2().Results_AnalysisReportUseColors
-        Results_Displacements_CheckBox.Checked = AppSettings.Current2().Results_Displacements_Checked
-        Results_ConstrReactions_CheckBox.Checked = AppSettings.Current2().Results_ConstrReactions_Checked
-        Results_ElemForces_CheckBox.Checked = AppSettings.Current2().Results_ElemForces_Checked
-        Results_Model_CheckBox.Checked = AppSettings.Current2().Results_Model_Checked
-        Results_N_CheckBox.Checked = AppSettings.Current2().Results_N_Checked
-        Results_V_CheckBox.Checked = AppSettings.Current2().Results_V_Checked
-        Results_M_CheckBox.Checked = AppSettings.Current2().Results_M_Checked
-        Results_D_CheckBox.Checked = AppSettings.Current2().Results_D_Checked
-        Results_FBD_CheckBox.Checked = AppSettings.Current2().Results_FBD_Checked
-        Results_PictSizeCombo.Text = AppSettings.Current2().Results_PictSize
+        RadioButton20.Checked = Not AppSettings.Current2().Results_ElementLocalForcesAsDiagrams
+        RadioButton22.Checked = AppSettings.Current2().Results_AnalysisReportUseColors
+        RadioButton21.Checked = Not AppSettings.Current2().Results_AnalysisReportUseColors
+        CheckBox31.Checked = AppSettings.Current2().Results_Displacements_Checked
+        CheckBox29.Checked = AppSettings.Current2().Results_ConstrReactions_Checked
+        CheckBox30.Checked = AppSettings.Current2().Results_ElemForces_Checked
+        CheckBox23.Checked = AppSettings.Current2().Results_Model_Checked
+        CheckBox24.Checked = AppSettings.Current2().Results_N_Checked
+        CheckBox25.Checked = AppSettings.Current2().Results_V_Checked
+        CheckBox26.Checked = AppSettings.Current2().Results_M_Checked
+        CheckBox27.Checked = AppSettings.Current2().Results_D_Checked
+        CheckBox28.Checked = AppSettings.Current2().Results_FBD_Checked
+        TextBox29.Text = AppSettings.Current2().Results_PictSize
         UpdateElementForcesView()
         Dim IIndex As Integer
         If AppSettings.Current2().DrawNVM_AxialPositiveInTension = True Then
@@ -169,54 +176,54 @@ Partial Public Class FrmResults
         End If
         ' IIndex is one-based and ImageList is zero-based. The pairs are 0/1 axial, 2/3 shear and
         ' 4/5 moment. For example, clockwise shear gives IIndex 3, which is Images(2).
-        Results_NvmParam_AxialDir_Pic.Image = Results_NvmParam_DirectionsManualMode_Pics.Images(IIndex - 1)
+        PictureBox11.Image = ilsResults.Images(IIndex - 1)
         If AppSettings.Current2().DrawNVM_ShearPositiveClockwise = True Then
             IIndex = 3
         Else
             IIndex = 4
         End If
-        Results_NvmParam_ShearDir_Pic.Image = Results_NvmParam_DirectionsManualMode_Pics.Images(IIndex - 1)
+        PictureBox101.Image = ilsResults.Images(IIndex - 1)
         If AppSettings.Current2().DrawNVM_MomentPositiveBottomFiberTension = True Then
             IIndex = 5
         Else
             IIndex = 6
         End If
-        Results_NvmParam_MomentDir_Pic.Image = Results_NvmParam_DirectionsManualMode_Pics.Images(IIndex - 1)
+        PictureBox100.Image = ilsResults.Images(IIndex - 1)
     End Sub
 
     Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' Restore initial checkbox status
 
-        Me.Text = AppState.ApplicationTextTitle & ResourceStrings.Lookup(-418929025)
+        Me.Text = AppState.ProgramTitle & ResourceStrings.Lookup(-418929025)
         MakeControlsFromSettings()
 
         'Get initial grid texts
-        NodeDisplCol0Text = Results_NodeDispl_Grid.Columns(0).HeaderText
-        NodeDisplCol1Text = Results_NodeDispl_Grid.Columns(1).HeaderText
-        NodeDisplCol2Text = Results_NodeDispl_Grid.Columns(2).HeaderText
+        NodeDisplCol0Text = dgvNodoBeta.Columns(0).HeaderText
+        NodeDisplCol1Text = dgvNodoBeta.Columns(1).HeaderText
+        NodeDisplCol2Text = dgvNodoBeta.Columns(2).HeaderText
 
-        ReactionsCol0Text = Results_Reactions_Grid.Columns(0).HeaderText
-        ReactionsCol1Text = Results_Reactions_Grid.Columns(1).HeaderText
-        ReactionsCol2Text = Results_Reactions_Grid.Columns(2).HeaderText
+        ReactionsCol0Text = dgvJointSection.Columns(0).HeaderText
+        ReactionsCol1Text = dgvJointSection.Columns(1).HeaderText
+        ReactionsCol2Text = dgvJointSection.Columns(2).HeaderText
 
-        ElemCol1Text = Results_ElemForces_Grid.Columns(1).HeaderText
-        ElemCol2Text = Results_ElemForces_Grid.Columns(2).HeaderText
-        ElemCol3Text = Results_ElemForces_Grid.Columns(3).HeaderText
+        ElemCol1Text = DataGridView6.Columns(1).HeaderText
+        ElemCol2Text = DataGridView6.Columns(2).HeaderText
+        ElemCol3Text = DataGridView6.Columns(3).HeaderText
 
         ' From here on, OnElementForcesToggled and BuildResultsReport no longer return early.
         JustLoadedForm = False
 
-        If ModelAndAnalysis.CurrentModel.GetModelSize() > 10 Then
-            AppHost.GetInstance().GetMainForm().Dispose()
+        If ModelAndAnalysis.CurrentModel.NodeCount() > 10 Then
+            My.Forms.FrmMain.Dispose()
         End If
 
     End Sub
 
     Private Sub OnFormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
 
-        AppHost.GetInstance().GetMainForm().ApplySettingsToControls(WindowsSection.Windows_ResultPanels)
-        AppHost.GetInstance().GetMainForm().ApplySettingsToControls(WindowsSection.Windows_FontsSizeBold)
+        My.Forms.FrmMain.ApplySettingsToControls(WindowsSection.Windows_ResultPanels)
+        My.Forms.FrmMain.ApplySettingsToControls(WindowsSection.Windows_FontsSizeBold)
         MyBase.Dispose()
 
     End Sub
@@ -245,34 +252,34 @@ Partial Public Class FrmResults
     ''' The grids are filled before the report is built. The main drawing is rendered last, after
     ''' the report has drawn its diagrams.
     ''' </summary>
-    Public Sub PopulateAllFormElementsAndDraw()
+    Public Sub PopulateAllFormElementsAndDraw() Handles Me.Shown
         FillDisplacementsGrid()
         FillElementForcesGrid()
         FillReactionsGrid()
         BuildResultsReport()
-        ViewRenderer.RenderToPictureBox(AppHost.GetInstance().GetMainForm().DrawingPictureBox, AppState.Scale, AppState.ResultKind)
-        If ModelAndAnalysis.CurrentModel.GetModelSize() > 10 Then Stop
+        ViewRenderer.RenderToPictureBox(My.Forms.FrmMain.PbxDrawing, AppState.Scale, AppState.ResultKind)
+        If ModelAndAnalysis.CurrentModel.NodeCount() > 10 Then Stop
     End Sub
 
     Private Sub UpdateElementForcesView()
         ' Exactly one of the two NVM radios is visible, chosen by the saved setting. Refresh
         ' repaints the one shown.
         If AppSettings.Current2().Results_ElementLocalForcesAsDiagrams = True Then
-            Results_NvmParam_Value_Radio.Visible = False
-            Results_NvmParam_Diagrams_Radio.Visible = True
-            Results_NvmParam_Diagrams_Radio.Refresh()
+            Panel9.Visible = False
+            Panel10.Visible = True
+            Panel10.Refresh()
         Else
-            Results_NvmParam_Value_Radio.Visible = True
-            Results_NvmParam_Value_Radio.Refresh()
-            Results_NvmParam_Diagrams_Radio.Visible = False
+            Panel9.Visible = True
+            Panel9.Refresh()
+            Panel10.Visible = False
         End If
     End Sub
 
-    Private Sub OnElementForcesToggled(sender As Object, e As EventArgs)
+    Private Sub OnElementForcesToggled(sender As Object, e As EventArgs) Handles RadioButton19.CheckedChanged
         If JustLoadedForm = True Then Exit Sub
         ' The setting must be written first because UpdateElementForcesView reads the setting, not
         ' the radio.
-        AppSettings.Current2().Results_ElementLocalForcesAsDiagrams = Results_ElemForces_LocalAsDiagrams_Radio.Checked
+        AppSettings.Current2().Results_ElementLocalForcesAsDiagrams = RadioButton19.Checked
         UpdateElementForcesView()
         FillElementForcesGrid()
     End Sub

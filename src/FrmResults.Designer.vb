@@ -275,25 +275,25 @@ Partial Class FrmResults
         DataGridViewCellStyle1.Format = "E6"
         DataGridViewCellStyle1.NullValue = Nothing
         Me.Column31.DefaultCellStyle = DataGridViewCellStyle1
-        Me.Column31.HeaderText = "Ux (m)"
+        Me.Column31.HeaderText = "NY"
         Me.Column31.Name = "Column31"
         Me.Column31.ReadOnly = True
         Me.Column31.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
-        Me.Column31.ToolTipText = "Ux (m)"
+        Me.Column31.ToolTipText = "NY"
         Me.Column31.Width = 110
         'Column32
-        Me.Column32.HeaderText = "Uy (m)"
+        Me.Column32.HeaderText = "VZ"
         Me.Column32.Name = "Column32"
         Me.Column32.ReadOnly = True
         Me.Column32.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
-        Me.Column32.ToolTipText = "Uy (m)"
+        Me.Column32.ToolTipText = "VZ"
         Me.Column32.Width = 110
         'Column33
-        Me.Column33.HeaderText = "Rotation (rad)"
+        Me.Column33.HeaderText = "MZ"
         Me.Column33.Name = "Column33"
         Me.Column33.ReadOnly = True
         Me.Column33.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
-        Me.Column33.ToolTipText = "Rotation (rad)"
+        Me.Column33.ToolTipText = "MZ"
         Me.Column33.Width = 110
         'ContextMenuStrip10
         Me.ContextMenuStrip10.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SortToolStripMenuItem11})
@@ -441,22 +441,22 @@ Partial Class FrmResults
         Me.dgvNodoBeta.Size = New System.Drawing.Size(608, 456)
         Me.dgvNodoBeta.TabIndex = 1
         'Columna2
-        Me.Columna2.HeaderText = "Joint"
+        Me.Columna2.HeaderText = "UX"
         Me.Columna2.Name = "Columna2"
         Me.Columna2.ReadOnly = True
-        Me.Columna2.ToolTipText = "Joint Number"
+        Me.Columna2.ToolTipText = "UX"
         Me.Columna2.Width = 135
         'Column37
-        Me.Column37.HeaderText = "Coordinate (x, y)"
+        Me.Column37.HeaderText = "UY"
         Me.Column37.Name = "Column37"
         Me.Column37.ReadOnly = True
-        Me.Column37.ToolTipText = "Joint Coordinates in m"
+        Me.Column37.ToolTipText = "UY"
         Me.Column37.Width = 135
         'Column27
-        Me.Column27.HeaderText = "Support"
+        Me.Column27.HeaderText = "RZ"
         Me.Column27.Name = "Column27"
         Me.Column27.ReadOnly = True
-        Me.Column27.ToolTipText = "Joint Support Conditions"
+        Me.Column27.ToolTipText = "RZ"
         Me.Column27.Width = 135
         'Label209
         Me.Label209.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -865,22 +865,22 @@ Partial Class FrmResults
         'HelpProvider1
         Me.HelpProvider1.HelpNamespace = "ObmeVexHelp.chm"
         'Column34
-        Me.Column34.HeaderText = "Joint"
+        Me.Column34.HeaderText = "FX"
         Me.Column34.Name = "Column34"
         Me.Column34.ReadOnly = True
-        Me.Column34.ToolTipText = "Joint Number"
+        Me.Column34.ToolTipText = "FX"
         Me.Column34.Width = 135
         'Column28
-        Me.Column28.HeaderText = "Coordinate (x, y)"
+        Me.Column28.HeaderText = "FY"
         Me.Column28.Name = "Column28"
         Me.Column28.ReadOnly = True
-        Me.Column28.ToolTipText = "Joint Coordinates in m"
+        Me.Column28.ToolTipText = "FY"
         Me.Column28.Width = 135
         'Column29
-        Me.Column29.HeaderText = "Support"
+        Me.Column29.HeaderText = "MZ"
         Me.Column29.Name = "Column29"
         Me.Column29.ReadOnly = True
-        Me.Column29.ToolTipText = "Joint Support Conditions"
+        Me.Column29.ToolTipText = "MZ"
         Me.Column29.Width = 135
         'FrmResults
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -925,4 +925,81 @@ Partial Class FrmResults
         Me.ResumeLayout(False)
 
     End Sub
+
+    Friend WithEvents TabPage13 As System.Windows.Forms.TabPage
+    Friend WithEvents btnExitJoint As System.Windows.Forms.Button
+    Friend WithEvents btnHelp As System.Windows.Forms.Button
+    Friend WithEvents Panel9 As System.Windows.Forms.Panel
+    Friend WithEvents PictureBox15 As System.Windows.Forms.PictureBox
+    Friend WithEvents Panel10 As System.Windows.Forms.Panel
+    Friend WithEvents PictureBox11 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox101 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox100 As System.Windows.Forms.PictureBox
+    Friend WithEvents RadioButton20 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton19 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label216 As System.Windows.Forms.Label
+    Friend WithEvents Label217 As System.Windows.Forms.Label
+    Friend WithEvents Label218 As System.Windows.Forms.Label
+    Friend WithEvents DataGridView6 As System.Windows.Forms.DataGridView
+    Friend WithEvents Column30 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column31 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column32 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column33 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ContextMenuStrip10 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents SortToolStripMenuItem11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label205 As System.Windows.Forms.Label
+    Friend WithEvents TabPage10 As System.Windows.Forms.TabPage
+    Friend WithEvents PictureBox14 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label204 As System.Windows.Forms.Label
+    Friend WithEvents Button68 As System.Windows.Forms.Button
+    Friend WithEvents btnExit15 As System.Windows.Forms.Button
+    Friend WithEvents Label188 As System.Windows.Forms.Label
+    Friend WithEvents Label187 As System.Windows.Forms.Label
+    Friend WithEvents Label186 As System.Windows.Forms.Label
+    Friend WithEvents Label182 As System.Windows.Forms.Label
+    Friend WithEvents Button67 As System.Windows.Forms.Button
+    Friend WithEvents dgvNodoBeta As System.Windows.Forms.DataGridView
+    Friend WithEvents Columna2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column37 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column27 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Label209 As System.Windows.Forms.Label
+    Friend WithEvents TabControl4 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage11 As System.Windows.Forms.TabPage
+    Friend WithEvents Button71 As System.Windows.Forms.Button
+    Friend WithEvents PictureBox16 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label213 As System.Windows.Forms.Label
+    Friend WithEvents Label212 As System.Windows.Forms.Label
+    Friend WithEvents Label211 As System.Windows.Forms.Label
+    Friend WithEvents Label210 As System.Windows.Forms.Label
+    Friend WithEvents Label208 As System.Windows.Forms.Label
+    Friend WithEvents btnSelectJoint As System.Windows.Forms.Button
+    Friend WithEvents btnExitJointSection As System.Windows.Forms.Button
+    Friend WithEvents dgvJointSection As System.Windows.Forms.DataGridView
+    Friend WithEvents TabPage12 As System.Windows.Forms.TabPage
+    Friend WithEvents Button74 As System.Windows.Forms.Button
+    Friend WithEvents Label215 As System.Windows.Forms.Label
+    Friend WithEvents Button73 As System.Windows.Forms.Button
+    Friend WithEvents Label214 As System.Windows.Forms.Label
+    Friend WithEvents TextBox29 As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBox28 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox27 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox26 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox25 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox24 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox23 As System.Windows.Forms.CheckBox
+    Friend WithEvents Button72 As System.Windows.Forms.Button
+    Friend WithEvents CheckBox29 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox30 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox31 As System.Windows.Forms.CheckBox
+    Friend WithEvents RadioButton21 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton22 As System.Windows.Forms.RadioButton
+    Friend WithEvents Button70 As System.Windows.Forms.Button
+    Friend WithEvents RichTextBox5 As System.Windows.Forms.RichTextBox
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents ilsResults As System.Windows.Forms.ImageList
+    Friend WithEvents RTFerror As System.Windows.Forms.ErrorProvider
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
+    Friend WithEvents Column34 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column28 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column29 As System.Windows.Forms.DataGridViewTextBoxColumn
 End Class

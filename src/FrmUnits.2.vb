@@ -7,26 +7,26 @@ Partial Public Class FrmUnits
     ''' set just before is parsed and held within the control's Minimum and Maximum.
     ''' </summary>
     Private Sub SaveDecimalSettings()
-        ModelAndAnalysis.CurrentModel.Decimals.Coordinates = nudCoordinates.Value
-        ModelAndAnalysis.CurrentModel.Decimals.Acceleration = nudAcceleration.Value
-        ModelAndAnalysis.CurrentModel.Decimals.ElasticModulus = nudElasticModulus.Value
-        ModelAndAnalysis.CurrentModel.Decimals.Density = nudDensity.Value
-        ModelAndAnalysis.CurrentModel.Decimals.Area = nudArea.Value
-        ModelAndAnalysis.CurrentModel.Decimals.MomentOfInertia = nudMomentOfInertia.Value
-        ModelAndAnalysis.CurrentModel.Decimals.SectionDims = nudSectionDimensions.Value
-        ModelAndAnalysis.CurrentModel.Decimals.Stiffness = nudStiffness.Value
-        ModelAndAnalysis.CurrentModel.Decimals.RotationalStiffness = nudRotationalStiffness.Value
-        ModelAndAnalysis.CurrentModel.Decimals.Force = nudForce.Value
-        ModelAndAnalysis.CurrentModel.Decimals.Moment = nudMoment.Value
-        ModelAndAnalysis.CurrentModel.Decimals.DistributedLoad = nudDistributedLoad.Value
-        ModelAndAnalysis.CurrentModel.Decimals.Angle = nudAngle.Value
-        ModelAndAnalysis.CurrentModel.Decimals.Length1 = nudLength.Value
-        ModelAndAnalysis.CurrentModel.Decimals.Volume = nudVolume.Value
-        ModelAndAnalysis.CurrentModel.Decimals.Mass = nudMass.Value
+        ModelAndAnalysis.CurrentModel.Decimals.Coordinates = NumStep.Value
+        ModelAndAnalysis.CurrentModel.Decimals.Acceleration = Label88.Value
+        ModelAndAnalysis.CurrentModel.Decimals.ElasticModulus = TxT_dposy_a1_inf2.Value
+        ModelAndAnalysis.CurrentModel.Decimals.Density = TxT_dposy_a1_inf3.Value
+        ModelAndAnalysis.CurrentModel.Decimals.Area = TxT_dposy_sx_inf3.Value
+        ModelAndAnalysis.CurrentModel.Decimals.MomentOfInertia = TxT_dposy_a1_inf.Value
+        ModelAndAnalysis.CurrentModel.Decimals.SectionDims = TxT_dposy_sx_inf2.Value
+        ModelAndAnalysis.CurrentModel.Decimals.Stiffness = Label92.Value
+        ModelAndAnalysis.CurrentModel.Decimals.RotationalStiffness = TxT_dposy_sx_inf_sx.Value
+        ModelAndAnalysis.CurrentModel.Decimals.Force = TxT_dposy_sx.Value
+        ModelAndAnalysis.CurrentModel.Decimals.Moment = TxT_div.Value
+        ModelAndAnalysis.CurrentModel.Decimals.DistributedLoad = TxT_dposy_sx_inf.Value
+        ModelAndAnalysis.CurrentModel.Decimals.Angle = Label90.Value
+        ModelAndAnalysis.CurrentModel.Decimals.Length1 = NumRight5.Value
+        ModelAndAnalysis.CurrentModel.Decimals.Volume = TxT_h_sx.Value
+        ModelAndAnalysis.CurrentModel.Decimals.Mass = TxT_nstiff.Value
         ' The deformation control is stored as Displacement. The presets read the same pair the
         ' other way, so renaming one side means changing both places.
-        ModelAndAnalysis.CurrentModel.Decimals.Displacement = nudDeformation.Value
-        ModelAndAnalysis.CurrentModel.Decimals.Rotation = nudRotation.Value
+        ModelAndAnalysis.CurrentModel.Decimals.Displacement = NumRight8.Value
+        ModelAndAnalysis.CurrentModel.Decimals.Rotation = txt_nchunks.Value
     End Sub
 
     ''' <summary>
@@ -36,53 +36,53 @@ Partial Public Class FrmUnits
     ''' </summary>
     Private Sub LoadModelUnits(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         With ModelAndAnalysis.CurrentModel.Units
-            txtCoordinates.Text = .Coordinates
-            txtAcceleration.Text = .Acceleration
-            txtElasticModulus.Text = .ElasticModulus
-            txtDensity.Text = .Density
-            txtArea.Text = .Area
-            txtMomentOfInertia.Text = .MomentOfInertia
-            txtSectionDimensions.Text = .SectionDims
-            txtStiffness.Text = .Stiffness
-            txtRotationalStiffness.Text = .RotationalStiffness
-            txtForce.Text = .Force
-            txtMoment.Text = .Moment
-            txtDistributedLoad.Text = .DistributedLoad
-            txtAngle.Text = .Angle
-            txtLength.Text = .Length1
-            txtVolume.Text = .Volume
-            txtMass.Text = .Mass
-            txtDeformation.Text = .Displacement
-            txtRotation.Text = .Rotation
+            TxT_gdl.Text = .Coordinates
+            TxT_dposx.Text = .Acceleration
+            TxT_osp.Text = .ElasticModulus
+            TxT_ninch.Text = .Density
+            TxT_disp.Text = .Area
+            TxT_ccls.Text = .MomentOfInertia
+            TxT_lbw.Text = .SectionDims
+            TxT_h.Text = .Stiffness
+            Txt_Dir_z.Text = .RotationalStiffness
+            Txt_Dir_x.Text = .Force
+            TxT_b.Text = .Moment
+            TxT_l.Text = .DistributedLoad
+            TxT_t.Text = .Angle
+            Txt_Dir_y.Text = .Length1
+            TxT_dposy_a1.Text = .Volume
+            TxT_dposy_a2.Text = .Mass
+            TxT_tw.Text = .Displacement
+            Txt_Dir_y_stiff.Text = .Rotation
         End With
         With ModelAndAnalysis.CurrentModel.Decimals
-            nudCoordinates.Value = .Coordinates
-            nudAcceleration.Value = .Acceleration
-            nudElasticModulus.Value = .ElasticModulus
-            nudDensity.Value = .Density
-            nudArea.Value = .Area
-            nudMomentOfInertia.Value = .MomentOfInertia
-            nudSectionDimensions.Value = .SectionDims
-            nudStiffness.Value = .Stiffness
-            nudRotationalStiffness.Value = .RotationalStiffness
-            nudForce.Value = .Force
-            nudMoment.Value = .Moment
-            nudDistributedLoad.Value = .DistributedLoad
-            nudAngle.Value = .Angle
-            nudLength.Value = .Length1
-            nudVolume.Value = .Volume
-            nudMass.Value = .Mass
-            nudDeformation.Value = .Displacement
-            nudRotation.Value = .Rotation
+            NumStep.Value = .Coordinates
+            Label88.Value = .Acceleration
+            TxT_dposy_a1_inf2.Value = .ElasticModulus
+            TxT_dposy_a1_inf3.Value = .Density
+            TxT_dposy_sx_inf3.Value = .Area
+            TxT_dposy_a1_inf.Value = .MomentOfInertia
+            TxT_dposy_sx_inf2.Value = .SectionDims
+            Label92.Value = .Stiffness
+            TxT_dposy_sx_inf_sx.Value = .RotationalStiffness
+            TxT_dposy_sx.Value = .Force
+            TxT_div.Value = .Moment
+            TxT_dposy_sx_inf.Value = .DistributedLoad
+            Label90.Value = .Angle
+            NumRight5.Value = .Length1
+            TxT_h_sx.Value = .Volume
+            TxT_nstiff.Value = .Mass
+            NumRight8.Value = .Displacement
+            txt_nchunks.Value = .Rotation
         End With
         ' The order is that of UnitSystemIndex: empty, the SI preset (ImperialUnits), the US preset
         ' (MetricUnits), base units, and anything else as custom.
         Select Case ModelAndAnalysis.CurrentModel.Units.UnitSystemIndex()
-            Case 0 : rdDefaultUnits.Checked = True
-            Case 1 : rdSIUnits.Checked = True
-            Case 2 : rdImperialUnits.Checked = True
-            Case 3 : MetricoImperial_RadioButton.Checked = True
-            Case Else : Custom_RadioButton.Checked = True
+            Case 0 : Radio_el_top_right.Checked = True
+            Case 1 : Radio_el_bottom_left.Checked = True
+            Case 2 : Radio_el_bottom_right.Checked = True
+            Case 3 : Radio_el_center.Checked = True
+            Case Else : Radio_symm.Checked = True
         End Select
         HighlightEmptyFields(sender, e)
     End Sub
@@ -93,24 +93,24 @@ Partial Public Class FrmUnits
     ''' </summary>
     Private Sub UpdateUnitsDisplay()
         With ModelAndAnalysis.CurrentModel.Units
-            .Coordinates = txtCoordinates.Text
-            .Acceleration = txtAcceleration.Text
-            .ElasticModulus = txtElasticModulus.Text
-            .Density = txtDensity.Text
-            .Area = txtArea.Text
-            .MomentOfInertia = txtMomentOfInertia.Text
-            .SectionDims = txtSectionDimensions.Text
-            .Stiffness = txtStiffness.Text
-            .RotationalStiffness = txtRotationalStiffness.Text
-            .Force = txtForce.Text
-            .Moment = txtMoment.Text
-            .DistributedLoad = txtDistributedLoad.Text
-            .Angle = txtAngle.Text
-            .Length1 = txtLength.Text
-            .Volume = txtVolume.Text
-            .Mass = txtMass.Text
-            .Displacement = txtDeformation.Text
-            .Rotation = txtRotation.Text
+            .Coordinates = TxT_gdl.Text
+            .Acceleration = TxT_dposx.Text
+            .ElasticModulus = TxT_osp.Text
+            .Density = TxT_ninch.Text
+            .Area = TxT_disp.Text
+            .MomentOfInertia = TxT_ccls.Text
+            .SectionDims = TxT_lbw.Text
+            .Stiffness = TxT_h.Text
+            .RotationalStiffness = Txt_Dir_z.Text
+            .Force = Txt_Dir_x.Text
+            .Moment = TxT_b.Text
+            .DistributedLoad = TxT_l.Text
+            .Angle = TxT_t.Text
+            .Length1 = Txt_Dir_y.Text
+            .Volume = TxT_dposy_a1.Text
+            .Mass = TxT_dposy_a2.Text
+            .Displacement = TxT_tw.Text
+            .Rotation = Txt_Dir_y_stiff.Text
         End With
     End Sub
 
@@ -122,24 +122,24 @@ Partial Public Class FrmUnits
         ' This must list the same eighteen unit boxes as DisableInputControls, or a box would stay
         ' locked after the other list is run. The decimal controls are not touched and stay
         ' editable.
-        txtCoordinates.Enabled = True
-        txtAcceleration.Enabled = True
-        txtElasticModulus.Enabled = True
-        txtDensity.Enabled = True
-        txtArea.Enabled = True
-        txtMomentOfInertia.Enabled = True
-        txtSectionDimensions.Enabled = True
-        txtStiffness.Enabled = True
-        txtRotationalStiffness.Enabled = True
-        txtForce.Enabled = True
-        txtMoment.Enabled = True
-        txtDistributedLoad.Enabled = True
-        txtAngle.Enabled = True
-        txtLength.Enabled = True
-        txtVolume.Enabled = True
-        txtMass.Enabled = True
-        txtDeformation.Enabled = True
-        txtRotation.Enabled = True
+        TxT_gdl.Enabled = True
+        TxT_dposx.Enabled = True
+        TxT_osp.Enabled = True
+        TxT_ninch.Enabled = True
+        TxT_disp.Enabled = True
+        TxT_ccls.Enabled = True
+        TxT_lbw.Enabled = True
+        TxT_h.Enabled = True
+        Txt_Dir_z.Enabled = True
+        Txt_Dir_x.Enabled = True
+        TxT_b.Enabled = True
+        TxT_l.Enabled = True
+        TxT_t.Enabled = True
+        Txt_Dir_y.Enabled = True
+        TxT_dposy_a1.Enabled = True
+        TxT_dposy_a2.Enabled = True
+        TxT_tw.Enabled = True
+        Txt_Dir_y_stiff.Enabled = True
     End Sub
 
 
@@ -149,24 +149,24 @@ Partial Public Class FrmUnits
     Private Sub DisableInputControls()
         ' Each preset handler calls this after filling the boxes. The preset's units then stay
         ' read-only until EnableInputControls runs.
-        txtCoordinates.Enabled = False
-        txtAcceleration.Enabled = False
-        txtElasticModulus.Enabled = False
-        txtDensity.Enabled = False
-        txtArea.Enabled = False
-        txtMomentOfInertia.Enabled = False
-        txtSectionDimensions.Enabled = False
-        txtStiffness.Enabled = False
-        txtRotationalStiffness.Enabled = False
-        txtForce.Enabled = False
-        txtMoment.Enabled = False
-        txtDistributedLoad.Enabled = False
-        txtAngle.Enabled = False
-        txtLength.Enabled = False
-        txtVolume.Enabled = False
-        txtMass.Enabled = False
-        txtDeformation.Enabled = False
-        txtRotation.Enabled = False
+        TxT_gdl.Enabled = False
+        TxT_dposx.Enabled = False
+        TxT_osp.Enabled = False
+        TxT_ninch.Enabled = False
+        TxT_disp.Enabled = False
+        TxT_ccls.Enabled = False
+        TxT_lbw.Enabled = False
+        TxT_h.Enabled = False
+        Txt_Dir_z.Enabled = False
+        Txt_Dir_x.Enabled = False
+        TxT_b.Enabled = False
+        TxT_l.Enabled = False
+        TxT_t.Enabled = False
+        Txt_Dir_y.Enabled = False
+        TxT_dposy_a1.Enabled = False
+        TxT_dposy_a2.Enabled = False
+        TxT_tw.Enabled = False
+        Txt_Dir_y_stiff.Enabled = False
     End Sub
 
     ''' <summary>
@@ -178,7 +178,7 @@ Partial Public Class FrmUnits
     ''' </summary>
     Public Sub PopulateComboBoxes()
         'coordinates
-        Me.txtCoordinates.Items.Clear()
+        Me.TxT_gdl.Items.Clear()
         ' This is one buffer for all eighteen lists. Each ReDim below has no Preserve, so the
         ' array is replaced, not grown, and no names carry over from the quantity before.
         Dim AuxStr() As String
@@ -190,184 +190,184 @@ Partial Public Class FrmUnits
             AuxStr(i) = UnitConversion.Tables.Length(i).Name
         Next
         ' The whole array is added in one call rather than item by item.
-        Me.txtCoordinates.Items.AddRange(AuxStr)
+        Me.TxT_gdl.Items.AddRange(AuxStr)
         'acceleration
-        Me.txtAcceleration.Items.Clear()
+        Me.TxT_dposx.Items.Clear()
         ReDim AuxStr(UnitConversion.Tables.Acceleration.Length - 1)
         For i = 0 To UnitConversion.Tables.Acceleration.Length - 1
             AuxStr(i) = UnitConversion.Tables.Acceleration(i).Name
         Next
-        Me.txtAcceleration.Items.AddRange(AuxStr)
+        Me.TxT_dposx.Items.AddRange(AuxStr)
         'elastic modulus
-        Me.txtElasticModulus.Items.Clear()
+        Me.TxT_osp.Items.Clear()
         ReDim AuxStr(UnitConversion.Tables.ElasticModulus.Length - 1)
         For i = 0 To UnitConversion.Tables.ElasticModulus.Length - 1
             AuxStr(i) = UnitConversion.Tables.ElasticModulus(i).Name
         Next
-        Me.txtElasticModulus.Items.AddRange(AuxStr)
+        Me.TxT_osp.Items.AddRange(AuxStr)
         'density
-        Me.txtDensity.Items.Clear()
+        Me.TxT_ninch.Items.Clear()
         ReDim AuxStr(UnitConversion.Tables.Density.Length - 1)
         For i = 0 To UnitConversion.Tables.Density.Length - 1
             AuxStr(i) = UnitConversion.Tables.Density(i).Name
         Next
-        Me.txtDensity.Items.AddRange(AuxStr)
+        Me.TxT_ninch.Items.AddRange(AuxStr)
         'areas
-        Me.txtArea.Items.Clear()
+        Me.TxT_disp.Items.Clear()
         ReDim AuxStr(UnitConversion.Tables.Area.Length - 1)
         For i = 0 To UnitConversion.Tables.Area.Length - 1
             AuxStr(i) = UnitConversion.Tables.Area(i).Name
         Next
-        Me.txtArea.Items.AddRange(AuxStr)
+        Me.TxT_disp.Items.AddRange(AuxStr)
         'moment of inertia
-        Me.txtMomentOfInertia.Items.Clear()
+        Me.TxT_ccls.Items.Clear()
         ReDim AuxStr(UnitConversion.Tables.MomentOfInertia.Length - 1)
         For i = 0 To UnitConversion.Tables.MomentOfInertia.Length - 1
             AuxStr(i) = UnitConversion.Tables.MomentOfInertia(i).Name
         Next
-        Me.txtMomentOfInertia.Items.AddRange(AuxStr)
+        Me.TxT_ccls.Items.AddRange(AuxStr)
         'section dimensions
-        Me.txtSectionDimensions.Items.Clear()
+        Me.TxT_lbw.Items.Clear()
         ReDim AuxStr(UnitConversion.Tables.Length.Length - 1)
         For i = 0 To UnitConversion.Tables.Length.Length - 1
             AuxStr(i) = UnitConversion.Tables.Length(i).Name
         Next
-        Me.txtSectionDimensions.Items.AddRange(AuxStr)
+        Me.TxT_lbw.Items.AddRange(AuxStr)
         'stiffness
-        Me.txtStiffness.Items.Clear()
+        Me.TxT_h.Items.Clear()
         ReDim AuxStr(UnitConversion.Tables.DistributedLoad.Length - 1)
         For i = 0 To UnitConversion.Tables.DistributedLoad.Length - 1
             AuxStr(i) = UnitConversion.Tables.DistributedLoad(i).Name
         Next
-        Me.txtStiffness.Items.AddRange(AuxStr)
+        Me.TxT_h.Items.AddRange(AuxStr)
         'rotational stiffness
-        Me.txtRotationalStiffness.Items.Clear()
+        Me.Txt_Dir_z.Items.Clear()
         ReDim AuxStr(UnitConversion.Tables.RotationalStiffness.Length - 1)
         For i = 0 To UnitConversion.Tables.RotationalStiffness.Length - 1
             AuxStr(i) = UnitConversion.Tables.RotationalStiffness(i).Name
         Next
-        Me.txtRotationalStiffness.Items.AddRange(AuxStr)
+        Me.Txt_Dir_z.Items.AddRange(AuxStr)
         'forces
-        Me.txtForce.Items.Clear()
+        Me.Txt_Dir_x.Items.Clear()
         ReDim AuxStr(UnitConversion.Tables.Force.Length - 1)
         For i = 0 To UnitConversion.Tables.Force.Length - 1
             AuxStr(i) = UnitConversion.Tables.Force(i).Name
         Next
-        Me.txtForce.Items.AddRange(AuxStr)
+        Me.Txt_Dir_x.Items.AddRange(AuxStr)
         'moments
-        Me.txtMoment.Items.Clear()
+        Me.TxT_b.Items.Clear()
         ReDim AuxStr(UnitConversion.Tables.Moment.Length - 1)
         For i = 0 To UnitConversion.Tables.Moment.Length - 1
             AuxStr(i) = UnitConversion.Tables.Moment(i).Name
         Next
-        Me.txtMoment.Items.AddRange(AuxStr)
+        Me.TxT_b.Items.AddRange(AuxStr)
         'distributed load
-        Me.txtDistributedLoad.Items.Clear()
+        Me.TxT_l.Items.Clear()
         ReDim AuxStr(UnitConversion.Tables.DistributedLoad.Length - 1)
         For i = 0 To UnitConversion.Tables.DistributedLoad.Length - 1
             AuxStr(i) = UnitConversion.Tables.DistributedLoad(i).Name
         Next
-        Me.txtDistributedLoad.Items.AddRange(AuxStr)
+        Me.TxT_l.Items.AddRange(AuxStr)
         'angles
-        Me.txtAngle.Items.Clear()
+        Me.TxT_t.Items.Clear()
         ReDim AuxStr(UnitConversion.Tables.Rotation.Length - 1)
         For i = 0 To UnitConversion.Tables.Rotation.Length - 1
             AuxStr(i) = UnitConversion.Tables.Rotation(i).Name
         Next
-        Me.txtAngle.Items.AddRange(AuxStr)
+        Me.TxT_t.Items.AddRange(AuxStr)
         'distance
-        Me.txtLength.Items.Clear()
+        Me.Txt_Dir_y.Items.Clear()
         ReDim AuxStr(UnitConversion.Tables.Length.Length - 1)
         For i = 0 To UnitConversion.Tables.Length.Length - 1
             AuxStr(i) = UnitConversion.Tables.Length(i).Name
         Next
-        Me.txtLength.Items.AddRange(AuxStr)
+        Me.Txt_Dir_y.Items.AddRange(AuxStr)
         'volume 
-        Me.txtVolume.Items.Clear()
+        Me.TxT_dposy_a1.Items.Clear()
         ReDim AuxStr(UnitConversion.Tables.Volume.Length - 1)
         For i = 0 To UnitConversion.Tables.Volume.Length - 1
             AuxStr(i) = UnitConversion.Tables.Volume(i).Name
         Next
-        Me.txtVolume.Items.AddRange(AuxStr)
+        Me.TxT_dposy_a1.Items.AddRange(AuxStr)
         'mass 
-        Me.txtMass.Items.Clear()
+        Me.TxT_dposy_a2.Items.Clear()
         ReDim AuxStr(UnitConversion.Tables.Mass.Length - 1)
         For i = 0 To UnitConversion.Tables.Mass.Length - 1
             AuxStr(i) = UnitConversion.Tables.Mass(i).Name
         Next
-        Me.txtMass.Items.AddRange(AuxStr)
+        Me.TxT_dposy_a2.Items.AddRange(AuxStr)
         'deformation
-        Me.txtDeformation.Items.Clear()
+        Me.TxT_tw.Items.Clear()
         ReDim AuxStr(UnitConversion.Tables.Length.Length - 1)
         For i = 0 To UnitConversion.Tables.Length.Length - 1
             AuxStr(i) = UnitConversion.Tables.Length(i).Name
         Next
-        Me.txtDeformation.Items.AddRange(AuxStr)
+        Me.TxT_tw.Items.AddRange(AuxStr)
         'rotation
-        Me.txtRotation.Items.Clear()
+        Me.Txt_Dir_y_stiff.Items.Clear()
         ReDim AuxStr(UnitConversion.Tables.Rotation.Length - 1)
         For i = 0 To UnitConversion.Tables.Rotation.Length - 1
             AuxStr(i) = UnitConversion.Tables.Rotation(i).Name
         Next
-        Me.txtRotation.Items.AddRange(AuxStr)
+        Me.Txt_Dir_y_stiff.Items.AddRange(AuxStr)
     End Sub
 
 
     ''' <summary>
     ''' Updates units in the command of text boxes when the user selects default units option.
     ''' </summary>
-    Private Sub ApplyFirstUnitPreset(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdDefaultUnits.CheckedChanged
+    Private Sub ApplyFirstUnitPreset(ByVal sender As Object, ByVal e As System.EventArgs) Handles Radio_el_top_right.CheckedChanged
         ' Nothing happens unless rdDefaultUnits is checked. A call made while this button is not
         ' checked leaves all fields as they were.
-        If rdDefaultUnits.Checked = True Then
+        If Radio_el_top_right.Checked = True Then
             ' Text is assigned, not SelectedIndex, so the preset name has to match an item name
             ' from PopulateComboBoxes for the list selection to line up.
-            txtCoordinates.Text = ModelAndAnalysis.EmptyUnits.Coordinates
-            txtAcceleration.Text = ModelAndAnalysis.EmptyUnits.Acceleration
-            txtElasticModulus.Text = ModelAndAnalysis.EmptyUnits.ElasticModulus
-            txtDensity.Text = ModelAndAnalysis.EmptyUnits.Density
-            txtArea.Text = ModelAndAnalysis.EmptyUnits.Area
-            txtMomentOfInertia.Text = ModelAndAnalysis.EmptyUnits.MomentOfInertia
-            txtSectionDimensions.Text = ModelAndAnalysis.EmptyUnits.SectionDims
-            txtStiffness.Text = ModelAndAnalysis.EmptyUnits.Stiffness
-            txtRotationalStiffness.Text = ModelAndAnalysis.EmptyUnits.RotationalStiffness
-            txtForce.Text = ModelAndAnalysis.EmptyUnits.Force
-            txtMoment.Text = ModelAndAnalysis.EmptyUnits.Moment
-            txtDistributedLoad.Text = ModelAndAnalysis.EmptyUnits.DistributedLoad
-            txtAngle.Text = ModelAndAnalysis.EmptyUnits.Angle
-            txtLength.Text = ModelAndAnalysis.EmptyUnits.Length1
-            txtVolume.Text = ModelAndAnalysis.EmptyUnits.Volume
-            txtMass.Text = ModelAndAnalysis.EmptyUnits.Mass
-            txtDeformation.Text = ModelAndAnalysis.EmptyUnits.Displacement
-            txtRotation.Text = ModelAndAnalysis.EmptyUnits.Rotation
+            TxT_gdl.Text = ModelAndAnalysis.EmptyUnits.Coordinates
+            TxT_dposx.Text = ModelAndAnalysis.EmptyUnits.Acceleration
+            TxT_osp.Text = ModelAndAnalysis.EmptyUnits.ElasticModulus
+            TxT_ninch.Text = ModelAndAnalysis.EmptyUnits.Density
+            TxT_disp.Text = ModelAndAnalysis.EmptyUnits.Area
+            TxT_ccls.Text = ModelAndAnalysis.EmptyUnits.MomentOfInertia
+            TxT_lbw.Text = ModelAndAnalysis.EmptyUnits.SectionDims
+            TxT_h.Text = ModelAndAnalysis.EmptyUnits.Stiffness
+            Txt_Dir_z.Text = ModelAndAnalysis.EmptyUnits.RotationalStiffness
+            Txt_Dir_x.Text = ModelAndAnalysis.EmptyUnits.Force
+            TxT_b.Text = ModelAndAnalysis.EmptyUnits.Moment
+            TxT_l.Text = ModelAndAnalysis.EmptyUnits.DistributedLoad
+            TxT_t.Text = ModelAndAnalysis.EmptyUnits.Angle
+            Txt_Dir_y.Text = ModelAndAnalysis.EmptyUnits.Length1
+            TxT_dposy_a1.Text = ModelAndAnalysis.EmptyUnits.Volume
+            TxT_dposy_a2.Text = ModelAndAnalysis.EmptyUnits.Mass
+            TxT_tw.Text = ModelAndAnalysis.EmptyUnits.Displacement
+            Txt_Dir_y_stiff.Text = ModelAndAnalysis.EmptyUnits.Rotation
             ' Read-only is set after the texts are filled, so the preset units are in place before
             ' the boxes are locked.
             DisableInputControls()
             ' Decimals are replaced only when rdAlwaysDisplay is checked and JustLoadedForm is
             ' False. In every other case the decimals already shown are kept.
-            If rdAlwaysDisplay.Checked = True Then
+            If Check_symm.Checked = True Then
                 If Me.JustLoadedForm = False Then
                     ' Text is set rather than Value. The control turns this text into its Value,
                     ' limited to its Minimum and Maximum, so an out-of-range preset shows up
                     ' clamped.
-                    nudCoordinates.Text = ModelAndAnalysis.DefaultDecimals.Coordinates
-                    nudAcceleration.Text = ModelAndAnalysis.DefaultDecimals.Acceleration
-                    nudElasticModulus.Text = ModelAndAnalysis.DefaultDecimals.ElasticModulus
-                    nudDensity.Text = ModelAndAnalysis.DefaultDecimals.Density
-                    nudArea.Text = ModelAndAnalysis.DefaultDecimals.Area
-                    nudMomentOfInertia.Text = ModelAndAnalysis.DefaultDecimals.MomentOfInertia
-                    nudSectionDimensions.Text = ModelAndAnalysis.DefaultDecimals.SectionDims
-                    nudStiffness.Text = ModelAndAnalysis.DefaultDecimals.Stiffness
-                    nudRotationalStiffness.Text = ModelAndAnalysis.DefaultDecimals.RotationalStiffness
-                    nudForce.Text = ModelAndAnalysis.DefaultDecimals.Force
-                    nudMoment.Text = ModelAndAnalysis.DefaultDecimals.Moment
-                    nudDistributedLoad.Text = ModelAndAnalysis.DefaultDecimals.DistributedLoad
-                    nudAngle.Text = ModelAndAnalysis.DefaultDecimals.Angle
-                    nudLength.Text = ModelAndAnalysis.DefaultDecimals.Length1
-                    nudVolume.Text = ModelAndAnalysis.DefaultDecimals.Volume
-                    nudMass.Text = ModelAndAnalysis.DefaultDecimals.Mass
-                    nudDeformation.Text = ModelAndAnalysis.DefaultDecimals.Displacement
-                    nudRotation.Text = ModelAndAnalysis.DefaultDecimals.Rotation
+                    NumStep.Text = ModelAndAnalysis.DefaultDecimals.Coordinates
+                    Label88.Text = ModelAndAnalysis.DefaultDecimals.Acceleration
+                    TxT_dposy_a1_inf2.Text = ModelAndAnalysis.DefaultDecimals.ElasticModulus
+                    TxT_dposy_a1_inf3.Text = ModelAndAnalysis.DefaultDecimals.Density
+                    TxT_dposy_sx_inf3.Text = ModelAndAnalysis.DefaultDecimals.Area
+                    TxT_dposy_a1_inf.Text = ModelAndAnalysis.DefaultDecimals.MomentOfInertia
+                    TxT_dposy_sx_inf2.Text = ModelAndAnalysis.DefaultDecimals.SectionDims
+                    Label92.Text = ModelAndAnalysis.DefaultDecimals.Stiffness
+                    TxT_dposy_sx_inf_sx.Text = ModelAndAnalysis.DefaultDecimals.RotationalStiffness
+                    TxT_dposy_sx.Text = ModelAndAnalysis.DefaultDecimals.Force
+                    TxT_div.Text = ModelAndAnalysis.DefaultDecimals.Moment
+                    TxT_dposy_sx_inf.Text = ModelAndAnalysis.DefaultDecimals.DistributedLoad
+                    Label90.Text = ModelAndAnalysis.DefaultDecimals.Angle
+                    NumRight5.Text = ModelAndAnalysis.DefaultDecimals.Length1
+                    TxT_h_sx.Text = ModelAndAnalysis.DefaultDecimals.Volume
+                    TxT_nstiff.Text = ModelAndAnalysis.DefaultDecimals.Mass
+                    NumRight8.Text = ModelAndAnalysis.DefaultDecimals.Displacement
+                    txt_nchunks.Text = ModelAndAnalysis.DefaultDecimals.Rotation
                 End If
             End If
         End If
@@ -377,52 +377,52 @@ Partial Public Class FrmUnits
     ''' <summary>
     ''' Updates units in the command of text boxes when the user selects SI units option..
     ''' </summary>
-    Private Sub ApplySecondUnitPreset(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdSIUnits.CheckedChanged
+    Private Sub ApplySecondUnitPreset(ByVal sender As Object, ByVal e As System.EventArgs) Handles Radio_el_bottom_left.CheckedChanged
         ' These are the same steps as ApplyFirstUnitPreset, reading ImperialUnits for units and
         ' CompactDecimals for decimals. The field list must stay in step with the other two
         ' handlers and with SaveDecimalSettings.
-        If rdSIUnits.Checked = True Then
-            txtCoordinates.Text = ModelAndAnalysis.ImperialUnits.Coordinates
-            txtAcceleration.Text = ModelAndAnalysis.ImperialUnits.Acceleration
-            txtElasticModulus.Text = ModelAndAnalysis.ImperialUnits.ElasticModulus
-            txtDensity.Text = ModelAndAnalysis.ImperialUnits.Density
-            txtArea.Text = ModelAndAnalysis.ImperialUnits.Area
-            txtMomentOfInertia.Text = ModelAndAnalysis.ImperialUnits.MomentOfInertia
-            txtSectionDimensions.Text = ModelAndAnalysis.ImperialUnits.SectionDims
-            txtStiffness.Text = ModelAndAnalysis.ImperialUnits.Stiffness
-            txtRotationalStiffness.Text = ModelAndAnalysis.ImperialUnits.RotationalStiffness
-            txtForce.Text = ModelAndAnalysis.ImperialUnits.Force
-            txtMoment.Text = ModelAndAnalysis.ImperialUnits.Moment
-            txtDistributedLoad.Text = ModelAndAnalysis.ImperialUnits.DistributedLoad
-            txtAngle.Text = ModelAndAnalysis.ImperialUnits.Angle
-            txtLength.Text = ModelAndAnalysis.ImperialUnits.Length1
-            txtVolume.Text = ModelAndAnalysis.ImperialUnits.Volume
-            txtMass.Text = ModelAndAnalysis.ImperialUnits.Mass
-            txtDeformation.Text = ModelAndAnalysis.ImperialUnits.Displacement
-            txtRotation.Text = ModelAndAnalysis.ImperialUnits.Rotation
+        If Radio_el_bottom_left.Checked = True Then
+            TxT_gdl.Text = ModelAndAnalysis.ImperialUnits.Coordinates
+            TxT_dposx.Text = ModelAndAnalysis.ImperialUnits.Acceleration
+            TxT_osp.Text = ModelAndAnalysis.ImperialUnits.ElasticModulus
+            TxT_ninch.Text = ModelAndAnalysis.ImperialUnits.Density
+            TxT_disp.Text = ModelAndAnalysis.ImperialUnits.Area
+            TxT_ccls.Text = ModelAndAnalysis.ImperialUnits.MomentOfInertia
+            TxT_lbw.Text = ModelAndAnalysis.ImperialUnits.SectionDims
+            TxT_h.Text = ModelAndAnalysis.ImperialUnits.Stiffness
+            Txt_Dir_z.Text = ModelAndAnalysis.ImperialUnits.RotationalStiffness
+            Txt_Dir_x.Text = ModelAndAnalysis.ImperialUnits.Force
+            TxT_b.Text = ModelAndAnalysis.ImperialUnits.Moment
+            TxT_l.Text = ModelAndAnalysis.ImperialUnits.DistributedLoad
+            TxT_t.Text = ModelAndAnalysis.ImperialUnits.Angle
+            Txt_Dir_y.Text = ModelAndAnalysis.ImperialUnits.Length1
+            TxT_dposy_a1.Text = ModelAndAnalysis.ImperialUnits.Volume
+            TxT_dposy_a2.Text = ModelAndAnalysis.ImperialUnits.Mass
+            TxT_tw.Text = ModelAndAnalysis.ImperialUnits.Displacement
+            Txt_Dir_y_stiff.Text = ModelAndAnalysis.ImperialUnits.Rotation
             ' The boxes are locked after filling, as in the first preset.
             DisableInputControls()
-            If rdAlwaysDisplay.Checked = True Then
+            If Check_symm.Checked = True Then
                 ' While JustLoadedForm is True, the current decimals are kept.
                 If Me.JustLoadedForm = False Then
-                    nudCoordinates.Text = ModelAndAnalysis.CompactDecimals.Coordinates
-                    nudAcceleration.Text = ModelAndAnalysis.CompactDecimals.Acceleration
-                    nudElasticModulus.Text = ModelAndAnalysis.CompactDecimals.ElasticModulus
-                    nudDensity.Text = ModelAndAnalysis.CompactDecimals.Density
-                    nudArea.Text = ModelAndAnalysis.CompactDecimals.Area
-                    nudMomentOfInertia.Text = ModelAndAnalysis.CompactDecimals.MomentOfInertia
-                    nudSectionDimensions.Text = ModelAndAnalysis.CompactDecimals.SectionDims
-                    nudStiffness.Text = ModelAndAnalysis.CompactDecimals.Stiffness
-                    nudRotationalStiffness.Text = ModelAndAnalysis.CompactDecimals.RotationalStiffness
-                    nudForce.Text = ModelAndAnalysis.CompactDecimals.Force
-                    nudMoment.Text = ModelAndAnalysis.CompactDecimals.Moment
-                    nudDistributedLoad.Text = ModelAndAnalysis.CompactDecimals.DistributedLoad
-                    nudAngle.Text = ModelAndAnalysis.CompactDecimals.Angle
-                    nudLength.Text = ModelAndAnalysis.CompactDecimals.Length1
-                    nudVolume.Text = ModelAndAnalysis.CompactDecimals.Volume
-                    nudMass.Text = ModelAndAnalysis.CompactDecimals.Mass
-                    nudDeformation.Text = ModelAndAnalysis.CompactDecimals.Displacement
-                    nudRotation.Text = ModelAndAnalysis.CompactDecimals.Rotation
+                    NumStep.Text = ModelAndAnalysis.CompactDecimals.Coordinates
+                    Label88.Text = ModelAndAnalysis.CompactDecimals.Acceleration
+                    TxT_dposy_a1_inf2.Text = ModelAndAnalysis.CompactDecimals.ElasticModulus
+                    TxT_dposy_a1_inf3.Text = ModelAndAnalysis.CompactDecimals.Density
+                    TxT_dposy_sx_inf3.Text = ModelAndAnalysis.CompactDecimals.Area
+                    TxT_dposy_a1_inf.Text = ModelAndAnalysis.CompactDecimals.MomentOfInertia
+                    TxT_dposy_sx_inf2.Text = ModelAndAnalysis.CompactDecimals.SectionDims
+                    Label92.Text = ModelAndAnalysis.CompactDecimals.Stiffness
+                    TxT_dposy_sx_inf_sx.Text = ModelAndAnalysis.CompactDecimals.RotationalStiffness
+                    TxT_dposy_sx.Text = ModelAndAnalysis.CompactDecimals.Force
+                    TxT_div.Text = ModelAndAnalysis.CompactDecimals.Moment
+                    TxT_dposy_sx_inf.Text = ModelAndAnalysis.CompactDecimals.DistributedLoad
+                    Label90.Text = ModelAndAnalysis.CompactDecimals.Angle
+                    NumRight5.Text = ModelAndAnalysis.CompactDecimals.Length1
+                    TxT_h_sx.Text = ModelAndAnalysis.CompactDecimals.Volume
+                    TxT_nstiff.Text = ModelAndAnalysis.CompactDecimals.Mass
+                    NumRight8.Text = ModelAndAnalysis.CompactDecimals.Displacement
+                    txt_nchunks.Text = ModelAndAnalysis.CompactDecimals.Rotation
                 End If
             End If
         End If
@@ -432,52 +432,52 @@ Partial Public Class FrmUnits
     ''' <summary>
     ''' Updates units in the command of text boxes when the user selects imperial units option.
     ''' </summary>
-    Private Sub ApplyThirdUnitPreset(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdImperialUnits.CheckedChanged
+    Private Sub ApplyThirdUnitPreset(ByVal sender As Object, ByVal e As System.EventArgs) Handles Radio_el_bottom_right.CheckedChanged
         ' These are the same steps again, reading MetricUnits for units and StandardDecimals for
         ' decimals. A quantity added to the form needs a line in all three handlers, both
         ' enable/disable lists, PopulateComboBoxes and SaveDecimalSettings.
-        If rdImperialUnits.Checked = True Then
-            txtCoordinates.Text = ModelAndAnalysis.MetricUnits.Coordinates
-            txtAcceleration.Text = ModelAndAnalysis.MetricUnits.Acceleration
-            txtElasticModulus.Text = ModelAndAnalysis.MetricUnits.ElasticModulus
-            txtDensity.Text = ModelAndAnalysis.MetricUnits.Density
-            txtArea.Text = ModelAndAnalysis.MetricUnits.Area
-            txtMomentOfInertia.Text = ModelAndAnalysis.MetricUnits.MomentOfInertia
-            txtSectionDimensions.Text = ModelAndAnalysis.MetricUnits.SectionDims
-            txtStiffness.Text = ModelAndAnalysis.MetricUnits.Stiffness
-            txtRotationalStiffness.Text = ModelAndAnalysis.MetricUnits.RotationalStiffness
-            txtForce.Text = ModelAndAnalysis.MetricUnits.Force
-            txtMoment.Text = ModelAndAnalysis.MetricUnits.Moment
-            txtDistributedLoad.Text = ModelAndAnalysis.MetricUnits.DistributedLoad
-            txtAngle.Text = ModelAndAnalysis.MetricUnits.Angle
-            txtLength.Text = ModelAndAnalysis.MetricUnits.Length1
-            txtVolume.Text = ModelAndAnalysis.MetricUnits.Volume
-            txtMass.Text = ModelAndAnalysis.MetricUnits.Mass
-            txtDeformation.Text = ModelAndAnalysis.MetricUnits.Displacement
-            txtRotation.Text = ModelAndAnalysis.MetricUnits.Rotation
+        If Radio_el_bottom_right.Checked = True Then
+            TxT_gdl.Text = ModelAndAnalysis.MetricUnits.Coordinates
+            TxT_dposx.Text = ModelAndAnalysis.MetricUnits.Acceleration
+            TxT_osp.Text = ModelAndAnalysis.MetricUnits.ElasticModulus
+            TxT_ninch.Text = ModelAndAnalysis.MetricUnits.Density
+            TxT_disp.Text = ModelAndAnalysis.MetricUnits.Area
+            TxT_ccls.Text = ModelAndAnalysis.MetricUnits.MomentOfInertia
+            TxT_lbw.Text = ModelAndAnalysis.MetricUnits.SectionDims
+            TxT_h.Text = ModelAndAnalysis.MetricUnits.Stiffness
+            Txt_Dir_z.Text = ModelAndAnalysis.MetricUnits.RotationalStiffness
+            Txt_Dir_x.Text = ModelAndAnalysis.MetricUnits.Force
+            TxT_b.Text = ModelAndAnalysis.MetricUnits.Moment
+            TxT_l.Text = ModelAndAnalysis.MetricUnits.DistributedLoad
+            TxT_t.Text = ModelAndAnalysis.MetricUnits.Angle
+            Txt_Dir_y.Text = ModelAndAnalysis.MetricUnits.Length1
+            TxT_dposy_a1.Text = ModelAndAnalysis.MetricUnits.Volume
+            TxT_dposy_a2.Text = ModelAndAnalysis.MetricUnits.Mass
+            TxT_tw.Text = ModelAndAnalysis.MetricUnits.Displacement
+            Txt_Dir_y_stiff.Text = ModelAndAnalysis.MetricUnits.Rotation
             ' The boxes are locked after filling, as in the other presets.
             DisableInputControls()
-            If rdAlwaysDisplay.Checked = True Then
+            If Check_symm.Checked = True Then
                 ' While JustLoadedForm is True, the current decimals are kept.
                 If Me.JustLoadedForm = False Then
-                    nudCoordinates.Text = ModelAndAnalysis.StandardDecimals.Coordinates
-                    nudAcceleration.Text = ModelAndAnalysis.StandardDecimals.Acceleration
-                    nudElasticModulus.Text = ModelAndAnalysis.StandardDecimals.ElasticModulus
-                    nudDensity.Text = ModelAndAnalysis.StandardDecimals.Density
-                    nudArea.Text = ModelAndAnalysis.StandardDecimals.Area
-                    nudMomentOfInertia.Text = ModelAndAnalysis.StandardDecimals.MomentOfInertia
-                    nudSectionDimensions.Text = ModelAndAnalysis.StandardDecimals.SectionDims
-                    nudStiffness.Text = ModelAndAnalysis.StandardDecimals.Stiffness
-                    nudRotationalStiffness.Text = ModelAndAnalysis.StandardDecimals.RotationalStiffness
-                    nudForce.Text = ModelAndAnalysis.StandardDecimals.Force
-                    nudMoment.Text = ModelAndAnalysis.StandardDecimals.Moment
-                    nudDistributedLoad.Text = ModelAndAnalysis.StandardDecimals.DistributedLoad
-                    nudAngle.Text = ModelAndAnalysis.StandardDecimals.Angle
-                    nudLength.Text = ModelAndAnalysis.StandardDecimals.Length1
-                    nudVolume.Text = ModelAndAnalysis.StandardDecimals.Volume
-                    nudMass.Text = ModelAndAnalysis.StandardDecimals.Mass
-                    nudDeformation.Text = ModelAndAnalysis.StandardDecimals.Displacement
-                    nudRotation.Text = ModelAndAnalysis.StandardDecimals.Rotation
+                    NumStep.Text = ModelAndAnalysis.StandardDecimals.Coordinates
+                    Label88.Text = ModelAndAnalysis.StandardDecimals.Acceleration
+                    TxT_dposy_a1_inf2.Text = ModelAndAnalysis.StandardDecimals.ElasticModulus
+                    TxT_dposy_a1_inf3.Text = ModelAndAnalysis.StandardDecimals.Density
+                    TxT_dposy_sx_inf3.Text = ModelAndAnalysis.StandardDecimals.Area
+                    TxT_dposy_a1_inf.Text = ModelAndAnalysis.StandardDecimals.MomentOfInertia
+                    TxT_dposy_sx_inf2.Text = ModelAndAnalysis.StandardDecimals.SectionDims
+                    Label92.Text = ModelAndAnalysis.StandardDecimals.Stiffness
+                    TxT_dposy_sx_inf_sx.Text = ModelAndAnalysis.StandardDecimals.RotationalStiffness
+                    TxT_dposy_sx.Text = ModelAndAnalysis.StandardDecimals.Force
+                    TxT_div.Text = ModelAndAnalysis.StandardDecimals.Moment
+                    TxT_dposy_sx_inf.Text = ModelAndAnalysis.StandardDecimals.DistributedLoad
+                    Label90.Text = ModelAndAnalysis.StandardDecimals.Angle
+                    NumRight5.Text = ModelAndAnalysis.StandardDecimals.Length1
+                    TxT_h_sx.Text = ModelAndAnalysis.StandardDecimals.Volume
+                    TxT_nstiff.Text = ModelAndAnalysis.StandardDecimals.Mass
+                    NumRight8.Text = ModelAndAnalysis.StandardDecimals.Displacement
+                    txt_nchunks.Text = ModelAndAnalysis.StandardDecimals.Rotation
                 End If
             End If
         End If

@@ -5,51 +5,51 @@ Partial Public Class FrmUnits
     ''' Acts only while MetricoImperial is checked, so unchecking it leaves the boxes as they are.
     ''' Every unit choice is set to the base units and then the inputs are locked.
     ''' </summary>
-    Private Sub OnUnitsCheckedChanged(sender As Object, e As EventArgs) Handles MetricoImperial_RadioButton.CheckedChanged
-        If MetricoImperial_RadioButton.Checked = True Then
-            txtCoordinates.Text = BaseUnits.Coordinates
-            txtAcceleration.Text = BaseUnits.Acceleration
-            txtElasticModulus.Text = BaseUnits.ElasticModulus
-            txtDensity.Text = BaseUnits.Density
-            txtArea.Text = BaseUnits.Area
-            txtMomentOfInertia.Text = BaseUnits.MomentOfInertia
-            txtSectionDimensions.Text = BaseUnits.SectionDims
-            txtStiffness.Text = BaseUnits.Stiffness
-            txtRotationalStiffness.Text = BaseUnits.RotationalStiffness
-            txtForce.Text = BaseUnits.Force
-            txtMoment.Text = BaseUnits.Moment
-            txtDistributedLoad.Text = BaseUnits.DistributedLoad
-            txtAngle.Text = BaseUnits.Angle
-            txtLength.Text = BaseUnits.Length1
-            txtVolume.Text = BaseUnits.Volume
-            txtMass.Text = BaseUnits.Mass
-            txtDeformation.Text = BaseUnits.Displacement
-            txtRotation.Text = BaseUnits.Rotation
+    Private Sub OnUnitsCheckedChanged(sender As Object, e As EventArgs) Handles Radio_el_center.CheckedChanged
+        If Radio_el_center.Checked = True Then
+            TxT_gdl.Text = BaseUnits.Coordinates
+            TxT_dposx.Text = BaseUnits.Acceleration
+            TxT_osp.Text = BaseUnits.ElasticModulus
+            TxT_ninch.Text = BaseUnits.Density
+            TxT_disp.Text = BaseUnits.Area
+            TxT_ccls.Text = BaseUnits.MomentOfInertia
+            TxT_lbw.Text = BaseUnits.SectionDims
+            TxT_h.Text = BaseUnits.Stiffness
+            Txt_Dir_z.Text = BaseUnits.RotationalStiffness
+            Txt_Dir_x.Text = BaseUnits.Force
+            TxT_b.Text = BaseUnits.Moment
+            TxT_l.Text = BaseUnits.DistributedLoad
+            TxT_t.Text = BaseUnits.Angle
+            Txt_Dir_y.Text = BaseUnits.Length1
+            TxT_dposy_a1.Text = BaseUnits.Volume
+            TxT_dposy_a2.Text = BaseUnits.Mass
+            TxT_tw.Text = BaseUnits.Displacement
+            Txt_Dir_y_stiff.Text = BaseUnits.Rotation
             DisableInputControls()
-            If rdAlwaysDisplay.Checked = True Then
+            If Check_symm.Checked = True Then
                 ' Right after the form loads, the decimals boxes are left as they stand, so the
                 ' values already shown are not replaced by the defaults.
                 If JustLoadedForm = True Then
 
                 Else
-                    nudCoordinates.Text = CStr(EngineeringDecimals.Coordinates)
-                    nudAcceleration.Text = CStr(EngineeringDecimals.Acceleration)
-                    nudElasticModulus.Text = CStr(EngineeringDecimals.ElasticModulus)
-                    nudDensity.Text = CStr(EngineeringDecimals.Density)
-                    nudArea.Text = CStr(EngineeringDecimals.Area)
-                    nudMomentOfInertia.Text = CStr(EngineeringDecimals.MomentOfInertia)
-                    nudSectionDimensions.Text = CStr(EngineeringDecimals.SectionDims)
-                    nudStiffness.Text = CStr(EngineeringDecimals.Stiffness)
-                    nudRotationalStiffness.Text = CStr(EngineeringDecimals.RotationalStiffness)
-                    nudForce.Text = CStr(EngineeringDecimals.Force)
-                    nudMoment.Text = CStr(EngineeringDecimals.Moment)
-                    nudDistributedLoad.Text = CStr(EngineeringDecimals.DistributedLoad)
-                    nudAngle.Text = CStr(EngineeringDecimals.Angle)
-                    nudLength.Text = CStr(EngineeringDecimals.Length1)
-                    nudVolume.Text = CStr(EngineeringDecimals.Volume)
-                    nudMass.Text = CStr(EngineeringDecimals.Mass)
-                    nudDeformation.Text = CStr(EngineeringDecimals.Displacement)
-                    nudRotation.Text = CStr(EngineeringDecimals.Rotation)
+                    NumStep.Text = CStr(EngineeringDecimals.Coordinates)
+                    Label88.Text = CStr(EngineeringDecimals.Acceleration)
+                    TxT_dposy_a1_inf2.Text = CStr(EngineeringDecimals.ElasticModulus)
+                    TxT_dposy_a1_inf3.Text = CStr(EngineeringDecimals.Density)
+                    TxT_dposy_sx_inf3.Text = CStr(EngineeringDecimals.Area)
+                    TxT_dposy_a1_inf.Text = CStr(EngineeringDecimals.MomentOfInertia)
+                    TxT_dposy_sx_inf2.Text = CStr(EngineeringDecimals.SectionDims)
+                    Label92.Text = CStr(EngineeringDecimals.Stiffness)
+                    TxT_dposy_sx_inf_sx.Text = CStr(EngineeringDecimals.RotationalStiffness)
+                    TxT_dposy_sx.Text = CStr(EngineeringDecimals.Force)
+                    TxT_div.Text = CStr(EngineeringDecimals.Moment)
+                    TxT_dposy_sx_inf.Text = CStr(EngineeringDecimals.DistributedLoad)
+                    Label90.Text = CStr(EngineeringDecimals.Angle)
+                    NumRight5.Text = CStr(EngineeringDecimals.Length1)
+                    TxT_h_sx.Text = CStr(EngineeringDecimals.Volume)
+                    TxT_nstiff.Text = CStr(EngineeringDecimals.Mass)
+                    NumRight8.Text = CStr(EngineeringDecimals.Displacement)
+                    txt_nchunks.Text = CStr(EngineeringDecimals.Rotation)
                 End If
             End If
         End If
@@ -58,8 +58,8 @@ Partial Public Class FrmUnits
     ''' <summary>
     ''' Only unlocks the inputs. Locking happens when MetricoImperial is checked.
     ''' </summary>
-    Private Sub OnAutoFillCheckedChanged(sender As Object, e As EventArgs) Handles Custom_RadioButton.CheckedChanged
-        If Custom_RadioButton.Checked = True Then
+    Private Sub OnAutoFillCheckedChanged(sender As Object, e As EventArgs) Handles Radio_symm.CheckedChanged
+        If Radio_symm.Checked = True Then
             EnableInputControls()
         End If
     End Sub
@@ -69,12 +69,12 @@ Partial Public Class FrmUnits
     ''' False.
     ''' </summary>
     Public Function Are18ComboBoxesEmpty() As Boolean
-        If txtCoordinates.Text = String.Empty And txtAcceleration.Text = String.Empty And txtElasticModulus.Text = String.Empty And txtDensity.Text = String.Empty And txtArea.Text = String.Empty _
-        And txtMomentOfInertia.Text = String.Empty And txtSectionDimensions.Text = String.Empty _
-        And txtStiffness.Text = String.Empty And txtRotationalStiffness.Text = String.Empty And txtForce.Text = String.Empty _
-        And txtMoment.Text = String.Empty And txtDistributedLoad.Text = String.Empty And txtAngle.Text = String.Empty _
-        And txtLength.Text = String.Empty And txtVolume.Text = String.Empty And txtMass.Text = String.Empty _
-        And txtDeformation.Text = String.Empty And txtRotation.Text = String.Empty Then
+        If TxT_gdl.Text = String.Empty And TxT_dposx.Text = String.Empty And TxT_osp.Text = String.Empty And TxT_ninch.Text = String.Empty And TxT_disp.Text = String.Empty _
+        And TxT_ccls.Text = String.Empty And TxT_lbw.Text = String.Empty _
+        And TxT_h.Text = String.Empty And Txt_Dir_z.Text = String.Empty And Txt_Dir_x.Text = String.Empty _
+        And TxT_b.Text = String.Empty And TxT_l.Text = String.Empty And TxT_t.Text = String.Empty _
+        And Txt_Dir_y.Text = String.Empty And TxT_dposy_a1.Text = String.Empty And TxT_dposy_a2.Text = String.Empty _
+        And TxT_tw.Text = String.Empty And Txt_Dir_y_stiff.Text = String.Empty Then
             Are18ComboBoxesEmpty = True
         Else : Are18ComboBoxesEmpty = False
         End If
@@ -87,10 +87,10 @@ Partial Public Class FrmUnits
     Public Function AreComboBoxesAcceptable() As Boolean
         If Are18ComboBoxesEmpty() = True Then
             AreComboBoxesAcceptable = True
-        ElseIf txtCoordinates.Text <> String.Empty And txtAcceleration.Text <> String.Empty And txtElasticModulus.Text <> String.Empty And txtDensity.Text <> String.Empty And _
-        txtRotationalStiffness.Text <> String.Empty And txtArea.Text <> String.Empty And txtMomentOfInertia.Text <> String.Empty And txtSectionDimensions.Text <> String.Empty And txtStiffness.Text <> String.Empty And
-        txtForce.Text <> String.Empty And txtMoment.Text <> String.Empty And txtDistributedLoad.Text <> String.Empty And txtAngle.Text <> String.Empty And txtLength.Text <> String.Empty And txtVolume.Text <> String.Empty And txtMass.Text <> String.Empty _
-        And txtDeformation.Text <> String.Empty And txtRotation.Text <> String.Empty Then
+        ElseIf TxT_gdl.Text <> String.Empty And TxT_dposx.Text <> String.Empty And TxT_osp.Text <> String.Empty And TxT_ninch.Text <> String.Empty And _
+        Txt_Dir_z.Text <> String.Empty And TxT_disp.Text <> String.Empty And TxT_ccls.Text <> String.Empty And TxT_lbw.Text <> String.Empty And TxT_h.Text <> String.Empty And
+        Txt_Dir_x.Text <> String.Empty And TxT_b.Text <> String.Empty And TxT_l.Text <> String.Empty And TxT_t.Text <> String.Empty And Txt_Dir_y.Text <> String.Empty And TxT_dposy_a1.Text <> String.Empty And TxT_dposy_a2.Text <> String.Empty _
+        And TxT_tw.Text <> String.Empty And Txt_Dir_y_stiff.Text <> String.Empty Then
             AreComboBoxesAcceptable = True
         Else : AreComboBoxesAcceptable = False
         End If
@@ -101,102 +101,102 @@ Partial Public Class FrmUnits
     ''' empty, nothing is marked. This matches AreComboBoxesAcceptable, which accepts an all-empty
     ''' set.
     ''' </summary>
-    Private Sub HighlightEmptyFields(sender As Object, e As EventArgs) Handles txtCoordinates.SelectedIndexChanged, txtAcceleration.SelectedIndexChanged, txtElasticModulus.SelectedIndexChanged, txtDensity.SelectedIndexChanged, txtArea.SelectedIndexChanged, txtMomentOfInertia.SelectedIndexChanged, _
-            txtSectionDimensions.SelectedIndexChanged, txtStiffness.SelectedIndexChanged, txtRotationalStiffness.SelectedIndexChanged, txtForce.SelectedIndexChanged, txtMoment.SelectedIndexChanged, txtDistributedLoad.SelectedIndexChanged, _
-            txtAngle.SelectedIndexChanged, txtLength.SelectedIndexChanged, txtVolume.SelectedIndexChanged, txtMass.SelectedIndexChanged, txtDeformation.SelectedIndexChanged, txtRotation.SelectedIndexChanged
+    Private Sub HighlightEmptyFields(sender As Object, e As EventArgs) Handles TxT_gdl.SelectedIndexChanged, TxT_dposx.SelectedIndexChanged, TxT_osp.SelectedIndexChanged, TxT_ninch.SelectedIndexChanged, TxT_disp.SelectedIndexChanged, TxT_ccls.SelectedIndexChanged, _
+            TxT_lbw.SelectedIndexChanged, TxT_h.SelectedIndexChanged, Txt_Dir_z.SelectedIndexChanged, Txt_Dir_x.SelectedIndexChanged, TxT_b.SelectedIndexChanged, TxT_l.SelectedIndexChanged, _
+            TxT_t.SelectedIndexChanged, Txt_Dir_y.SelectedIndexChanged, TxT_dposy_a1.SelectedIndexChanged, TxT_dposy_a2.SelectedIndexChanged, TxT_tw.SelectedIndexChanged, Txt_Dir_y_stiff.SelectedIndexChanged
         Dim allEmpty As Boolean
         allEmpty = Are18ComboBoxesEmpty()
 
         ' Written as a nested If but keeps the same rule as the boxes below.
-        If txtCoordinates.Text = String.Empty Then
+        If TxT_gdl.Text = String.Empty Then
             If allEmpty = False Then
-                txtCoordinates.BackColor = Color.Tomato
-            Else : txtCoordinates.BackColor = SystemColors.Window
+                TxT_gdl.BackColor = Color.Tomato
+            Else : TxT_gdl.BackColor = SystemColors.Window
             End If
-        Else : txtCoordinates.BackColor = SystemColors.Window
+        Else : TxT_gdl.BackColor = SystemColors.Window
         End If
 
-        If txtAcceleration.Text = String.Empty And allEmpty = False Then
-            txtAcceleration.BackColor = Color.Tomato
-        Else : txtAcceleration.BackColor = SystemColors.Window
+        If TxT_dposx.Text = String.Empty And allEmpty = False Then
+            TxT_dposx.BackColor = Color.Tomato
+        Else : TxT_dposx.BackColor = SystemColors.Window
         End If
 
-        If txtElasticModulus.Text = String.Empty And allEmpty = False Then
-            txtElasticModulus.BackColor = Color.Tomato
-        Else : txtElasticModulus.BackColor = SystemColors.Window
+        If TxT_osp.Text = String.Empty And allEmpty = False Then
+            TxT_osp.BackColor = Color.Tomato
+        Else : TxT_osp.BackColor = SystemColors.Window
         End If
 
-        If txtDensity.Text = String.Empty And allEmpty = False Then
-            txtDensity.BackColor = Color.Tomato
-        Else : txtDensity.BackColor = SystemColors.Window
+        If TxT_ninch.Text = String.Empty And allEmpty = False Then
+            TxT_ninch.BackColor = Color.Tomato
+        Else : TxT_ninch.BackColor = SystemColors.Window
         End If
 
-        If txtArea.Text = String.Empty And allEmpty = False Then
-            txtArea.BackColor = Color.Tomato
-        Else : txtArea.BackColor = SystemColors.Window
+        If TxT_disp.Text = String.Empty And allEmpty = False Then
+            TxT_disp.BackColor = Color.Tomato
+        Else : TxT_disp.BackColor = SystemColors.Window
         End If
 
-        If txtMomentOfInertia.Text = String.Empty And allEmpty = False Then
-            txtMomentOfInertia.BackColor = Color.Tomato
-        Else : txtMomentOfInertia.BackColor = SystemColors.Window
+        If TxT_ccls.Text = String.Empty And allEmpty = False Then
+            TxT_ccls.BackColor = Color.Tomato
+        Else : TxT_ccls.BackColor = SystemColors.Window
         End If
 
-        If txtSectionDimensions.Text = String.Empty And allEmpty = False Then
-            txtSectionDimensions.BackColor = Color.Tomato
-        Else : txtSectionDimensions.BackColor = SystemColors.Window
+        If TxT_lbw.Text = String.Empty And allEmpty = False Then
+            TxT_lbw.BackColor = Color.Tomato
+        Else : TxT_lbw.BackColor = SystemColors.Window
         End If
 
-        If txtStiffness.Text = String.Empty And allEmpty = False Then
-            txtStiffness.BackColor = Color.Tomato
-        Else : txtStiffness.BackColor = SystemColors.Window
+        If TxT_h.Text = String.Empty And allEmpty = False Then
+            TxT_h.BackColor = Color.Tomato
+        Else : TxT_h.BackColor = SystemColors.Window
         End If
 
-        If txtRotationalStiffness.Text = String.Empty And allEmpty = False Then
-            txtRotationalStiffness.BackColor = Color.Tomato
-        Else : txtRotationalStiffness.BackColor = SystemColors.Window
+        If Txt_Dir_z.Text = String.Empty And allEmpty = False Then
+            Txt_Dir_z.BackColor = Color.Tomato
+        Else : Txt_Dir_z.BackColor = SystemColors.Window
         End If
 
-        If txtForce.Text = String.Empty And allEmpty = False Then
-            txtForce.BackColor = Color.Tomato
-        Else : txtForce.BackColor = SystemColors.Window
+        If Txt_Dir_x.Text = String.Empty And allEmpty = False Then
+            Txt_Dir_x.BackColor = Color.Tomato
+        Else : Txt_Dir_x.BackColor = SystemColors.Window
         End If
 
-        If txtMoment.Text = String.Empty And allEmpty = False Then
-            txtMoment.BackColor = Color.Tomato
-        Else : txtMoment.BackColor = SystemColors.Window
+        If TxT_b.Text = String.Empty And allEmpty = False Then
+            TxT_b.BackColor = Color.Tomato
+        Else : TxT_b.BackColor = SystemColors.Window
         End If
 
-        If txtDistributedLoad.Text = String.Empty And allEmpty = False Then
-            txtDistributedLoad.BackColor = Color.Tomato
-        Else : txtDistributedLoad.BackColor = SystemColors.Window
+        If TxT_l.Text = String.Empty And allEmpty = False Then
+            TxT_l.BackColor = Color.Tomato
+        Else : TxT_l.BackColor = SystemColors.Window
         End If
 
-        If txtAngle.Text = String.Empty And allEmpty = False Then
-            txtAngle.BackColor = Color.Tomato
-        Else : txtAngle.BackColor = SystemColors.Window
+        If TxT_t.Text = String.Empty And allEmpty = False Then
+            TxT_t.BackColor = Color.Tomato
+        Else : TxT_t.BackColor = SystemColors.Window
         End If
 
-        If txtLength.Text = String.Empty And allEmpty = False Then
-            txtLength.BackColor = Color.Tomato
-        Else : txtLength.BackColor = SystemColors.Window
+        If Txt_Dir_y.Text = String.Empty And allEmpty = False Then
+            Txt_Dir_y.BackColor = Color.Tomato
+        Else : Txt_Dir_y.BackColor = SystemColors.Window
 
         End If
-        If txtVolume.Text = String.Empty And allEmpty = False Then
-            txtVolume.BackColor = Color.Tomato
-        Else : txtVolume.BackColor = SystemColors.Window
+        If TxT_dposy_a1.Text = String.Empty And allEmpty = False Then
+            TxT_dposy_a1.BackColor = Color.Tomato
+        Else : TxT_dposy_a1.BackColor = SystemColors.Window
 
         End If
-        If txtMass.Text = String.Empty And allEmpty = False Then
-            txtMass.BackColor = Color.Tomato
-        Else : txtMass.BackColor = SystemColors.Window
+        If TxT_dposy_a2.Text = String.Empty And allEmpty = False Then
+            TxT_dposy_a2.BackColor = Color.Tomato
+        Else : TxT_dposy_a2.BackColor = SystemColors.Window
         End If
-        If txtDeformation.Text = String.Empty And allEmpty = False Then
-            txtDeformation.BackColor = Color.Tomato
-        Else : txtDeformation.BackColor = SystemColors.Window
+        If TxT_tw.Text = String.Empty And allEmpty = False Then
+            TxT_tw.BackColor = Color.Tomato
+        Else : TxT_tw.BackColor = SystemColors.Window
         End If
-        If txtRotation.Text = String.Empty And allEmpty = False Then
-            txtRotation.BackColor = Color.Tomato
-        Else : txtRotation.BackColor = SystemColors.Window
+        If Txt_Dir_y_stiff.Text = String.Empty And allEmpty = False Then
+            Txt_Dir_y_stiff.BackColor = Color.Tomato
+        Else : Txt_Dir_y_stiff.BackColor = SystemColors.Window
         End If
     End Sub
 
@@ -214,24 +214,24 @@ Partial Public Class FrmUnits
     ''' </summary>
     Private Function ReadUnitsIfChanged()  'Makes sure nothing in a bunch of little boxes has changed.
         Dim selectedUnits As UnitsStructure
-        selectedUnits.Coordinates = txtCoordinates.Text
-        selectedUnits.Acceleration = txtAcceleration.Text
-        selectedUnits.ElasticModulus = txtElasticModulus.Text
-        selectedUnits.Density = txtDensity.Text
-        selectedUnits.Area = txtArea.Text
-        selectedUnits.MomentOfInertia = txtMomentOfInertia.Text
-        selectedUnits.SectionDims = txtSectionDimensions.Text
-        selectedUnits.Stiffness = txtStiffness.Text
-        selectedUnits.RotationalStiffness = txtRotationalStiffness.Text
-        selectedUnits.Force = txtForce.Text
-        selectedUnits.Moment = txtMoment.Text
-        selectedUnits.DistributedLoad = txtDistributedLoad.Text
-        selectedUnits.Angle = txtAngle.Text
-        selectedUnits.Length1 = txtLength.Text
-        selectedUnits.Volume = txtVolume.Text
-        selectedUnits.Mass = txtMass.Text
-        selectedUnits.Displacement = txtDeformation.Text
-        selectedUnits.Rotation = txtRotation.Text
+        selectedUnits.Coordinates = TxT_gdl.Text
+        selectedUnits.Acceleration = TxT_dposx.Text
+        selectedUnits.ElasticModulus = TxT_osp.Text
+        selectedUnits.Density = TxT_ninch.Text
+        selectedUnits.Area = TxT_disp.Text
+        selectedUnits.MomentOfInertia = TxT_ccls.Text
+        selectedUnits.SectionDims = TxT_lbw.Text
+        selectedUnits.Stiffness = TxT_h.Text
+        selectedUnits.RotationalStiffness = Txt_Dir_z.Text
+        selectedUnits.Force = Txt_Dir_x.Text
+        selectedUnits.Moment = TxT_b.Text
+        selectedUnits.DistributedLoad = TxT_l.Text
+        selectedUnits.Angle = TxT_t.Text
+        selectedUnits.Length1 = Txt_Dir_y.Text
+        selectedUnits.Volume = TxT_dposy_a1.Text
+        selectedUnits.Mass = TxT_dposy_a2.Text
+        selectedUnits.Displacement = TxT_tw.Text
+        selectedUnits.Rotation = Txt_Dir_y_stiff.Text
 
 
         ' Relies on the = operator defined for UnitsStructure. Returns True when any of the 18
@@ -248,10 +248,10 @@ Partial Public Class FrmUnits
     ''' Returns True when any of the boxes compared here differs from the model's stored units.
     ''' </summary>
     Private Function UnitsDifferFromModel()
-        If txtCoordinates.Text = CurrentModel.Units.Coordinates And txtAcceleration.Text = CurrentModel.Units.Acceleration And txtElasticModulus.Text = CurrentModel.Units.ElasticModulus And _
-                    txtDensity.Text = CurrentModel.Units.Density And txtArea.Text = CurrentModel.Units.Area And txtMomentOfInertia.Text = CurrentModel.Units.MomentOfInertia And _
-                    txtStiffness.Text = CurrentModel.Units.Stiffness And txtRotationalStiffness.Text = CurrentModel.Units.RotationalStiffness And _
-                    txtForce.Text = CurrentModel.Units.Force And txtMoment.Text = CurrentModel.Units.Moment And txtDistributedLoad.Text = CurrentModel.Units.DistributedLoad Then
+        If TxT_gdl.Text = CurrentModel.Units.Coordinates And TxT_dposx.Text = CurrentModel.Units.Acceleration And TxT_osp.Text = CurrentModel.Units.ElasticModulus And _
+                    TxT_ninch.Text = CurrentModel.Units.Density And TxT_disp.Text = CurrentModel.Units.Area And TxT_ccls.Text = CurrentModel.Units.MomentOfInertia And _
+                    TxT_h.Text = CurrentModel.Units.Stiffness And Txt_Dir_z.Text = CurrentModel.Units.RotationalStiffness And _
+                    Txt_Dir_x.Text = CurrentModel.Units.Force And TxT_b.Text = CurrentModel.Units.Moment And TxT_l.Text = CurrentModel.Units.DistributedLoad Then
             Return False
         Else
             Return True

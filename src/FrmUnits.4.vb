@@ -8,7 +8,7 @@ Partial Public Class FrmUnits
 
 
 
-    Private Sub ApplyAndClose(ByVal sender As Object, ByVal e As EventArgs) Handles OK_Button.Click
+    Private Sub ApplyAndClose(ByVal sender As Object, ByVal e As EventArgs) Handles btn_UnitApply.Click
 
         ' Holds True only so that it can serve as the Case value below.
         Dim isComboChanged As Boolean = True
@@ -39,13 +39,13 @@ Partial Public Class FrmUnits
 
             With ModelAndAnalysis.CurrentModel.Units
 
-                .SectionDims = Me.txtSectionDimensions.Text
-                .Angle = Me.txtAngle.Text
-                .Length1 = Me.txtLength.Text
-                .Volume = Me.txtVolume.Text
-                .Mass = Me.txtMass.Text
-                .Displacement = Me.txtDeformation.Text
-                .Rotation = Me.txtRotation.Text
+                .SectionDims = Me.TxT_lbw.Text
+                .Angle = Me.TxT_t.Text
+                .Length1 = Me.Txt_Dir_y.Text
+                .Volume = Me.TxT_dposy_a1.Text
+                .Mass = Me.TxT_dposy_a2.Text
+                .Displacement = Me.TxT_tw.Text
+                .Rotation = Me.Txt_Dir_y_stiff.Text
 
             End With
 
@@ -65,24 +65,24 @@ Partial Public Class FrmUnits
         With UnitsCurrent
             ' Load current combo box settings into display structure
 
-            .Coordinates = Me.txtCoordinates.Text
-            .Acceleration = Me.txtAcceleration.Text
-            .ElasticModulus = Me.txtElasticModulus.Text
-            .Density = Me.txtDensity.Text
-            .Area = Me.txtArea.Text
-            .MomentOfInertia = Me.txtMomentOfInertia.Text
-            .SectionDims = Me.txtSectionDimensions.Text
-            .Stiffness = Me.txtStiffness.Text
-            .RotationalStiffness = Me.txtRotationalStiffness.Text
-            .Force = Me.txtForce.Text
-            .Moment = Me.txtMoment.Text
-            .DistributedLoad = Me.txtDistributedLoad.Text
-            .Angle = Me.txtAngle.Text
-            .Length1 = Me.txtLength.Text
-            .Volume = Me.txtVolume.Text
-            .Mass = Me.txtMass.Text
-            .Displacement = Me.txtDeformation.Text
-            .Rotation = Me.txtRotation.Text
+            .Coordinates = Me.TxT_gdl.Text
+            .Acceleration = Me.TxT_dposx.Text
+            .ElasticModulus = Me.TxT_osp.Text
+            .Density = Me.TxT_ninch.Text
+            .Area = Me.TxT_disp.Text
+            .MomentOfInertia = Me.TxT_ccls.Text
+            .SectionDims = Me.TxT_lbw.Text
+            .Stiffness = Me.TxT_h.Text
+            .RotationalStiffness = Me.Txt_Dir_z.Text
+            .Force = Me.Txt_Dir_x.Text
+            .Moment = Me.TxT_b.Text
+            .DistributedLoad = Me.TxT_l.Text
+            .Angle = Me.TxT_t.Text
+            .Length1 = Me.Txt_Dir_y.Text
+            .Volume = Me.TxT_dposy_a1.Text
+            .Mass = Me.TxT_dposy_a2.Text
+            .Displacement = Me.TxT_tw.Text
+            .Rotation = Me.Txt_Dir_y_stiff.Text
 
         End With
 
@@ -216,7 +216,7 @@ Partial Public Class FrmUnits
         ' Closing while still initializing re-runs ApplyAndClose through the OK button, so the
         ' choices are checked again before the form goes away.
         If _initializing Then
-            OK_Button.PerformClick()     ' This is for reopening the form if changes are not accepted.
+            btn_UnitApply.PerformClick()     ' This is for reopening the form if changes are not accepted.
         End If
 
     End Sub
@@ -229,7 +229,7 @@ Partial Public Class FrmUnits
 
     Private Sub HandleHelpRequested(sender As System.Object, e As System.EventArgs) Handles btn_UnitAdd.Click
         ' The topic comes from the keyword that UnitsHelpProvider holds for this form.
-        System.Windows.Forms.Help.ShowHelp(Me.ParentForm, AppSettings.Current2().App_HelpFile, HelpNavigator.Topic, UnitsHelpProvider.GetHelpKeyword(Me))
+        System.Windows.Forms.Help.ShowHelp(Me.ParentForm, AppSettings.Current2().App_HelpFile, HelpNavigator.Topic, HelpProvider1.GetHelpKeyword(Me))
     End Sub
 
 End Class

@@ -12,95 +12,95 @@ Partial Class FrmUnits
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label8 = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
-        Me.txtDensity = New System.Windows.Forms.ComboBox()
-        Me.txtElasticModulus = New System.Windows.Forms.ComboBox()
-        Me.txtArea = New System.Windows.Forms.ComboBox()
-        Me.txtCoordinates = New System.Windows.Forms.ComboBox()
-        Me.txtMomentOfInertia = New System.Windows.Forms.ComboBox()
+        Me.TxT_ninch = New System.Windows.Forms.ComboBox()
+        Me.TxT_osp = New System.Windows.Forms.ComboBox()
+        Me.TxT_disp = New System.Windows.Forms.ComboBox()
+        Me.TxT_gdl = New System.Windows.Forms.ComboBox()
+        Me.TxT_ccls = New System.Windows.Forms.ComboBox()
         Me.Label16 = New System.Windows.Forms.Label()
-        Me.txtAcceleration = New System.Windows.Forms.ComboBox()
+        Me.TxT_dposx = New System.Windows.Forms.ComboBox()
         Me.TxT_dposy = New System.Windows.Forms.Label()
-        Me.txtDistributedLoad = New System.Windows.Forms.ComboBox()
+        Me.TxT_l = New System.Windows.Forms.ComboBox()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.txtStiffness = New System.Windows.Forms.ComboBox()
+        Me.TxT_h = New System.Windows.Forms.ComboBox()
         Me.label_h = New System.Windows.Forms.Label()
-        Me.txtMoment = New System.Windows.Forms.ComboBox()
+        Me.TxT_b = New System.Windows.Forms.ComboBox()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.txtAngle = New System.Windows.Forms.ComboBox()
+        Me.TxT_t = New System.Windows.Forms.ComboBox()
         Me.Label4 = New System.Windows.Forms.Label()
-        Me.txtDeformation = New System.Windows.Forms.ComboBox()
+        Me.TxT_tw = New System.Windows.Forms.ComboBox()
         Me.Label7 = New System.Windows.Forms.Label()
-        Me.nudMoment = New System.Windows.Forms.NumericUpDown()
+        Me.TxT_div = New System.Windows.Forms.NumericUpDown()
         Me.Label80 = New System.Windows.Forms.Label()
-        Me.nudMass = New System.Windows.Forms.NumericUpDown()
+        Me.TxT_nstiff = New System.Windows.Forms.NumericUpDown()
         Me.Label78 = New System.Windows.Forms.Label()
-        Me.nudVolume = New System.Windows.Forms.NumericUpDown()
-        Me.nudCoordinates = New System.Windows.Forms.NumericUpDown()
-        Me.nudDeformation = New System.Windows.Forms.NumericUpDown()
-        Me.txtSectionDimensions = New System.Windows.Forms.ComboBox()
+        Me.TxT_h_sx = New System.Windows.Forms.NumericUpDown()
+        Me.NumStep = New System.Windows.Forms.NumericUpDown()
+        Me.NumRight8 = New System.Windows.Forms.NumericUpDown()
+        Me.TxT_lbw = New System.Windows.Forms.ComboBox()
         Me.Label18 = New System.Windows.Forms.Label()
         Me.Label31 = New System.Windows.Forms.Label()
         Me.Label61 = New System.Windows.Forms.Label()
         Me.Label49 = New System.Windows.Forms.Label()
-        Me.txtForce = New System.Windows.Forms.ComboBox()
+        Me.Txt_Dir_x = New System.Windows.Forms.ComboBox()
         Me.Label85 = New System.Windows.Forms.Label()
-        Me.nudForce = New System.Windows.Forms.NumericUpDown()
-        Me.txtLength = New System.Windows.Forms.ComboBox()
-        Me.nudLength = New System.Windows.Forms.NumericUpDown()
+        Me.TxT_dposy_sx = New System.Windows.Forms.NumericUpDown()
+        Me.Txt_Dir_y = New System.Windows.Forms.ComboBox()
+        Me.NumRight5 = New System.Windows.Forms.NumericUpDown()
         Me.Label86 = New System.Windows.Forms.Label()
-        Me.txtVolume = New System.Windows.Forms.ComboBox()
-        Me.txtMass = New System.Windows.Forms.ComboBox()
-        Me.nudAcceleration = New System.Windows.Forms.NumericUpDown()
-        Me.nudAngle = New System.Windows.Forms.NumericUpDown()
-        Me.nudDistributedLoad = New System.Windows.Forms.NumericUpDown()
-        Me.nudStiffness = New System.Windows.Forms.NumericUpDown()
-        Me.nudSectionDimensions = New System.Windows.Forms.NumericUpDown()
-        Me.nudMomentOfInertia = New System.Windows.Forms.NumericUpDown()
-        Me.nudArea = New System.Windows.Forms.NumericUpDown()
-        Me.nudElasticModulus = New System.Windows.Forms.NumericUpDown()
-        Me.nudDensity = New System.Windows.Forms.NumericUpDown()
+        Me.TxT_dposy_a1 = New System.Windows.Forms.ComboBox()
+        Me.TxT_dposy_a2 = New System.Windows.Forms.ComboBox()
+        Me.Label88 = New System.Windows.Forms.NumericUpDown()
+        Me.Label90 = New System.Windows.Forms.NumericUpDown()
+        Me.TxT_dposy_sx_inf = New System.Windows.Forms.NumericUpDown()
+        Me.Label92 = New System.Windows.Forms.NumericUpDown()
+        Me.TxT_dposy_sx_inf2 = New System.Windows.Forms.NumericUpDown()
+        Me.TxT_dposy_a1_inf = New System.Windows.Forms.NumericUpDown()
+        Me.TxT_dposy_sx_inf3 = New System.Windows.Forms.NumericUpDown()
+        Me.TxT_dposy_a1_inf2 = New System.Windows.Forms.NumericUpDown()
+        Me.TxT_dposy_a1_inf3 = New System.Windows.Forms.NumericUpDown()
         Me.Radio_step = New System.Windows.Forms.GroupBox()
-        Me.rdAlwaysDisplay = New System.Windows.Forms.CheckBox()
-        Me.Custom_RadioButton = New System.Windows.Forms.RadioButton()
-        Me.MetricoImperial_RadioButton = New System.Windows.Forms.RadioButton()
-        Me.rdDefaultUnits = New System.Windows.Forms.RadioButton()
-        Me.rdImperialUnits = New System.Windows.Forms.RadioButton()
-        Me.rdSIUnits = New System.Windows.Forms.RadioButton()
+        Me.Check_symm = New System.Windows.Forms.CheckBox()
+        Me.Radio_symm = New System.Windows.Forms.RadioButton()
+        Me.Radio_el_center = New System.Windows.Forms.RadioButton()
+        Me.Radio_el_top_right = New System.Windows.Forms.RadioButton()
+        Me.Radio_el_bottom_right = New System.Windows.Forms.RadioButton()
+        Me.Radio_el_bottom_left = New System.Windows.Forms.RadioButton()
         Me.Pannello_basso = New System.Windows.Forms.Panel()
-        Me.nudRotation = New System.Windows.Forms.NumericUpDown()
+        Me.txt_nchunks = New System.Windows.Forms.NumericUpDown()
         Me.Label30 = New System.Windows.Forms.Label()
         Me.Label19 = New System.Windows.Forms.Label()
         Me.Label91 = New System.Windows.Forms.Label()
-        Me.txtRotation = New System.Windows.Forms.ComboBox()
+        Me.Txt_Dir_y_stiff = New System.Windows.Forms.ComboBox()
         Me.Label33 = New System.Windows.Forms.Label()
-        Me.nudRotationalStiffness = New System.Windows.Forms.NumericUpDown()
+        Me.TxT_dposy_sx_inf_sx = New System.Windows.Forms.NumericUpDown()
         Me.Label20 = New System.Windows.Forms.Label()
-        Me.txtRotationalStiffness = New System.Windows.Forms.ComboBox()
+        Me.Txt_Dir_z = New System.Windows.Forms.ComboBox()
         Me.btn_UnitDelete = New System.Windows.Forms.Button()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me._components)
-        Me.OK_Button = New System.Windows.Forms.Button()
+        Me.btn_UnitApply = New System.Windows.Forms.Button()
         Me.btn_UnitAdd = New System.Windows.Forms.Button()
-        Me.UnitsHelpProvider = New System.Windows.Forms.HelpProvider()
-        CType(Me.nudMoment, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nudMass, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nudVolume, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nudCoordinates, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nudDeformation, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nudForce, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nudLength, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nudAcceleration, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nudAngle, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nudDistributedLoad, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nudStiffness, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nudSectionDimensions, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nudMomentOfInertia, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nudArea, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nudElasticModulus, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nudDensity, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.HelpProvider1 = New System.Windows.Forms.HelpProvider()
+        CType(Me.TxT_div, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TxT_nstiff, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TxT_h_sx, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NumStep, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NumRight8, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TxT_dposy_sx, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NumRight5, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Label88, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Label90, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TxT_dposy_sx_inf, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.Label92, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TxT_dposy_sx_inf2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TxT_dposy_a1_inf, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TxT_dposy_sx_inf3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TxT_dposy_a1_inf2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TxT_dposy_a1_inf3, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.Radio_step.SuspendLayout()
         Me.Pannello_basso.SuspendLayout()
-        CType(Me.nudRotation, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.nudRotationalStiffness, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.txt_nchunks, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.TxT_dposy_sx_inf_sx, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         'Label5
         Me.Label5.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -134,51 +134,51 @@ Partial Class FrmUnits
         Me.Label6.TabIndex = 53
         Me.Label6.Text = "Spessore traversa [mm]"
         Me.Label6.TextAlign = System.Drawing.ContentAlignment.TopRight
-        'txtDensity
-        Me.txtDensity.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.txtDensity.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.txtDensity.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-        Me.txtDensity.FormattingEnabled = True
-        Me.txtDensity.Location = New System.Drawing.Point(146, 121)
-        Me.txtDensity.Name = "txtDensity"
-        Me.txtDensity.Size = New System.Drawing.Size(77, 23)
-        Me.txtDensity.TabIndex = 59
-        'txtElasticModulus
-        Me.txtElasticModulus.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.txtElasticModulus.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.txtElasticModulus.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-        Me.txtElasticModulus.FormattingEnabled = True
-        Me.txtElasticModulus.Location = New System.Drawing.Point(146, 91)
-        Me.txtElasticModulus.Name = "txtElasticModulus"
-        Me.txtElasticModulus.Size = New System.Drawing.Size(77, 23)
-        Me.txtElasticModulus.TabIndex = 61
-        'txtArea
-        Me.txtArea.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.txtArea.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.txtArea.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-        Me.txtArea.FormattingEnabled = True
-        Me.txtArea.Location = New System.Drawing.Point(146, 150)
-        Me.txtArea.Name = "txtArea"
-        Me.txtArea.Size = New System.Drawing.Size(77, 23)
-        Me.txtArea.TabIndex = 63
-        'txtCoordinates
-        Me.txtCoordinates.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.txtCoordinates.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.txtCoordinates.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-        Me.txtCoordinates.FormattingEnabled = True
-        Me.txtCoordinates.Location = New System.Drawing.Point(146, 33)
-        Me.txtCoordinates.Name = "txtCoordinates"
-        Me.txtCoordinates.Size = New System.Drawing.Size(77, 23)
-        Me.txtCoordinates.TabIndex = 64
-        'txtMomentOfInertia
-        Me.txtMomentOfInertia.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.txtMomentOfInertia.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.txtMomentOfInertia.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-        Me.txtMomentOfInertia.FormattingEnabled = True
-        Me.txtMomentOfInertia.Location = New System.Drawing.Point(146, 179)
-        Me.txtMomentOfInertia.Name = "txtMomentOfInertia"
-        Me.txtMomentOfInertia.Size = New System.Drawing.Size(77, 23)
-        Me.txtMomentOfInertia.TabIndex = 71
+        'TxT_ninch
+        Me.TxT_ninch.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.TxT_ninch.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TxT_ninch.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.TxT_ninch.FormattingEnabled = True
+        Me.TxT_ninch.Location = New System.Drawing.Point(146, 121)
+        Me.TxT_ninch.Name = "TxT_ninch"
+        Me.TxT_ninch.Size = New System.Drawing.Size(77, 23)
+        Me.TxT_ninch.TabIndex = 59
+        'TxT_osp
+        Me.TxT_osp.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.TxT_osp.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TxT_osp.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.TxT_osp.FormattingEnabled = True
+        Me.TxT_osp.Location = New System.Drawing.Point(146, 91)
+        Me.TxT_osp.Name = "TxT_osp"
+        Me.TxT_osp.Size = New System.Drawing.Size(77, 23)
+        Me.TxT_osp.TabIndex = 61
+        'TxT_disp
+        Me.TxT_disp.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.TxT_disp.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TxT_disp.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.TxT_disp.FormattingEnabled = True
+        Me.TxT_disp.Location = New System.Drawing.Point(146, 150)
+        Me.TxT_disp.Name = "TxT_disp"
+        Me.TxT_disp.Size = New System.Drawing.Size(77, 23)
+        Me.TxT_disp.TabIndex = 63
+        'TxT_gdl
+        Me.TxT_gdl.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.TxT_gdl.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TxT_gdl.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.TxT_gdl.FormattingEnabled = True
+        Me.TxT_gdl.Location = New System.Drawing.Point(146, 33)
+        Me.TxT_gdl.Name = "TxT_gdl"
+        Me.TxT_gdl.Size = New System.Drawing.Size(77, 23)
+        Me.TxT_gdl.TabIndex = 64
+        'TxT_ccls
+        Me.TxT_ccls.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.TxT_ccls.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TxT_ccls.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.TxT_ccls.FormattingEnabled = True
+        Me.TxT_ccls.Location = New System.Drawing.Point(146, 179)
+        Me.TxT_ccls.Name = "TxT_ccls"
+        Me.TxT_ccls.Size = New System.Drawing.Size(77, 23)
+        Me.TxT_ccls.TabIndex = 71
         'Label16
         Me.Label16.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label16.Location = New System.Drawing.Point(9, 183)
@@ -187,15 +187,15 @@ Partial Class FrmUnits
         Me.Label16.TabIndex = 70
         Me.Label16.Text = "Numero conci sx:"
         Me.Label16.TextAlign = System.Drawing.ContentAlignment.TopRight
-        'txtAcceleration
-        Me.txtAcceleration.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.txtAcceleration.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.txtAcceleration.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-        Me.txtAcceleration.FormattingEnabled = True
-        Me.txtAcceleration.Location = New System.Drawing.Point(146, 62)
-        Me.txtAcceleration.Name = "txtAcceleration"
-        Me.txtAcceleration.Size = New System.Drawing.Size(77, 23)
-        Me.txtAcceleration.TabIndex = 81
+        'TxT_dposx
+        Me.TxT_dposx.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.TxT_dposx.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TxT_dposx.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.TxT_dposx.FormattingEnabled = True
+        Me.TxT_dposx.Location = New System.Drawing.Point(146, 62)
+        Me.TxT_dposx.Name = "TxT_dposx"
+        Me.TxT_dposx.Size = New System.Drawing.Size(77, 23)
+        Me.TxT_dposx.TabIndex = 81
         'TxT_dposy
         Me.TxT_dposy.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TxT_dposy.Location = New System.Drawing.Point(33, 66)
@@ -204,15 +204,15 @@ Partial Class FrmUnits
         Me.TxT_dposy.TabIndex = 80
         Me.TxT_dposy.Text = "Cambio di sezione1[% y]:"
         Me.TxT_dposy.TextAlign = System.Drawing.ContentAlignment.TopRight
-        'txtDistributedLoad
-        Me.txtDistributedLoad.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.txtDistributedLoad.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.txtDistributedLoad.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-        Me.txtDistributedLoad.FormattingEnabled = True
-        Me.txtDistributedLoad.Location = New System.Drawing.Point(430, 91)
-        Me.txtDistributedLoad.Name = "txtDistributedLoad"
-        Me.txtDistributedLoad.Size = New System.Drawing.Size(77, 23)
-        Me.txtDistributedLoad.TabIndex = 89
+        'TxT_l
+        Me.TxT_l.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.TxT_l.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TxT_l.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.TxT_l.FormattingEnabled = True
+        Me.TxT_l.Location = New System.Drawing.Point(430, 91)
+        Me.TxT_l.Name = "TxT_l"
+        Me.TxT_l.Size = New System.Drawing.Size(77, 23)
+        Me.TxT_l.TabIndex = 89
         'Label2
         Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label2.Location = New System.Drawing.Point(317, 95)
@@ -221,15 +221,15 @@ Partial Class FrmUnits
         Me.Label2.TabIndex = 88
         Me.Label2.Text = "Base trave:"
         Me.Label2.TextAlign = System.Drawing.ContentAlignment.TopRight
-        'txtStiffness
-        Me.txtStiffness.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.txtStiffness.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.txtStiffness.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-        Me.txtStiffness.FormattingEnabled = True
-        Me.txtStiffness.Location = New System.Drawing.Point(146, 237)
-        Me.txtStiffness.Name = "txtStiffness"
-        Me.txtStiffness.Size = New System.Drawing.Size(77, 23)
-        Me.txtStiffness.TabIndex = 92
+        'TxT_h
+        Me.TxT_h.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.TxT_h.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TxT_h.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.TxT_h.FormattingEnabled = True
+        Me.TxT_h.Location = New System.Drawing.Point(146, 237)
+        Me.TxT_h.Name = "TxT_h"
+        Me.TxT_h.Size = New System.Drawing.Size(77, 23)
+        Me.TxT_h.TabIndex = 92
         'label_h
         Me.label_h.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.label_h.Location = New System.Drawing.Point(2, 241)
@@ -238,15 +238,15 @@ Partial Class FrmUnits
         Me.label_h.TabIndex = 91
         Me.label_h.Text = "Altezza sez sx [mm]:"
         Me.label_h.TextAlign = System.Drawing.ContentAlignment.TopRight
-        'txtMoment
-        Me.txtMoment.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.txtMoment.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.txtMoment.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-        Me.txtMoment.FormattingEnabled = True
-        Me.txtMoment.Location = New System.Drawing.Point(430, 62)
-        Me.txtMoment.Name = "txtMoment"
-        Me.txtMoment.Size = New System.Drawing.Size(77, 23)
-        Me.txtMoment.TabIndex = 95
+        'TxT_b
+        Me.TxT_b.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.TxT_b.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TxT_b.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.TxT_b.FormattingEnabled = True
+        Me.TxT_b.Location = New System.Drawing.Point(430, 62)
+        Me.TxT_b.Name = "TxT_b"
+        Me.TxT_b.Size = New System.Drawing.Size(77, 23)
+        Me.TxT_b.TabIndex = 95
         'Label3
         Me.Label3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label3.Location = New System.Drawing.Point(317, 66)
@@ -255,15 +255,15 @@ Partial Class FrmUnits
         Me.Label3.TabIndex = 94
         Me.Label3.Text = ResourceStrings.Lookup(-418926496)
         Me.Label3.TextAlign = System.Drawing.ContentAlignment.TopRight
-        'txtAngle
-        Me.txtAngle.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.txtAngle.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.txtAngle.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-        Me.txtAngle.FormattingEnabled = True
-        Me.txtAngle.Location = New System.Drawing.Point(430, 120)
-        Me.txtAngle.Name = "txtAngle"
-        Me.txtAngle.Size = New System.Drawing.Size(77, 23)
-        Me.txtAngle.TabIndex = 101
+        'TxT_t
+        Me.TxT_t.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.TxT_t.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TxT_t.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.TxT_t.FormattingEnabled = True
+        Me.TxT_t.Location = New System.Drawing.Point(430, 120)
+        Me.TxT_t.Name = "TxT_t"
+        Me.TxT_t.Size = New System.Drawing.Size(77, 23)
+        Me.TxT_t.TabIndex = 101
         'Label4
         Me.Label4.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label4.Location = New System.Drawing.Point(330, 123)
@@ -272,15 +272,15 @@ Partial Class FrmUnits
         Me.Label4.TabIndex = 100
         Me.Label4.Text = ResourceStrings.Lookup(-418946057)
         Me.Label4.TextAlign = System.Drawing.ContentAlignment.TopRight
-        'txtDeformation
-        Me.txtDeformation.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.txtDeformation.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.txtDeformation.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-        Me.txtDeformation.FormattingEnabled = True
-        Me.txtDeformation.Location = New System.Drawing.Point(430, 237)
-        Me.txtDeformation.Name = "txtDeformation"
-        Me.txtDeformation.Size = New System.Drawing.Size(77, 23)
-        Me.txtDeformation.TabIndex = 104
+        'TxT_tw
+        Me.TxT_tw.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.TxT_tw.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TxT_tw.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.TxT_tw.FormattingEnabled = True
+        Me.TxT_tw.Location = New System.Drawing.Point(430, 237)
+        Me.TxT_tw.Name = "TxT_tw"
+        Me.TxT_tw.Size = New System.Drawing.Size(77, 23)
+        Me.TxT_tw.TabIndex = 104
         'Label7
         Me.Label7.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label7.Location = New System.Drawing.Point(314, 241)
@@ -289,15 +289,15 @@ Partial Class FrmUnits
         Me.Label7.TabIndex = 103
         Me.Label7.Text = ResourceStrings.Lookup(-418926570)
         Me.Label7.TextAlign = System.Drawing.ContentAlignment.TopRight
-        'nudMoment
-        Me.nudMoment.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.nudMoment.Location = New System.Drawing.Point(520, 64)
-        Me.nudMoment.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
-        Me.nudMoment.Name = ResourceStrings.Lookup(-418926591)
-        Me.nudMoment.Size = New System.Drawing.Size(42, 21)
-        Me.nudMoment.TabIndex = 142
-        Me.ToolTip1.SetToolTip(Me.nudMoment, ResourceStrings.Lookup(-418926351))
-        Me.nudMoment.Value = New Decimal(New Integer() {2, 0, 0, 0})
+        'TxT_div
+        Me.TxT_div.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxT_div.Location = New System.Drawing.Point(520, 64)
+        Me.TxT_div.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
+        Me.TxT_div.Name = ResourceStrings.Lookup(-418926591)
+        Me.TxT_div.Size = New System.Drawing.Size(42, 21)
+        Me.TxT_div.TabIndex = 142
+        Me.ToolTip1.SetToolTip(Me.TxT_div, ResourceStrings.Lookup(-418926351))
+        Me.TxT_div.Value = New Decimal(New Integer() {2, 0, 0, 0})
         'Label80
         Me.Label80.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label80.Location = New System.Drawing.Point(347, 212)
@@ -306,15 +306,15 @@ Partial Class FrmUnits
         Me.Label80.TabIndex = 135
         Me.Label80.Text = ResourceStrings.Lookup(-418946165)
         Me.Label80.TextAlign = System.Drawing.ContentAlignment.TopRight
-        'nudMass
-        Me.nudMass.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.nudMass.Location = New System.Drawing.Point(520, 210)
-        Me.nudMass.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
-        Me.nudMass.Name = ResourceStrings.Lookup(-418926402)
-        Me.nudMass.Size = New System.Drawing.Size(42, 21)
-        Me.nudMass.TabIndex = 134
-        Me.ToolTip1.SetToolTip(Me.nudMass, ResourceStrings.Lookup(-418926420))
-        Me.nudMass.Value = New Decimal(New Integer() {2, 0, 0, 0})
+        'TxT_nstiff
+        Me.TxT_nstiff.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxT_nstiff.Location = New System.Drawing.Point(520, 210)
+        Me.TxT_nstiff.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
+        Me.TxT_nstiff.Name = ResourceStrings.Lookup(-418926402)
+        Me.TxT_nstiff.Size = New System.Drawing.Size(42, 21)
+        Me.TxT_nstiff.TabIndex = 134
+        Me.ToolTip1.SetToolTip(Me.TxT_nstiff, ResourceStrings.Lookup(-418926420))
+        Me.TxT_nstiff.Value = New Decimal(New Integer() {2, 0, 0, 0})
         'Label78
         Me.Label78.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label78.Location = New System.Drawing.Point(347, 183)
@@ -323,42 +323,42 @@ Partial Class FrmUnits
         Me.Label78.TabIndex = 133
         Me.Label78.Text = ResourceStrings.Lookup(-418946116)
         Me.Label78.TextAlign = System.Drawing.ContentAlignment.TopRight
-        'nudVolume
-        Me.nudVolume.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.nudVolume.Location = New System.Drawing.Point(520, 181)
-        Me.nudVolume.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
-        Me.nudVolume.Name = ResourceStrings.Lookup(-418926209)
-        Me.nudVolume.Size = New System.Drawing.Size(42, 21)
-        Me.nudVolume.TabIndex = 132
-        Me.ToolTip1.SetToolTip(Me.nudVolume, ResourceStrings.Lookup(-418926225))
-        Me.nudVolume.Value = New Decimal(New Integer() {2, 0, 0, 0})
-        'nudCoordinates
-        Me.nudCoordinates.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.nudCoordinates.Location = New System.Drawing.Point(236, 35)
-        Me.nudCoordinates.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
-        Me.nudCoordinates.Name = ResourceStrings.Lookup(-418926266)
-        Me.nudCoordinates.Size = New System.Drawing.Size(42, 21)
-        Me.nudCoordinates.TabIndex = 124
-        Me.ToolTip1.SetToolTip(Me.nudCoordinates, ResourceStrings.Lookup(-418926285))
-        Me.nudCoordinates.Value = New Decimal(New Integer() {2, 0, 0, 0})
-        'nudDeformation
-        Me.nudDeformation.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.nudDeformation.Location = New System.Drawing.Point(520, 239)
-        Me.nudDeformation.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
-        Me.nudDeformation.Name = ResourceStrings.Lookup(-418926329)
-        Me.nudDeformation.Size = New System.Drawing.Size(42, 21)
-        Me.nudDeformation.TabIndex = 126
-        Me.ToolTip1.SetToolTip(Me.nudDeformation, ResourceStrings.Lookup(-418926099))
-        Me.nudDeformation.Value = New Decimal(New Integer() {4, 0, 0, 0})
-        'txtSectionDimensions
-        Me.txtSectionDimensions.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.txtSectionDimensions.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.txtSectionDimensions.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-        Me.txtSectionDimensions.FormattingEnabled = True
-        Me.txtSectionDimensions.Location = New System.Drawing.Point(146, 208)
-        Me.txtSectionDimensions.Name = "txtSectionDimensions"
-        Me.txtSectionDimensions.Size = New System.Drawing.Size(77, 23)
-        Me.txtSectionDimensions.TabIndex = 146
+        'TxT_h_sx
+        Me.TxT_h_sx.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxT_h_sx.Location = New System.Drawing.Point(520, 181)
+        Me.TxT_h_sx.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
+        Me.TxT_h_sx.Name = ResourceStrings.Lookup(-418926209)
+        Me.TxT_h_sx.Size = New System.Drawing.Size(42, 21)
+        Me.TxT_h_sx.TabIndex = 132
+        Me.ToolTip1.SetToolTip(Me.TxT_h_sx, ResourceStrings.Lookup(-418926225))
+        Me.TxT_h_sx.Value = New Decimal(New Integer() {2, 0, 0, 0})
+        'NumStep
+        Me.NumStep.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.NumStep.Location = New System.Drawing.Point(236, 35)
+        Me.NumStep.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
+        Me.NumStep.Name = ResourceStrings.Lookup(-418926266)
+        Me.NumStep.Size = New System.Drawing.Size(42, 21)
+        Me.NumStep.TabIndex = 124
+        Me.ToolTip1.SetToolTip(Me.NumStep, ResourceStrings.Lookup(-418926285))
+        Me.NumStep.Value = New Decimal(New Integer() {2, 0, 0, 0})
+        'NumRight8
+        Me.NumRight8.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.NumRight8.Location = New System.Drawing.Point(520, 239)
+        Me.NumRight8.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
+        Me.NumRight8.Name = ResourceStrings.Lookup(-418926329)
+        Me.NumRight8.Size = New System.Drawing.Size(42, 21)
+        Me.NumRight8.TabIndex = 126
+        Me.ToolTip1.SetToolTip(Me.NumRight8, ResourceStrings.Lookup(-418926099))
+        Me.NumRight8.Value = New Decimal(New Integer() {4, 0, 0, 0})
+        'TxT_lbw
+        Me.TxT_lbw.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.TxT_lbw.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TxT_lbw.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.TxT_lbw.FormattingEnabled = True
+        Me.TxT_lbw.Location = New System.Drawing.Point(146, 208)
+        Me.TxT_lbw.Name = "TxT_lbw"
+        Me.TxT_lbw.Size = New System.Drawing.Size(77, 23)
+        Me.TxT_lbw.TabIndex = 146
         'Label18
         Me.Label18.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label18.Location = New System.Drawing.Point(12, 212)
@@ -390,15 +390,15 @@ Partial Class FrmUnits
         Me.Label49.TabIndex = 152
         Me.Label49.Text = "Sistema di riferimento:"
         Me.Label49.TextAlign = System.Drawing.ContentAlignment.TopRight
-        'txtForce
-        Me.txtForce.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.txtForce.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.txtForce.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-        Me.txtForce.FormattingEnabled = True
-        Me.txtForce.Location = New System.Drawing.Point(430, 33)
-        Me.txtForce.Name = "txtForce"
-        Me.txtForce.Size = New System.Drawing.Size(77, 23)
-        Me.txtForce.TabIndex = 129
+        'Txt_Dir_x
+        Me.Txt_Dir_x.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.Txt_Dir_x.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Txt_Dir_x.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.Txt_Dir_x.FormattingEnabled = True
+        Me.Txt_Dir_x.Location = New System.Drawing.Point(430, 33)
+        Me.Txt_Dir_x.Name = "Txt_Dir_x"
+        Me.Txt_Dir_x.Size = New System.Drawing.Size(77, 23)
+        Me.Txt_Dir_x.TabIndex = 129
         'Label85
         Me.Label85.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label85.Location = New System.Drawing.Point(317, 37)
@@ -407,33 +407,33 @@ Partial Class FrmUnits
         Me.Label85.TabIndex = 128
         Me.Label85.Text = "Direzione asse X:"
         Me.Label85.TextAlign = System.Drawing.ContentAlignment.TopRight
-        'nudForce
-        Me.nudForce.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.nudForce.Location = New System.Drawing.Point(520, 35)
-        Me.nudForce.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
-        Me.nudForce.Name = "nudForce"
-        Me.nudForce.Size = New System.Drawing.Size(42, 21)
-        Me.nudForce.TabIndex = 130
-        Me.ToolTip1.SetToolTip(Me.nudForce, "1 2 3 4 5 6   7   8   9  10  11  12")
-        Me.nudForce.Value = New Decimal(New Integer() {2, 0, 0, 0})
-        'txtLength
-        Me.txtLength.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.txtLength.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.txtLength.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-        Me.txtLength.FormattingEnabled = True
-        Me.txtLength.Location = New System.Drawing.Point(430, 150)
-        Me.txtLength.Name = ResourceStrings.Lookup(-418925867)
-        Me.txtLength.Size = New System.Drawing.Size(77, 23)
-        Me.txtLength.TabIndex = 127
-        'nudLength
-        Me.nudLength.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.nudLength.Location = New System.Drawing.Point(520, 152)
-        Me.nudLength.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
-        Me.nudLength.Name = ResourceStrings.Lookup(-418925883)
-        Me.nudLength.Size = New System.Drawing.Size(42, 21)
-        Me.nudLength.TabIndex = 129
-        Me.ToolTip1.SetToolTip(Me.nudLength, ResourceStrings.Lookup(-418925899))
-        Me.nudLength.Value = New Decimal(New Integer() {2, 0, 0, 0})
+        'TxT_dposy_sx
+        Me.TxT_dposy_sx.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxT_dposy_sx.Location = New System.Drawing.Point(520, 35)
+        Me.TxT_dposy_sx.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
+        Me.TxT_dposy_sx.Name = "TxT_dposy_sx"
+        Me.TxT_dposy_sx.Size = New System.Drawing.Size(42, 21)
+        Me.TxT_dposy_sx.TabIndex = 130
+        Me.ToolTip1.SetToolTip(Me.TxT_dposy_sx, "1 2 3 4 5 6   7   8   9  10  11  12")
+        Me.TxT_dposy_sx.Value = New Decimal(New Integer() {2, 0, 0, 0})
+        'Txt_Dir_y
+        Me.Txt_Dir_y.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.Txt_Dir_y.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Txt_Dir_y.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.Txt_Dir_y.FormattingEnabled = True
+        Me.Txt_Dir_y.Location = New System.Drawing.Point(430, 150)
+        Me.Txt_Dir_y.Name = ResourceStrings.Lookup(-418925867)
+        Me.Txt_Dir_y.Size = New System.Drawing.Size(77, 23)
+        Me.Txt_Dir_y.TabIndex = 127
+        'NumRight5
+        Me.NumRight5.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.NumRight5.Location = New System.Drawing.Point(520, 152)
+        Me.NumRight5.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
+        Me.NumRight5.Name = ResourceStrings.Lookup(-418925883)
+        Me.NumRight5.Size = New System.Drawing.Size(42, 21)
+        Me.NumRight5.TabIndex = 129
+        Me.ToolTip1.SetToolTip(Me.NumRight5, ResourceStrings.Lookup(-418925899))
+        Me.NumRight5.Value = New Decimal(New Integer() {2, 0, 0, 0})
         'Label86
         Me.Label86.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label86.Location = New System.Drawing.Point(308, 154)
@@ -442,112 +442,112 @@ Partial Class FrmUnits
         Me.Label86.TabIndex = 126
         Me.Label86.Text = "Dir. sez. Sx:"
         Me.Label86.TextAlign = System.Drawing.ContentAlignment.TopRight
-        'txtVolume
-        Me.txtVolume.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.txtVolume.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.txtVolume.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-        Me.txtVolume.FormattingEnabled = True
-        Me.txtVolume.Location = New System.Drawing.Point(430, 179)
-        Me.txtVolume.Name = "txtVolume"
-        Me.txtVolume.Size = New System.Drawing.Size(77, 23)
-        Me.txtVolume.TabIndex = 178
-        'txtMass
-        Me.txtMass.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.txtMass.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.txtMass.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-        Me.txtMass.FormattingEnabled = True
-        Me.txtMass.Location = New System.Drawing.Point(430, 208)
-        Me.txtMass.Name = "txtMass"
-        Me.txtMass.Size = New System.Drawing.Size(77, 23)
-        Me.txtMass.TabIndex = 180
-        'nudAcceleration
-        Me.nudAcceleration.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.nudAcceleration.Location = New System.Drawing.Point(236, 64)
-        Me.nudAcceleration.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
-        Me.nudAcceleration.Name = "nudAcceleration"
-        Me.nudAcceleration.Size = New System.Drawing.Size(42, 21)
-        Me.nudAcceleration.TabIndex = 185
-        Me.ToolTip1.SetToolTip(Me.nudAcceleration, ResourceStrings.Lookup(-418925746))
-        Me.nudAcceleration.Value = New Decimal(New Integer() {2, 0, 0, 0})
-        'nudAngle
-        Me.nudAngle.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.nudAngle.Location = New System.Drawing.Point(520, 122)
-        Me.nudAngle.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
-        Me.nudAngle.Name = "nudAngle"
-        Me.nudAngle.Size = New System.Drawing.Size(42, 21)
-        Me.nudAngle.TabIndex = 188
-        Me.ToolTip1.SetToolTip(Me.nudAngle, ResourceStrings.Lookup(-418925806))
-        Me.nudAngle.Value = New Decimal(New Integer() {2, 0, 0, 0})
-        'nudDistributedLoad
-        Me.nudDistributedLoad.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.nudDistributedLoad.Location = New System.Drawing.Point(520, 93)
-        Me.nudDistributedLoad.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
-        Me.nudDistributedLoad.Name = "nudDistributedLoad"
-        Me.nudDistributedLoad.Size = New System.Drawing.Size(42, 21)
-        Me.nudDistributedLoad.TabIndex = 189
-        Me.ToolTip1.SetToolTip(Me.nudDistributedLoad, "1 2 3 4 5 6   7   8   9  10  11  12")
-        Me.nudDistributedLoad.Value = New Decimal(New Integer() {2, 0, 0, 0})
-        'nudStiffness
-        Me.nudStiffness.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.nudStiffness.Location = New System.Drawing.Point(236, 239)
-        Me.nudStiffness.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
-        Me.nudStiffness.Name = "nudStiffness"
-        Me.nudStiffness.Size = New System.Drawing.Size(42, 21)
-        Me.nudStiffness.TabIndex = 190
-        Me.ToolTip1.SetToolTip(Me.nudStiffness, "1 2 3 4 5 6   7   8   9  10  11  12")
-        Me.nudStiffness.Value = New Decimal(New Integer() {2, 0, 0, 0})
-        'nudSectionDimensions
-        Me.nudSectionDimensions.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.nudSectionDimensions.Location = New System.Drawing.Point(236, 210)
-        Me.nudSectionDimensions.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
-        Me.nudSectionDimensions.Name = "nudSectionDimensions"
-        Me.nudSectionDimensions.Size = New System.Drawing.Size(42, 21)
-        Me.nudSectionDimensions.TabIndex = 191
-        Me.ToolTip1.SetToolTip(Me.nudSectionDimensions, "1 2 3 4 5 6   7   8   9  10  11  12")
-        Me.nudSectionDimensions.Value = New Decimal(New Integer() {2, 0, 0, 0})
-        'nudMomentOfInertia
-        Me.nudMomentOfInertia.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.nudMomentOfInertia.Location = New System.Drawing.Point(236, 181)
-        Me.nudMomentOfInertia.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
-        Me.nudMomentOfInertia.Name = "nudMomentOfInertia"
-        Me.nudMomentOfInertia.Size = New System.Drawing.Size(42, 21)
-        Me.nudMomentOfInertia.TabIndex = 192
-        Me.ToolTip1.SetToolTip(Me.nudMomentOfInertia, "1 2 3 4 5 6   7   8   9  10  11  12")
-        Me.nudMomentOfInertia.Value = New Decimal(New Integer() {2, 0, 0, 0})
-        'nudArea
-        Me.nudArea.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.nudArea.Location = New System.Drawing.Point(236, 152)
-        Me.nudArea.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
-        Me.nudArea.Name = "nudArea"
-        Me.nudArea.Size = New System.Drawing.Size(42, 21)
-        Me.nudArea.TabIndex = 193
-        Me.ToolTip1.SetToolTip(Me.nudArea, "1 2 3 4 5 6   7   8   9  10  11  12")
-        Me.nudArea.Value = New Decimal(New Integer() {2, 0, 0, 0})
-        'nudElasticModulus
-        Me.nudElasticModulus.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.nudElasticModulus.Location = New System.Drawing.Point(236, 93)
-        Me.nudElasticModulus.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
-        Me.nudElasticModulus.Name = "nudElasticModulus"
-        Me.nudElasticModulus.Size = New System.Drawing.Size(42, 21)
-        Me.nudElasticModulus.TabIndex = 194
-        Me.ToolTip1.SetToolTip(Me.nudElasticModulus, "1 2 3 4 5 6   7   8   9  10  11  12")
-        Me.nudElasticModulus.Value = New Decimal(New Integer() {2, 0, 0, 0})
-        'nudDensity
-        Me.nudDensity.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.nudDensity.Location = New System.Drawing.Point(236, 123)
-        Me.nudDensity.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
-        Me.nudDensity.Name = "nudDensity"
-        Me.nudDensity.Size = New System.Drawing.Size(42, 21)
-        Me.nudDensity.TabIndex = 195
-        Me.ToolTip1.SetToolTip(Me.nudDensity, "1 2 3 4 5 6   7   8   9  10  11  12")
-        Me.nudDensity.Value = New Decimal(New Integer() {2, 0, 0, 0})
+        'TxT_dposy_a1
+        Me.TxT_dposy_a1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.TxT_dposy_a1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TxT_dposy_a1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.TxT_dposy_a1.FormattingEnabled = True
+        Me.TxT_dposy_a1.Location = New System.Drawing.Point(430, 179)
+        Me.TxT_dposy_a1.Name = "TxT_dposy_a1"
+        Me.TxT_dposy_a1.Size = New System.Drawing.Size(77, 23)
+        Me.TxT_dposy_a1.TabIndex = 178
+        'TxT_dposy_a2
+        Me.TxT_dposy_a2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.TxT_dposy_a2.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TxT_dposy_a2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.TxT_dposy_a2.FormattingEnabled = True
+        Me.TxT_dposy_a2.Location = New System.Drawing.Point(430, 208)
+        Me.TxT_dposy_a2.Name = "TxT_dposy_a2"
+        Me.TxT_dposy_a2.Size = New System.Drawing.Size(77, 23)
+        Me.TxT_dposy_a2.TabIndex = 180
+        'Label88
+        Me.Label88.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label88.Location = New System.Drawing.Point(236, 64)
+        Me.Label88.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
+        Me.Label88.Name = "Label88"
+        Me.Label88.Size = New System.Drawing.Size(42, 21)
+        Me.Label88.TabIndex = 185
+        Me.ToolTip1.SetToolTip(Me.Label88, ResourceStrings.Lookup(-418925746))
+        Me.Label88.Value = New Decimal(New Integer() {2, 0, 0, 0})
+        'Label90
+        Me.Label90.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label90.Location = New System.Drawing.Point(520, 122)
+        Me.Label90.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
+        Me.Label90.Name = "Label90"
+        Me.Label90.Size = New System.Drawing.Size(42, 21)
+        Me.Label90.TabIndex = 188
+        Me.ToolTip1.SetToolTip(Me.Label90, ResourceStrings.Lookup(-418925806))
+        Me.Label90.Value = New Decimal(New Integer() {2, 0, 0, 0})
+        'TxT_dposy_sx_inf
+        Me.TxT_dposy_sx_inf.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxT_dposy_sx_inf.Location = New System.Drawing.Point(520, 93)
+        Me.TxT_dposy_sx_inf.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
+        Me.TxT_dposy_sx_inf.Name = "TxT_dposy_sx_inf"
+        Me.TxT_dposy_sx_inf.Size = New System.Drawing.Size(42, 21)
+        Me.TxT_dposy_sx_inf.TabIndex = 189
+        Me.ToolTip1.SetToolTip(Me.TxT_dposy_sx_inf, "1 2 3 4 5 6   7   8   9  10  11  12")
+        Me.TxT_dposy_sx_inf.Value = New Decimal(New Integer() {2, 0, 0, 0})
+        'Label92
+        Me.Label92.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label92.Location = New System.Drawing.Point(236, 239)
+        Me.Label92.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
+        Me.Label92.Name = "Label92"
+        Me.Label92.Size = New System.Drawing.Size(42, 21)
+        Me.Label92.TabIndex = 190
+        Me.ToolTip1.SetToolTip(Me.Label92, "1 2 3 4 5 6   7   8   9  10  11  12")
+        Me.Label92.Value = New Decimal(New Integer() {2, 0, 0, 0})
+        'TxT_dposy_sx_inf2
+        Me.TxT_dposy_sx_inf2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxT_dposy_sx_inf2.Location = New System.Drawing.Point(236, 210)
+        Me.TxT_dposy_sx_inf2.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
+        Me.TxT_dposy_sx_inf2.Name = "TxT_dposy_sx_inf2"
+        Me.TxT_dposy_sx_inf2.Size = New System.Drawing.Size(42, 21)
+        Me.TxT_dposy_sx_inf2.TabIndex = 191
+        Me.ToolTip1.SetToolTip(Me.TxT_dposy_sx_inf2, "1 2 3 4 5 6   7   8   9  10  11  12")
+        Me.TxT_dposy_sx_inf2.Value = New Decimal(New Integer() {2, 0, 0, 0})
+        'TxT_dposy_a1_inf
+        Me.TxT_dposy_a1_inf.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxT_dposy_a1_inf.Location = New System.Drawing.Point(236, 181)
+        Me.TxT_dposy_a1_inf.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
+        Me.TxT_dposy_a1_inf.Name = "TxT_dposy_a1_inf"
+        Me.TxT_dposy_a1_inf.Size = New System.Drawing.Size(42, 21)
+        Me.TxT_dposy_a1_inf.TabIndex = 192
+        Me.ToolTip1.SetToolTip(Me.TxT_dposy_a1_inf, "1 2 3 4 5 6   7   8   9  10  11  12")
+        Me.TxT_dposy_a1_inf.Value = New Decimal(New Integer() {2, 0, 0, 0})
+        'TxT_dposy_sx_inf3
+        Me.TxT_dposy_sx_inf3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxT_dposy_sx_inf3.Location = New System.Drawing.Point(236, 152)
+        Me.TxT_dposy_sx_inf3.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
+        Me.TxT_dposy_sx_inf3.Name = "TxT_dposy_sx_inf3"
+        Me.TxT_dposy_sx_inf3.Size = New System.Drawing.Size(42, 21)
+        Me.TxT_dposy_sx_inf3.TabIndex = 193
+        Me.ToolTip1.SetToolTip(Me.TxT_dposy_sx_inf3, "1 2 3 4 5 6   7   8   9  10  11  12")
+        Me.TxT_dposy_sx_inf3.Value = New Decimal(New Integer() {2, 0, 0, 0})
+        'TxT_dposy_a1_inf2
+        Me.TxT_dposy_a1_inf2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxT_dposy_a1_inf2.Location = New System.Drawing.Point(236, 93)
+        Me.TxT_dposy_a1_inf2.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
+        Me.TxT_dposy_a1_inf2.Name = "TxT_dposy_a1_inf2"
+        Me.TxT_dposy_a1_inf2.Size = New System.Drawing.Size(42, 21)
+        Me.TxT_dposy_a1_inf2.TabIndex = 194
+        Me.ToolTip1.SetToolTip(Me.TxT_dposy_a1_inf2, "1 2 3 4 5 6   7   8   9  10  11  12")
+        Me.TxT_dposy_a1_inf2.Value = New Decimal(New Integer() {2, 0, 0, 0})
+        'TxT_dposy_a1_inf3
+        Me.TxT_dposy_a1_inf3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxT_dposy_a1_inf3.Location = New System.Drawing.Point(236, 123)
+        Me.TxT_dposy_a1_inf3.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
+        Me.TxT_dposy_a1_inf3.Name = "TxT_dposy_a1_inf3"
+        Me.TxT_dposy_a1_inf3.Size = New System.Drawing.Size(42, 21)
+        Me.TxT_dposy_a1_inf3.TabIndex = 195
+        Me.ToolTip1.SetToolTip(Me.TxT_dposy_a1_inf3, "1 2 3 4 5 6   7   8   9  10  11  12")
+        Me.TxT_dposy_a1_inf3.Value = New Decimal(New Integer() {2, 0, 0, 0})
         'Radio_step
-        Me.Radio_step.Controls.Add(Me.rdAlwaysDisplay)
-        Me.Radio_step.Controls.Add(Me.Custom_RadioButton)
-        Me.Radio_step.Controls.Add(Me.MetricoImperial_RadioButton)
-        Me.Radio_step.Controls.Add(Me.rdDefaultUnits)
-        Me.Radio_step.Controls.Add(Me.rdImperialUnits)
-        Me.Radio_step.Controls.Add(Me.rdSIUnits)
+        Me.Radio_step.Controls.Add(Me.Check_symm)
+        Me.Radio_step.Controls.Add(Me.Radio_symm)
+        Me.Radio_step.Controls.Add(Me.Radio_el_center)
+        Me.Radio_step.Controls.Add(Me.Radio_el_top_right)
+        Me.Radio_step.Controls.Add(Me.Radio_el_bottom_right)
+        Me.Radio_step.Controls.Add(Me.Radio_el_bottom_left)
         Me.Radio_step.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Radio_step.Location = New System.Drawing.Point(10, 5)
         Me.Radio_step.Name = "Radio_step"
@@ -555,152 +555,152 @@ Partial Class FrmUnits
         Me.Radio_step.TabIndex = 196
         Me.Radio_step.TabStop = False
         Me.Radio_step.Text = "Controllo segmentazione "
-        'rdAlwaysDisplay
-        Me.rdAlwaysDisplay.Checked = True
-        Me.rdAlwaysDisplay.CheckState = System.Windows.Forms.CheckState.Checked
-        Me.rdAlwaysDisplay.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.rdAlwaysDisplay.Location = New System.Drawing.Point(4, 162)
-        Me.rdAlwaysDisplay.Name = "rdAlwaysDisplay"
-        Me.rdAlwaysDisplay.Size = New System.Drawing.Size(162, 37)
-        Me.rdAlwaysDisplay.TabIndex = 201
-        Me.rdAlwaysDisplay.Text = "Forza simmetria trave solo secondo lX"
-        Me.ToolTip1.SetToolTip(Me.rdAlwaysDisplay, "Controllo lo spessore e la quota del centro della sezione sinistra, in ..." & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "dipendenza dell'altezza ...")
-        Me.rdAlwaysDisplay.UseVisualStyleBackColor = True
-        'Custom_RadioButton
-        Me.Custom_RadioButton.AutoSize = True
-        Me.Custom_RadioButton.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Custom_RadioButton.Location = New System.Drawing.Point(15, 130)
-        Me.Custom_RadioButton.Name = "Custom_RadioButton"
-        Me.Custom_RadioButton.Size = New System.Drawing.Size(71, 20)
-        Me.Custom_RadioButton.TabIndex = 4
-        Me.Custom_RadioButton.TabStop = True
-        Me.Custom_RadioButton.Text = "Non lX"
-        Me.ToolTip1.SetToolTip(Me.Custom_RadioButton, "Le sezioni hanno la possibilità di deformarsi," & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "i collegamento viene fixato con BB_x, BB_y ed FB_z.")
-        Me.Custom_RadioButton.UseVisualStyleBackColor = True
-        'MetricoImperial_RadioButton
-        Me.MetricoImperial_RadioButton.AutoSize = True
-        Me.MetricoImperial_RadioButton.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.MetricoImperial_RadioButton.Location = New System.Drawing.Point(15, 105)
-        Me.MetricoImperial_RadioButton.Name = "MetricoImperial_RadioButton"
-        Me.MetricoImperial_RadioButton.Size = New System.Drawing.Size(113, 20)
-        Me.MetricoImperial_RadioButton.TabIndex = 3
-        Me.MetricoImperial_RadioButton.TabStop = True
-        Me.MetricoImperial_RadioButton.Text = "Lungo le ascisse"
-        Me.ToolTip1.SetToolTip(Me.MetricoImperial_RadioButton, "Tutti gli elementi poggiano sulla linea d'asse,en" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "incastrante elastico (qui fixato con resistenze infinite) ")
-        Me.MetricoImperial_RadioButton.UseVisualStyleBackColor = True
-        'rdDefaultUnits
-        Me.rdDefaultUnits.AutoSize = True
-        Me.rdDefaultUnits.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.rdDefaultUnits.Location = New System.Drawing.Point(15, 30)
-        Me.rdDefaultUnits.Name = "rdDefaultUnits"
-        Me.rdDefaultUnits.Size = New System.Drawing.Size(147, 20)
-        Me.rdDefaultUnits.TabIndex = 2
-        Me.rdDefaultUnits.TabStop = True
-        Me.rdDefaultUnits.Text = "Al piano di chiusura sez."
-        Me.ToolTip1.SetToolTip(Me.rdDefaultUnits, "Tutti gli elementi sono coincidenti al piano di" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "chiusura della sezione, in questo caso ingobbi e svergolament" &
+        'Check_symm
+        Me.Check_symm.Checked = True
+        Me.Check_symm.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.Check_symm.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Check_symm.Location = New System.Drawing.Point(4, 162)
+        Me.Check_symm.Name = "Check_symm"
+        Me.Check_symm.Size = New System.Drawing.Size(162, 37)
+        Me.Check_symm.TabIndex = 201
+        Me.Check_symm.Text = "Forza simmetria trave solo secondo lX"
+        Me.ToolTip1.SetToolTip(Me.Check_symm, "Controllo lo spessore e la quota del centro della sezione sinistra, in ..." & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "dipendenza dell'altezza ...")
+        Me.Check_symm.UseVisualStyleBackColor = True
+        'Radio_symm
+        Me.Radio_symm.AutoSize = True
+        Me.Radio_symm.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Radio_symm.Location = New System.Drawing.Point(15, 130)
+        Me.Radio_symm.Name = "Radio_symm"
+        Me.Radio_symm.Size = New System.Drawing.Size(71, 20)
+        Me.Radio_symm.TabIndex = 4
+        Me.Radio_symm.TabStop = True
+        Me.Radio_symm.Text = "Non lX"
+        Me.ToolTip1.SetToolTip(Me.Radio_symm, "Le sezioni hanno la possibilità di deformarsi," & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "i collegamento viene fixato con BB_x, BB_y ed FB_z.")
+        Me.Radio_symm.UseVisualStyleBackColor = True
+        'Radio_el_center
+        Me.Radio_el_center.AutoSize = True
+        Me.Radio_el_center.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Radio_el_center.Location = New System.Drawing.Point(15, 105)
+        Me.Radio_el_center.Name = "Radio_el_center"
+        Me.Radio_el_center.Size = New System.Drawing.Size(113, 20)
+        Me.Radio_el_center.TabIndex = 3
+        Me.Radio_el_center.TabStop = True
+        Me.Radio_el_center.Text = "Lungo le ascisse"
+        Me.ToolTip1.SetToolTip(Me.Radio_el_center, "Tutti gli elementi poggiano sulla linea d'asse,en" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "incastrante elastico (qui fixato con resistenze infinite) ")
+        Me.Radio_el_center.UseVisualStyleBackColor = True
+        'Radio_el_top_right
+        Me.Radio_el_top_right.AutoSize = True
+        Me.Radio_el_top_right.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Radio_el_top_right.Location = New System.Drawing.Point(15, 30)
+        Me.Radio_el_top_right.Name = "Radio_el_top_right"
+        Me.Radio_el_top_right.Size = New System.Drawing.Size(147, 20)
+        Me.Radio_el_top_right.TabIndex = 2
+        Me.Radio_el_top_right.TabStop = True
+        Me.Radio_el_top_right.Text = "Al piano di chiusura sez."
+        Me.ToolTip1.SetToolTip(Me.Radio_el_top_right, "Tutti gli elementi sono coincidenti al piano di" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "chiusura della sezione, in questo caso ingobbi e svergolament" &
         "i " & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "saranno inesistenti.")
-        Me.rdDefaultUnits.UseVisualStyleBackColor = True
-        'rdImperialUnits
-        Me.rdImperialUnits.AutoSize = True
-        Me.rdImperialUnits.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.rdImperialUnits.Location = New System.Drawing.Point(15, 80)
-        Me.rdImperialUnits.Name = "rdImperialUnits"
-        Me.rdImperialUnits.Size = New System.Drawing.Size(90, 20)
-        Me.rdImperialUnits.TabIndex = 1
-        Me.rdImperialUnits.TabStop = True
-        Me.rdImperialUnits.Text = "Internal 1 2"
-        Me.ToolTip1.SetToolTip(Me.rdImperialUnits, "Gli elementi sono conici, con punto di minimo il 1" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "perciò essendo vincolati in linea d'asse gli ingobbi e svergo" &
+        Me.Radio_el_top_right.UseVisualStyleBackColor = True
+        'Radio_el_bottom_right
+        Me.Radio_el_bottom_right.AutoSize = True
+        Me.Radio_el_bottom_right.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Radio_el_bottom_right.Location = New System.Drawing.Point(15, 80)
+        Me.Radio_el_bottom_right.Name = "Radio_el_bottom_right"
+        Me.Radio_el_bottom_right.Size = New System.Drawing.Size(90, 20)
+        Me.Radio_el_bottom_right.TabIndex = 1
+        Me.Radio_el_bottom_right.TabStop = True
+        Me.Radio_el_bottom_right.Text = "Internal 1 2"
+        Me.ToolTip1.SetToolTip(Me.Radio_el_bottom_right, "Gli elementi sono conici, con punto di minimo il 1" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "perciò essendo vincolati in linea d'asse gli ingobbi e svergo" &
         "lamenti" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "saranno maggiori alle estremità e ad esempio ogni piega è" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "penalizza" &
         "ta. Questo comporta che l'area di ogni elemento varierà " & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "progressivamente ma ciò richiede uno sforzo computazionale assai" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "più " &
         "importante.")
-        Me.rdImperialUnits.UseVisualStyleBackColor = True
-        'rdSIUnits
-        Me.rdSIUnits.AutoSize = True
-        Me.rdSIUnits.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.rdSIUnits.Location = New System.Drawing.Point(15, 55)
-        Me.rdSIUnits.Name = "rdSIUnits"
-        Me.rdSIUnits.Size = New System.Drawing.Size(107, 20)
-        Me.rdSIUnits.TabIndex = 0
-        Me.rdSIUnits.Text = "Custom 1 2 3"
-        Me.ToolTip1.SetToolTip(Me.rdSIUnits, "L'elemento 2 giace sul punto mezzo e 3 posto al di" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "sotto del punto di chiusura, questo artificio computazionale" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "permett" &
+        Me.Radio_el_bottom_right.UseVisualStyleBackColor = True
+        'Radio_el_bottom_left
+        Me.Radio_el_bottom_left.AutoSize = True
+        Me.Radio_el_bottom_left.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Radio_el_bottom_left.Location = New System.Drawing.Point(15, 55)
+        Me.Radio_el_bottom_left.Name = "Radio_el_bottom_left"
+        Me.Radio_el_bottom_left.Size = New System.Drawing.Size(107, 20)
+        Me.Radio_el_bottom_left.TabIndex = 0
+        Me.Radio_el_bottom_left.Text = "Custom 1 2 3"
+        Me.ToolTip1.SetToolTip(Me.Radio_el_bottom_left, "L'elemento 2 giace sul punto mezzo e 3 posto al di" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "sotto del punto di chiusura, questo artificio computazionale" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "permett" &
         "e con appena tre punti di definire una curvatura,pur" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & " ammettendo svergolamenti non generalizzati e confinati solo" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & " nei " &
         "due elementi esplicitati inferiormente.")
-        Me.rdSIUnits.UseVisualStyleBackColor = True
+        Me.Radio_el_bottom_left.UseVisualStyleBackColor = True
         'Pannello_basso
         Me.Pannello_basso.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Pannello_basso.Controls.Add(Me.nudRotation)
+        Me.Pannello_basso.Controls.Add(Me.txt_nchunks)
         Me.Pannello_basso.Controls.Add(Me.Label30)
         Me.Pannello_basso.Controls.Add(Me.Label19)
         Me.Pannello_basso.Controls.Add(Me.Label91)
-        Me.Pannello_basso.Controls.Add(Me.txtRotation)
+        Me.Pannello_basso.Controls.Add(Me.Txt_Dir_y_stiff)
         Me.Pannello_basso.Controls.Add(Me.Label33)
-        Me.Pannello_basso.Controls.Add(Me.nudRotationalStiffness)
+        Me.Pannello_basso.Controls.Add(Me.TxT_dposy_sx_inf_sx)
         Me.Pannello_basso.Controls.Add(Me.Label20)
-        Me.Pannello_basso.Controls.Add(Me.txtRotationalStiffness)
+        Me.Pannello_basso.Controls.Add(Me.Txt_Dir_z)
         Me.Pannello_basso.Controls.Add(Me.TxT_dposy)
-        Me.Pannello_basso.Controls.Add(Me.nudDensity)
-        Me.Pannello_basso.Controls.Add(Me.txtAcceleration)
-        Me.Pannello_basso.Controls.Add(Me.nudElasticModulus)
+        Me.Pannello_basso.Controls.Add(Me.TxT_dposy_a1_inf3)
+        Me.Pannello_basso.Controls.Add(Me.TxT_dposx)
+        Me.Pannello_basso.Controls.Add(Me.TxT_dposy_a1_inf2)
         Me.Pannello_basso.Controls.Add(Me.Label5)
-        Me.Pannello_basso.Controls.Add(Me.nudArea)
-        Me.Pannello_basso.Controls.Add(Me.nudMomentOfInertia)
-        Me.Pannello_basso.Controls.Add(Me.nudForce)
-        Me.Pannello_basso.Controls.Add(Me.nudSectionDimensions)
-        Me.Pannello_basso.Controls.Add(Me.txtDensity)
-        Me.Pannello_basso.Controls.Add(Me.nudStiffness)
-        Me.Pannello_basso.Controls.Add(Me.nudCoordinates)
-        Me.Pannello_basso.Controls.Add(Me.nudDistributedLoad)
+        Me.Pannello_basso.Controls.Add(Me.TxT_dposy_sx_inf3)
+        Me.Pannello_basso.Controls.Add(Me.TxT_dposy_a1_inf)
+        Me.Pannello_basso.Controls.Add(Me.TxT_dposy_sx)
+        Me.Pannello_basso.Controls.Add(Me.TxT_dposy_sx_inf2)
+        Me.Pannello_basso.Controls.Add(Me.TxT_ninch)
+        Me.Pannello_basso.Controls.Add(Me.Label92)
+        Me.Pannello_basso.Controls.Add(Me.NumStep)
+        Me.Pannello_basso.Controls.Add(Me.TxT_dposy_sx_inf)
         Me.Pannello_basso.Controls.Add(Me.Label1)
-        Me.Pannello_basso.Controls.Add(Me.nudAngle)
+        Me.Pannello_basso.Controls.Add(Me.Label90)
         Me.Pannello_basso.Controls.Add(Me.Label85)
-        Me.Pannello_basso.Controls.Add(Me.nudAcceleration)
+        Me.Pannello_basso.Controls.Add(Me.Label88)
         Me.Pannello_basso.Controls.Add(Me.Label8)
         Me.Pannello_basso.Controls.Add(Me.Label18)
-        Me.Pannello_basso.Controls.Add(Me.txtElasticModulus)
-        Me.Pannello_basso.Controls.Add(Me.txtSectionDimensions)
-        Me.Pannello_basso.Controls.Add(Me.txtMass)
-        Me.Pannello_basso.Controls.Add(Me.txtForce)
-        Me.Pannello_basso.Controls.Add(Me.txtCoordinates)
-        Me.Pannello_basso.Controls.Add(Me.txtArea)
+        Me.Pannello_basso.Controls.Add(Me.TxT_osp)
+        Me.Pannello_basso.Controls.Add(Me.TxT_lbw)
+        Me.Pannello_basso.Controls.Add(Me.TxT_dposy_a2)
+        Me.Pannello_basso.Controls.Add(Me.Txt_Dir_x)
+        Me.Pannello_basso.Controls.Add(Me.TxT_gdl)
+        Me.Pannello_basso.Controls.Add(Me.TxT_disp)
         Me.Pannello_basso.Controls.Add(Me.Label61)
-        Me.Pannello_basso.Controls.Add(Me.txtVolume)
+        Me.Pannello_basso.Controls.Add(Me.TxT_dposy_a1)
         Me.Pannello_basso.Controls.Add(Me.Label6)
         Me.Pannello_basso.Controls.Add(Me.Label31)
         Me.Pannello_basso.Controls.Add(Me.Label80)
-        Me.Pannello_basso.Controls.Add(Me.nudMass)
-        Me.Pannello_basso.Controls.Add(Me.txtStiffness)
-        Me.Pannello_basso.Controls.Add(Me.txtMomentOfInertia)
-        Me.Pannello_basso.Controls.Add(Me.txtLength)
+        Me.Pannello_basso.Controls.Add(Me.TxT_nstiff)
+        Me.Pannello_basso.Controls.Add(Me.TxT_h)
+        Me.Pannello_basso.Controls.Add(Me.TxT_ccls)
+        Me.Pannello_basso.Controls.Add(Me.Txt_Dir_y)
         Me.Pannello_basso.Controls.Add(Me.label_h)
         Me.Pannello_basso.Controls.Add(Me.Label78)
         Me.Pannello_basso.Controls.Add(Me.Label16)
         Me.Pannello_basso.Controls.Add(Me.Label4)
-        Me.Pannello_basso.Controls.Add(Me.nudVolume)
-        Me.Pannello_basso.Controls.Add(Me.txtAngle)
-        Me.Pannello_basso.Controls.Add(Me.nudLength)
-        Me.Pannello_basso.Controls.Add(Me.txtDistributedLoad)
+        Me.Pannello_basso.Controls.Add(Me.TxT_h_sx)
+        Me.Pannello_basso.Controls.Add(Me.TxT_t)
+        Me.Pannello_basso.Controls.Add(Me.NumRight5)
+        Me.Pannello_basso.Controls.Add(Me.TxT_l)
         Me.Pannello_basso.Controls.Add(Me.Label2)
-        Me.Pannello_basso.Controls.Add(Me.nudDeformation)
+        Me.Pannello_basso.Controls.Add(Me.NumRight8)
         Me.Pannello_basso.Controls.Add(Me.Label49)
-        Me.Pannello_basso.Controls.Add(Me.nudMoment)
-        Me.Pannello_basso.Controls.Add(Me.txtMoment)
+        Me.Pannello_basso.Controls.Add(Me.TxT_div)
+        Me.Pannello_basso.Controls.Add(Me.TxT_b)
         Me.Pannello_basso.Controls.Add(Me.Label3)
         Me.Pannello_basso.Controls.Add(Me.Label7)
         Me.Pannello_basso.Controls.Add(Me.Label86)
-        Me.Pannello_basso.Controls.Add(Me.txtDeformation)
+        Me.Pannello_basso.Controls.Add(Me.TxT_tw)
         Me.Pannello_basso.Location = New System.Drawing.Point(187, 12)
         Me.Pannello_basso.Name = "Pannello_basso"
         Me.Pannello_basso.Size = New System.Drawing.Size(579, 333)
         Me.Pannello_basso.TabIndex = 197
-        'nudRotation
-        Me.nudRotation.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.nudRotation.Location = New System.Drawing.Point(520, 268)
-        Me.nudRotation.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
-        Me.nudRotation.Name = "nudRotation"
-        Me.nudRotation.Size = New System.Drawing.Size(42, 21)
-        Me.nudRotation.TabIndex = 208
-        Me.ToolTip1.SetToolTip(Me.nudRotation, "1 2 3 4 5 6   7   8   9  10  11  12")
-        Me.nudRotation.Value = New Decimal(New Integer() {2, 0, 0, 0})
+        'txt_nchunks
+        Me.txt_nchunks.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txt_nchunks.Location = New System.Drawing.Point(520, 268)
+        Me.txt_nchunks.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
+        Me.txt_nchunks.Name = "txt_nchunks"
+        Me.txt_nchunks.Size = New System.Drawing.Size(42, 21)
+        Me.txt_nchunks.TabIndex = 208
+        Me.ToolTip1.SetToolTip(Me.txt_nchunks, "1 2 3 4 5 6   7   8   9  10  11  12")
+        Me.txt_nchunks.Value = New Decimal(New Integer() {2, 0, 0, 0})
         'Label30
         Me.Label30.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label30.Location = New System.Drawing.Point(430, 9)
@@ -724,15 +724,15 @@ Partial Class FrmUnits
         Me.Label91.Size = New System.Drawing.Size(72, 13)
         Me.Label91.TabIndex = 200
         Me.Label91.Text = "Sezione dx:"
-        'txtRotation
-        Me.txtRotation.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.txtRotation.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.txtRotation.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-        Me.txtRotation.FormattingEnabled = True
-        Me.txtRotation.Location = New System.Drawing.Point(430, 266)
-        Me.txtRotation.Name = ResourceStrings.Lookup(-418922565)
-        Me.txtRotation.Size = New System.Drawing.Size(77, 23)
-        Me.txtRotation.TabIndex = 207
+        'Txt_Dir_y_stiff
+        Me.Txt_Dir_y_stiff.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.Txt_Dir_y_stiff.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Txt_Dir_y_stiff.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.Txt_Dir_y_stiff.FormattingEnabled = True
+        Me.Txt_Dir_y_stiff.Location = New System.Drawing.Point(430, 266)
+        Me.Txt_Dir_y_stiff.Name = ResourceStrings.Lookup(-418922565)
+        Me.Txt_Dir_y_stiff.Size = New System.Drawing.Size(77, 23)
+        Me.Txt_Dir_y_stiff.TabIndex = 207
         'Label33
         Me.Label33.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label33.Location = New System.Drawing.Point(308, 9)
@@ -741,15 +741,15 @@ Partial Class FrmUnits
         Me.Label33.TabIndex = 198
         Me.Label33.Text = "Sistema di riferimento:"
         Me.Label33.TextAlign = System.Drawing.ContentAlignment.TopRight
-        'nudRotationalStiffness
-        Me.nudRotationalStiffness.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.nudRotationalStiffness.Location = New System.Drawing.Point(236, 268)
-        Me.nudRotationalStiffness.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
-        Me.nudRotationalStiffness.Name = "nudRotationalStiffness"
-        Me.nudRotationalStiffness.Size = New System.Drawing.Size(42, 21)
-        Me.nudRotationalStiffness.TabIndex = 205
-        Me.ToolTip1.SetToolTip(Me.nudRotationalStiffness, "1 2 3 4 5 6   7   8   9  10  11  12")
-        Me.nudRotationalStiffness.Value = New Decimal(New Integer() {2, 0, 0, 0})
+        'TxT_dposy_sx_inf_sx
+        Me.TxT_dposy_sx_inf_sx.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TxT_dposy_sx_inf_sx.Location = New System.Drawing.Point(236, 268)
+        Me.TxT_dposy_sx_inf_sx.Maximum = New Decimal(New Integer() {13, 0, 0, 0})
+        Me.TxT_dposy_sx_inf_sx.Name = "TxT_dposy_sx_inf_sx"
+        Me.TxT_dposy_sx_inf_sx.Size = New System.Drawing.Size(42, 21)
+        Me.TxT_dposy_sx_inf_sx.TabIndex = 205
+        Me.ToolTip1.SetToolTip(Me.TxT_dposy_sx_inf_sx, "1 2 3 4 5 6   7   8   9  10  11  12")
+        Me.TxT_dposy_sx_inf_sx.Value = New Decimal(New Integer() {2, 0, 0, 0})
         'Label20
         Me.Label20.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label20.Location = New System.Drawing.Point(16, 270)
@@ -758,15 +758,15 @@ Partial Class FrmUnits
         Me.Label20.TabIndex = 203
         Me.Label20.Text = "Direzione asse Z:"
         Me.Label20.TextAlign = System.Drawing.ContentAlignment.TopRight
-        'txtRotationalStiffness
-        Me.txtRotationalStiffness.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.txtRotationalStiffness.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.txtRotationalStiffness.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-        Me.txtRotationalStiffness.FormattingEnabled = True
-        Me.txtRotationalStiffness.Location = New System.Drawing.Point(146, 266)
-        Me.txtRotationalStiffness.Name = "txtRotationalStiffness"
-        Me.txtRotationalStiffness.Size = New System.Drawing.Size(77, 23)
-        Me.txtRotationalStiffness.TabIndex = 204
+        'Txt_Dir_z
+        Me.Txt_Dir_z.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.Txt_Dir_z.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Txt_Dir_z.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.Txt_Dir_z.FormattingEnabled = True
+        Me.Txt_Dir_z.Location = New System.Drawing.Point(146, 266)
+        Me.Txt_Dir_z.Name = "Txt_Dir_z"
+        Me.Txt_Dir_z.Size = New System.Drawing.Size(77, 23)
+        Me.Txt_Dir_z.TabIndex = 204
         'btn_UnitDelete
         Me.btn_UnitDelete.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btn_UnitDelete.Location = New System.Drawing.Point(592, 351)
@@ -776,66 +776,66 @@ Partial Class FrmUnits
         Me.btn_UnitDelete.Text = "Annulla"
         Me.ToolTip1.SetToolTip(Me.btn_UnitDelete, "Annulla le modifiche all'unità trave selezionata")
         Me.btn_UnitDelete.UseVisualStyleBackColor = True
-        'OK_Button
-        Me.OK_Button.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!)
-        Me.OK_Button.Location = New System.Drawing.Point(682, 351)
-        Me.OK_Button.Name = "OK_Button"
-        Me.OK_Button.Size = New System.Drawing.Size(84, 27)
-        Me.OK_Button.TabIndex = 200
-        Me.OK_Button.Text = "Applica"
-        Me.ToolTip1.SetToolTip(Me.OK_Button, "Applica un sistema di riferimento definito nella sezione sinistra al grafico Sx-AC" &
+        'btn_UnitApply
+        Me.btn_UnitApply.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!)
+        Me.btn_UnitApply.Location = New System.Drawing.Point(682, 351)
+        Me.btn_UnitApply.Name = "btn_UnitApply"
+        Me.btn_UnitApply.Size = New System.Drawing.Size(84, 27)
+        Me.btn_UnitApply.TabIndex = 200
+        Me.btn_UnitApply.Text = "Applica"
+        Me.ToolTip1.SetToolTip(Me.btn_UnitApply, "Applica un sistema di riferimento definito nella sezione sinistra al grafico Sx-AC" &
         "S_ref_sx")
-        Me.OK_Button.UseVisualStyleBackColor = True
+        Me.btn_UnitApply.UseVisualStyleBackColor = True
         'btn_UnitAdd
         Me.btn_UnitAdd.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-        Me.UnitsHelpProvider.SetHelpKeyword(Me.btn_UnitAdd, "20options.htm")
+        Me.HelpProvider1.SetHelpKeyword(Me.btn_UnitAdd, "20options.htm")
         Me.btn_UnitAdd.Image = CType(resources.GetObject("btn_UnitAdd.Image"), System.Drawing.Image)
         Me.btn_UnitAdd.Location = New System.Drawing.Point(187, 351)
         Me.btn_UnitAdd.Name = "btn_UnitAdd"
-        Me.UnitsHelpProvider.SetShowHelp(Me.btn_UnitAdd, True)
+        Me.HelpProvider1.SetShowHelp(Me.btn_UnitAdd, True)
         Me.btn_UnitAdd.Size = New System.Drawing.Size(22, 22)
         Me.btn_UnitAdd.TabIndex = 202
         Me.ToolTip1.SetToolTip(Me.btn_UnitAdd, "Inserisci o modifica unità trave")
         Me.btn_UnitAdd.UseVisualStyleBackColor = True
-        'UnitsHelpProvider
-        Me.UnitsHelpProvider.HelpNamespace = "20options.htm"
+        'HelpProvider1
+        Me.HelpProvider1.HelpNamespace = "20options.htm"
         'Frm_Beam_Unit
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.btn_UnitDelete
         Me.ClientSize = New System.Drawing.Size(774, 388)
         Me.Controls.Add(Me.btn_UnitAdd)
-        Me.Controls.Add(Me.OK_Button)
+        Me.Controls.Add(Me.btn_UnitApply)
         Me.Controls.Add(Me.btn_UnitDelete)
         Me.Controls.Add(Me.Pannello_basso)
         Me.Controls.Add(Me.Radio_step)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
-        Me.UnitsHelpProvider.SetHelpKeyword(Me, "20options.htm")
+        Me.HelpProvider1.SetHelpKeyword(Me, "20options.htm")
         Me.Name = "Frm_Beam_Unit"
-        Me.UnitsHelpProvider.SetShowHelp(Me, True)
+        Me.HelpProvider1.SetShowHelp(Me, True)
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "Sezioni variabili lungo la trave"
-        CType(Me.nudMoment, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nudMass, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nudVolume, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nudCoordinates, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nudDeformation, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nudForce, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nudLength, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nudAcceleration, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nudAngle, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nudDistributedLoad, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nudStiffness, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nudSectionDimensions, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nudMomentOfInertia, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nudArea, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nudElasticModulus, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nudDensity, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TxT_div, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TxT_nstiff, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TxT_h_sx, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NumStep, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NumRight8, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TxT_dposy_sx, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NumRight5, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Label88, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Label90, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TxT_dposy_sx_inf, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.Label92, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TxT_dposy_sx_inf2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TxT_dposy_a1_inf, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TxT_dposy_sx_inf3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TxT_dposy_a1_inf2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TxT_dposy_a1_inf3, System.ComponentModel.ISupportInitialize).EndInit()
         Me.Radio_step.ResumeLayout(False)
         Me.Radio_step.PerformLayout()
         Me.Pannello_basso.ResumeLayout(False)
-        CType(Me.nudRotation, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.nudRotationalStiffness, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.txt_nchunks, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.TxT_dposy_sx_inf_sx, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 
     End Sub

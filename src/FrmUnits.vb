@@ -20,64 +20,64 @@ Partial Public Class FrmUnits
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label
 
-    Friend WithEvents txtDensity As System.Windows.Forms.ComboBox
-    Friend WithEvents txtElasticModulus As System.Windows.Forms.ComboBox
-    Friend WithEvents txtArea As System.Windows.Forms.ComboBox
-    Friend WithEvents txtCoordinates As System.Windows.Forms.ComboBox
-    Friend WithEvents txtMomentOfInertia As System.Windows.Forms.ComboBox
+    Friend WithEvents TxT_ninch As System.Windows.Forms.ComboBox
+    Friend WithEvents TxT_osp As System.Windows.Forms.ComboBox
+    Friend WithEvents TxT_disp As System.Windows.Forms.ComboBox
+    Friend WithEvents TxT_gdl As System.Windows.Forms.ComboBox
+    Friend WithEvents TxT_ccls As System.Windows.Forms.ComboBox
     Friend WithEvents Label16 As System.Windows.Forms.Label
-    Friend WithEvents txtAcceleration As System.Windows.Forms.ComboBox
+    Friend WithEvents TxT_dposx As System.Windows.Forms.ComboBox
     Friend WithEvents TxT_dposy As System.Windows.Forms.Label
-    Friend WithEvents txtDistributedLoad As System.Windows.Forms.ComboBox
+    Friend WithEvents TxT_l As System.Windows.Forms.ComboBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents txtStiffness As System.Windows.Forms.ComboBox
+    Friend WithEvents TxT_h As System.Windows.Forms.ComboBox
     Friend WithEvents label_h As System.Windows.Forms.Label
-    Friend WithEvents txtMoment As System.Windows.Forms.ComboBox
+    Friend WithEvents TxT_b As System.Windows.Forms.ComboBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents txtAngle As System.Windows.Forms.ComboBox
+    Friend WithEvents TxT_t As System.Windows.Forms.ComboBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents txtDeformation As System.Windows.Forms.ComboBox
+    Friend WithEvents TxT_tw As System.Windows.Forms.ComboBox
 
     Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents nudMoment As System.Windows.Forms.NumericUpDown
+    Friend WithEvents TxT_div As System.Windows.Forms.NumericUpDown
 
     Friend WithEvents Label80 As System.Windows.Forms.Label
-    Friend WithEvents nudMass As System.Windows.Forms.NumericUpDown
+    Friend WithEvents TxT_nstiff As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label78 As System.Windows.Forms.Label
-    Friend WithEvents nudVolume As System.Windows.Forms.NumericUpDown
-    Friend WithEvents nudCoordinates As System.Windows.Forms.NumericUpDown
-    Friend WithEvents nudDeformation As System.Windows.Forms.NumericUpDown
-    Friend WithEvents txtSectionDimensions As System.Windows.Forms.ComboBox
+    Friend WithEvents TxT_h_sx As System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumStep As System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumRight8 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents TxT_lbw As System.Windows.Forms.ComboBox
 
     Friend WithEvents Label18 As System.Windows.Forms.Label
-    Friend WithEvents txtForce As System.Windows.Forms.ComboBox
-    Friend WithEvents nudForce As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Txt_Dir_x As System.Windows.Forms.ComboBox
+    Friend WithEvents TxT_dposy_sx As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label31 As System.Windows.Forms.Label
-    Friend WithEvents txtLength As System.Windows.Forms.ComboBox
+    Friend WithEvents Txt_Dir_y As System.Windows.Forms.ComboBox
     Friend WithEvents Label61 As System.Windows.Forms.Label
 
-    Friend WithEvents nudLength As System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumRight5 As System.Windows.Forms.NumericUpDown
 
     Friend WithEvents Label49 As System.Windows.Forms.Label
     Friend WithEvents Label85 As System.Windows.Forms.Label
     Friend WithEvents Label86 As System.Windows.Forms.Label
-    Friend WithEvents txtVolume As System.Windows.Forms.ComboBox
-    Friend WithEvents txtMass As System.Windows.Forms.ComboBox
-    Friend WithEvents nudAcceleration As System.Windows.Forms.NumericUpDown
+    Friend WithEvents TxT_dposy_a1 As System.Windows.Forms.ComboBox
+    Friend WithEvents TxT_dposy_a2 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label88 As System.Windows.Forms.NumericUpDown
 
 #End Region ' Controls Fields
 
 #Region " Nested Structures Controls Fields "
 
     ' * Nested Structures' controls
-    Friend WithEvents nudAngle As System.Windows.Forms.NumericUpDown
-    Friend WithEvents nudDistributedLoad As System.Windows.Forms.NumericUpDown
-    Friend WithEvents nudStiffness As System.Windows.Forms.NumericUpDown
-    Friend WithEvents nudSectionDimensions As System.Windows.Forms.NumericUpDown
-    Friend WithEvents nudMomentOfInertia As System.Windows.Forms.NumericUpDown
-    Friend WithEvents nudArea As System.Windows.Forms.NumericUpDown
-    Friend WithEvents nudElasticModulus As System.Windows.Forms.NumericUpDown
-    Friend WithEvents nudDensity As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label90 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents TxT_dposy_sx_inf As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label92 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents TxT_dposy_sx_inf2 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents TxT_dposy_a1_inf As System.Windows.Forms.NumericUpDown
+    Friend WithEvents TxT_dposy_sx_inf3 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents TxT_dposy_a1_inf2 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents TxT_dposy_a1_inf3 As System.Windows.Forms.NumericUpDown
 
 #End Region ' Nested Structures Controls Fields
 
@@ -86,13 +86,13 @@ Partial Public Class FrmUnits
     ' * Current Work Mode, its components and Display Options
     Friend WithEvents Radio_step As System.Windows.Forms.GroupBox
     ' Current Mode
-    Friend WithEvents Custom_RadioButton As System.Windows.Forms.RadioButton
-    Friend WithEvents MetricoImperial_RadioButton As System.Windows.Forms.RadioButton
-    Friend WithEvents rdDefaultUnits As System.Windows.Forms.RadioButton
-    Friend WithEvents rdImperialUnits As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio_symm As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio_el_center As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio_el_top_right As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio_el_bottom_right As System.Windows.Forms.RadioButton
     ' Display Options
     Friend WithEvents Pannello_basso As System.Windows.Forms.Panel
-    Friend WithEvents rdSIUnits As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio_el_bottom_left As System.Windows.Forms.RadioButton
     Friend WithEvents Label30 As System.Windows.Forms.Label
     Friend WithEvents Label19 As System.Windows.Forms.Label
     Friend WithEvents Label91 As System.Windows.Forms.Label
@@ -100,23 +100,23 @@ Partial Public Class FrmUnits
 #End Region ' Current Work Mode - Display Options Controls Fields
 
     ' * OK Button
-    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents btn_UnitApply As System.Windows.Forms.Button
     ' * To show info of each displayed object
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     ' * Cancel Settings Button
     Friend WithEvents btn_UnitDelete As System.Windows.Forms.Button
     ' * Save Settings CheckBox
-    Friend WithEvents rdAlwaysDisplay As System.Windows.Forms.CheckBox
+    Friend WithEvents Check_symm As System.Windows.Forms.CheckBox
     Friend WithEvents btn_UnitAdd As System.Windows.Forms.Button
-    Friend WithEvents nudRotation As System.Windows.Forms.NumericUpDown
+    Friend WithEvents txt_nchunks As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label33 As System.Windows.Forms.Label
-    Friend WithEvents txtRotation As System.Windows.Forms.ComboBox
-    Friend WithEvents nudRotationalStiffness As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Txt_Dir_y_stiff As System.Windows.Forms.ComboBox
+    Friend WithEvents TxT_dposy_sx_inf_sx As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label20 As System.Windows.Forms.Label
-    Friend WithEvents txtRotationalStiffness As System.Windows.Forms.ComboBox
+    Friend WithEvents Txt_Dir_z As System.Windows.Forms.ComboBox
 
     ' * Help
-    Friend WithEvents UnitsHelpProvider As System.Windows.Forms.HelpProvider
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
 
     ''' <summary>
     ''' Starts True before any control exists. The constructor shown here does not change it.

@@ -386,14 +386,14 @@ Friend Module GraphDrawing
         ' positives over 0..LeftLimit.
         Select Case PointA
             Case <= 0
-                R = NumericMath.InterpolateLinear(LeftLimitNeg, PointA, 0, CenterColor.R, LeftColor.R)
-                G = NumericMath.InterpolateLinear(LeftLimitNeg, PointA, 0, CenterColor.G, LeftColor.G)
-                B = NumericMath.InterpolateLinear(LeftLimitNeg, PointA, 0, CenterColor.B, LeftColor.B)
+                R = NumericMath.InterpolateLinear(LeftLimitNeg, PointA, 0, LeftColor.R, CenterColor.R)
+                G = NumericMath.InterpolateLinear(LeftLimitNeg, PointA, 0, LeftColor.G, CenterColor.G)
+                B = NumericMath.InterpolateLinear(LeftLimitNeg, PointA, 0, LeftColor.B, CenterColor.B)
 
             Case Else
-                R = NumericMath.InterpolateLinear(0, PointA, LeftLimit, LeftColor.R, RightColor.R)
-                G = NumericMath.InterpolateLinear(0, PointA, LeftLimit, LeftColor.G, RightColor.G)
-                B = NumericMath.InterpolateLinear(0, PointA, LeftLimit, LeftColor.B, RightColor.B)
+                R = NumericMath.InterpolateLinear(0, PointA, LeftLimit, CenterColor.R, RightColor.R)
+                G = NumericMath.InterpolateLinear(0, PointA, LeftLimit, CenterColor.G, RightColor.G)
+                B = NumericMath.InterpolateLinear(0, PointA, LeftLimit, CenterColor.B, RightColor.B)
         End Select
 
         Return Color.FromArgb(CInt(R), CInt(G), CInt(B))

@@ -12,6 +12,8 @@ Module ViewRenderer
     ''' </summary>
     Public Sub RenderToPictureBox(ByVal picture As PictureBox, ByVal state As AppState.DiagramState, ByVal kind As AppState.ResultKind2)
         RenderBackBuffer(picture, state, kind)
+        ' A picture box of zero size on the first call leaves no bitmap to copy.
+        If AppState.Canvas Is Nothing Then Exit Sub
         picture.CreateGraphics.DrawImage(AppState.Canvas, 0, 0)
         AppState.Buffer.Dispose()
     End Sub
@@ -184,7 +186,7 @@ Module ViewRenderer
                 offsetX = state.View.OffsetX Mod spacing 'Offset X value to keep the original grid origin in view
                 offsetY = state.View.OffsetY Mod spacing 'Offset Y value to keep the original grid origin in view
                 If spacing < 15 Then
-                    AnalysisController.UpdateStatus(AppHost.Forms.MainForm.StatusLabel, ResourceStrings.Lookup(-418954420), AnalysisController.MessageKind.Warning, 4)
+                    AnalysisController.ShowMessage(My.Forms.FrmMain.StatusLabel, ResourceStrings.Lookup(-418954420), AnalysisController.MessageKind.Warning, 4)
                     Exit Sub
                 End If
                 ' One line past the canvas width covers the partial cell at the far edge.
@@ -314,7 +316,7 @@ Module ViewRenderer
         height = CInt(g.VisibleClipBounds.Height)
         ' The same alpha is used for markers, text and the recolored icons, so a faded node fades
         ' as a whole.
-        nodeColor = Color.FromArgb(AlphabetLabel.FromNumber(alphaPercent), AppSettings.Current2.ColorsModel_Nodes.R, AppSettings.Current2.ColorsModel_Nodes.G, AppSettings.Current2.ColorsModel_Nodes.B)
+        nodeColor = Color.FromArgb(CInt(2.55 * (100 - alphaPercent)), AppSettings.Current2.ColorsModel_Nodes.R, AppSettings.Current2.ColorsModel_Nodes.G, AppSettings.Current2.ColorsModel_Nodes.B)
         nodeBrush = New SolidBrush(nodeColor)
         numberFont = New Font(ResourceStrings.Lookup(-418954743), Convert.ToSingle(AppSettings.Current2.FontSize_Nodes), FontStyle.Bold)
         coordFont = New Font(ResourceStrings.Lookup(-418954743), CSng(0.85 * Convert.ToDouble(AppSettings.Current2.FontSize_Nodes)))
@@ -332,13 +334,13 @@ Module ViewRenderer
         Dim label As String
         Dim xText, yText As String
         Dim supportIcon, springXIcon, springYIcon, springZIcon As Bitmap
-        For nodeIndex = 1 To CurrentModel.NumNODES()
+        For nodeIndex = 1 To CurrentModel.NodeCount()
             If AppSettings.Current2.DrawModel_NodShowNodes = True Then
                 GraphDrawing.FillMarker(g, state.View, nodeBrush, CurrentModel.Node(nodeIndex - 1).X.GivenValue, CurrentModel.Node(nodeIndex - 1).Y.GivenValue, 2)
             End If
             If AppSettings.Current2.DrawModel_NodShowNum = True Then
                 If AppSettings.Current2.DrawModel_NodABCNumbering = True Then
-                    label = AlphabetLabel.FromNumber(nodeIndex)
+                    label = AlphabetLabel.ToLetters(nodeIndex)
                 Else
                     label = CStr(nodeIndex)
                 End If
@@ -408,7 +410,7 @@ Module ViewRenderer
                         End If
                         ' Image list positions are icon - 1, so constraint icons use positions 1
                         ' to 7 and spring icons 8 to 10.
-                        supportIcon = New Bitmap(AppHost.Forms.MainForm.SupportImageList.Images(icon - 1))
+                        supportIcon = New Bitmap(My.Forms.FrmMain.SupportImageList.Images(icon - 1))
                         Dim target As Rectangle
                         ' The 71 x 71 icon is placed with its pixel 35 on the node, so the node is
                         ' at the icon's center.
@@ -423,21 +425,21 @@ Module ViewRenderer
                     If CurrentModel.Spring(nodeIndex - 1).KXStif.GivenValue <> 0 OrElse CurrentModel.Spring(nodeIndex - 1).KYStif.GivenValue <> 0 OrElse CurrentModel.Spring(nodeIndex - 1).KZStif.GivenValue <> 0 Then
                         If CurrentModel.Spring(nodeIndex - 1).KXStif.GivenValue <> 0 Then
                             icon = 9
-                            springXIcon = New Bitmap(AppHost.Forms.MainForm.SupportImageList.Images(icon - 1))
+                            springXIcon = New Bitmap(My.Forms.FrmMain.SupportImageList.Images(icon - 1))
                             Dim target As Rectangle
                             target = New Rectangle(CInt(GraphDrawing.ToAxisLong(CurrentModel.Node(nodeIndex - 1).X.GivenValue, state.View) - 35), CInt(GraphDrawing.ToAxisLongWithOffset(CurrentModel.Node(nodeIndex - 1).Y.GivenValue, state.View, height) - 35), 71, 71)
                             g.DrawImage(springXIcon, target, 0, 0, 71, 71, GraphicsUnit.Pixel, attributes)
                         End If
                         If CurrentModel.Spring(nodeIndex - 1).KYStif.GivenValue <> 0 Then
                             icon = 10
-                            springYIcon = New Bitmap(AppHost.Forms.MainForm.SupportImageList.Images(icon - 1))
+                            springYIcon = New Bitmap(My.Forms.FrmMain.SupportImageList.Images(icon - 1))
                             Dim target As Rectangle
                             target = New Rectangle(CInt(GraphDrawing.ToAxisLong(CurrentModel.Node(nodeIndex - 1).X.GivenValue, state.View) - 35), CInt(GraphDrawing.ToAxisLongWithOffset(CurrentModel.Node(nodeIndex - 1).Y.GivenValue, state.View, height) - 35), 71, 71)
                             g.DrawImage(springYIcon, target, 0, 0, 71, 71, GraphicsUnit.Pixel, attributes)
                         End If
                         If CurrentModel.Spring(nodeIndex - 1).KZStif.GivenValue <> 0 Then
                             icon = 11
-                            springZIcon = New Bitmap(AppHost.Forms.MainForm.SupportImageList.Images(icon - 1))
+                            springZIcon = New Bitmap(My.Forms.FrmMain.SupportImageList.Images(icon - 1))
                             Dim target As Rectangle
                             target = New Rectangle(CInt(GraphDrawing.ToAxisLong(CurrentModel.Node(nodeIndex - 1).X.GivenValue, state.View) - 35), CInt(GraphDrawing.ToAxisLongWithOffset(CurrentModel.Node(nodeIndex - 1).Y.GivenValue, state.View, height) - 35), 71, 71)
                             g.DrawImage(springZIcon, target, 0, 0, 71, 71, GraphicsUnit.Pixel, attributes)
@@ -512,11 +514,11 @@ Module ViewRenderer
         height = CInt(g.VisibleClipBounds.Height)
         widePen = New Pen(AppSettings.Current2.ColorsModel_Elements)
         widePen.Width = CSng(AppSettings.Current2.DrawModel_EleWidth)
-        widePen.Color = Color.FromArgb(AlphabetLabel.FromNumber(alphaPercent), widePen.Color.R, widePen.Color.G, widePen.Color.B)
+        widePen.Color = Color.FromArgb(CInt(2.55 * (100 - alphaPercent)), widePen.Color.R, widePen.Color.G, widePen.Color.B)
         linePen = New Pen(AppSettings.Current2.ColorsModel_Elements)
-        linePen.Color = Color.FromArgb(AlphabetLabel.FromNumber(alphaPercent), linePen.Color.R, linePen.Color.G, linePen.Color.B)
+        linePen.Color = Color.FromArgb(CInt(2.55 * (100 - alphaPercent)), linePen.Color.R, linePen.Color.G, linePen.Color.B)
         labelBrush = New SolidBrush(AppSettings.Current2.ColorsModel_Elements)
-        labelBrush.Color = Color.FromArgb(AlphabetLabel.FromNumber(alphaPercent), labelBrush.Color.R, labelBrush.Color.G, labelBrush.Color.B)
+        labelBrush.Color = Color.FromArgb(CInt(2.55 * (100 - alphaPercent)), labelBrush.Color.R, labelBrush.Color.G, labelBrush.Color.B)
         backgroundBrush = New SolidBrush(AppSettings.Current2.ColorsGeneral_Background)
 
         labelFont = New Font(ResourceStrings.Lookup(-418954743), Convert.ToSingle(AppSettings.Current2.FontSize_Elements))
@@ -529,8 +531,8 @@ Module ViewRenderer
             pointJ.X = CurrentModel.Node(nodeJ - 1).X.GivenValue : pointJ.Y = CurrentModel.Node(nodeJ - 1).Y.GivenValue
             labelPoint.X = (4.5 * pointI.X + 5.5 * pointJ.X) / 10 : labelPoint.Y = (4.5 * pointI.Y + 5.5 * pointJ.Y) / 10
 
-            CurrentModel.LengthSI(elementIndex)
-            displayLength = CurrentModel.LengthDisplay(elementIndex)
+            CurrentModel.ElementLength(elementIndex)
+            displayLength = CurrentModel.ElementLengthDisplay(elementIndex)
             Dim direction As New Geometry2.Vector2(pointJ.X - pointI.X, pointJ.Y - pointI.Y)
             Dim directionAngle As Double = direction.Angle()
             angleDegrees = NumericMath.RadiansToDegrees(directionAngle)
@@ -554,7 +556,7 @@ Module ViewRenderer
 
             If AppSettings.Current2.DrawModel_EleShowNum = True Then
                 If AppSettings.Current2.DrawModel_EleABCNumbering = True Then
-                    text = text & AlphabetLabel.FromNumber(elementIndex) & ResourceStrings.Lookup(-418953302)
+                    text = text & AlphabetLabel.ToLetters(elementIndex) & ResourceStrings.Lookup(-418953302)
                 Else
                     text = text & CStr(elementIndex) & ResourceStrings.Lookup(-418953302)
                 End If
@@ -617,8 +619,8 @@ Module ViewRenderer
                     pointI.X = CurrentModel.Node(nodeI - 1).X.GivenValue : pointI.Y = CurrentModel.Node(nodeI - 1).Y.GivenValue
                     pointJ.X = CurrentModel.Node(nodeJ - 1).X.GivenValue : pointJ.Y = CurrentModel.Node(nodeJ - 1).Y.GivenValue
                     labelPoint.X = (4.5 * pointI.X + 5.5 * pointJ.X) / 10 : labelPoint.Y = (4.5 * pointI.Y + 5.5 * pointJ.Y) / 10
-                    CurrentModel.LengthSI(hingeIndex)
-                    CurrentModel.LengthDisplay(hingeIndex)
+                    CurrentModel.ElementLength(hingeIndex)
+                    CurrentModel.ElementLengthDisplay(hingeIndex)
                     Dim hingeDirection As New Geometry2.Vector2(pointJ.X - pointI.X, pointJ.Y - pointI.Y)
                     Dim hingeDirectionAngle As Double = hingeDirection.Angle()
                     NumericMath.RadiansToDegrees(hingeDirectionAngle)
@@ -705,19 +707,19 @@ Module ViewRenderer
         arcRadius = GraphDrawing.ToAxisScaled(0.14 * state.Scales.SymbolSize, state.View)
         Select Case kind
             Case AppState.ResultKind2.Model
-                ' In the reactions view MaxForce(True) and MaxMoment(True) are used, the same
+                ' In the reactions view MaxAbsoluteForce(True) and MaxAbsoluteMoment(True) are used, the same
                 ' maxima as DrawSupportReactions, so loads and reactions share one scale.
-                maxForce = CurrentModel.MaxForce(False)
-                maxMoment = CurrentModel.MaxMoment(False)
+                maxForce = CurrentModel.MaxAbsoluteForce(False)
+                maxMoment = CurrentModel.MaxAbsoluteMoment(False)
             Case AppState.ResultKind2.SupportReactions
-                maxForce = CurrentModel.MaxForce(True)
-                maxMoment = CurrentModel.MaxMoment(True)
+                maxForce = CurrentModel.MaxAbsoluteForce(True)
+                maxMoment = CurrentModel.MaxAbsoluteMoment(True)
         End Select
 
         Dim resultantOption As Boolean
         Dim firstArm, secondArm, firstTip As Matrix1
         Dim arcAngle As Double
-        For nodeIndex = 1 To CInt(CurrentModel.NumNODES())
+        For nodeIndex = 1 To CInt(CurrentModel.NodeCount())
             x = CurrentModel.Node(nodeIndex - 1).X.GivenValue : y = CurrentModel.Node(nodeIndex - 1).Y.GivenValue
             resultantOption = AppSettings.Current2.DrawModel_LoadsResultantForcesOption
             Select Case resultantOption
@@ -745,6 +747,7 @@ Module ViewRenderer
                     If CurrentModel.NodalLoad(nodeIndex - 1).FY.GivenValue <> 0 Then
                         sign = Math.Sign(CurrentModel.NodalLoad(nodeIndex - 1).FY.GivenValue)
                         arrowLength = maxArrowLength * Math.Abs(CurrentModel.NodalLoad(nodeIndex - 1).FY.GivenValue) / maxForce
+                        If arrowLength < AppState.MinArrowLength Then arrowLength = AppState.MinArrowLength
                         ' Positive FY arrows use 90 degrees and negative ones 270.
                         If sign > 0 Then arrowAngle = 90 Else arrowAngle = 270
                         If AppSettings.Current2.DrawModel_LoadsShowNodal = True Then
@@ -1041,7 +1044,7 @@ Module ViewRenderer
 
     ''' <summary>
     ''' Draws each element's deflected shape as a 32-segment polyline. Local deflections from
-    ''' DeflectionAt are turned back to global axes, multiplied by the deflection scale, and added
+    ''' ElementDisplacementAt are turned back to global axes, multiplied by the deflection scale, and added
     ''' to the undeformed position.
     ''' </summary>
     Public Sub DrawDeformedModel(ByVal g As Graphics, ByVal state As AppState.DiagramState) 'Drawing of the deformed shape of the structure
@@ -1077,13 +1080,13 @@ Module ViewRenderer
             pointJ.X = CSng(CurrentModel.Node(nodeJ - 1).X.GivenValue) : pointJ.Y = CSng(CurrentModel.Node(nodeJ - 1).Y.GivenValue)
 
             ' Material and section numbers on the element are 1-based, hence the - 1.
-            Dim elasticModulus As Double = CurrentModel.Material(CInt(CurrentModel.Element(elementIndex - 1).Material - 1)).E.ToBase(QuantityKind.Tensile_Stiffness_ElasticModulus, CurrentModel.Units)
-            density = CurrentModel.Material(CInt(CurrentModel.Element(elementIndex - 1).Material - 1)).Density.ToBase(QuantityKind.MassDensity, CurrentModel.Units)
-            area = CurrentModel.Section(CInt(CurrentModel.Element(elementIndex - 1).Section - 1)).Area.ToBase(QuantityKind.SectionArea, CurrentModel.Units)
-            inertia = CurrentModel.Section(CInt(CurrentModel.Element(elementIndex - 1).Section - 1)).I.ToBase(QuantityKind.MomentOfInertiaZZ, CurrentModel.Units)
+            Dim elasticModulus As Double = CurrentModel.Material(CInt(CurrentModel.Element(elementIndex - 1).Material - 1)).E.ValueInUnits(QuantityKind.Tensile_Stiffness_ElasticModulus, CurrentModel.Units)
+            density = CurrentModel.Material(CInt(CurrentModel.Element(elementIndex - 1).Material - 1)).d.ValueInUnits(QuantityKind.MassDensity, CurrentModel.Units)
+            area = CurrentModel.Section(CInt(CurrentModel.Element(elementIndex - 1).Section - 1)).Area.ValueInUnits(QuantityKind.SectionArea, CurrentModel.Units)
+            inertia = CurrentModel.Section(CInt(CurrentModel.Element(elementIndex - 1).Section - 1)).I.ValueInUnits(QuantityKind.MomentOfInertiaZZ, CurrentModel.Units)
             flexuralStiffness = elasticModulus * inertia
-            lengthSI = CurrentModel.LengthSI(elementIndex)
-            CurrentModel.LengthGiven(elementIndex)
+            lengthSI = CurrentModel.ElementLength(elementIndex)
+            CurrentModel.ElementLengthRaw(elementIndex)
 
             Dim loadPointI, displacementPointI As TwoDPoint
             Dim direction As New Geometry2.Vector2(pointJ.X - pointI.X, pointJ.Y - pointI.Y)
@@ -1091,10 +1094,10 @@ Module ViewRenderer
 
             ' Each load per length includes self weight, density × area × acceleration along that
             ' axis, e.g. 7850 × 0.01 × -9.81 = -770.1 in Y.
-            loadXi = CurrentModel.ElementalLoad(elementIndex - 1).fXi.ToBase(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationX.ToBase(QuantityKind.ACCELERATION, CurrentModel.Units)
-            loadXj = CurrentModel.ElementalLoad(elementIndex - 1).fXj.ToBase(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationX.ToBase(QuantityKind.ACCELERATION, CurrentModel.Units)
-            loadYi = CurrentModel.ElementalLoad(elementIndex - 1).fYi.ToBase(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationY.ToBase(QuantityKind.ACCELERATION, CurrentModel.Units)
-            loadYj = CurrentModel.ElementalLoad(elementIndex - 1).fYj.ToBase(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationY.ToBase(QuantityKind.ACCELERATION, CurrentModel.Units)
+            loadXi = CurrentModel.ElementalLoad(elementIndex - 1).fXi.ValueInUnits(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationX.ValueInUnits(QuantityKind.ACCELERATION, CurrentModel.Units)
+            loadXj = CurrentModel.ElementalLoad(elementIndex - 1).fXj.ValueInUnits(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationX.ValueInUnits(QuantityKind.ACCELERATION, CurrentModel.Units)
+            loadYi = CurrentModel.ElementalLoad(elementIndex - 1).fYi.ValueInUnits(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationY.ValueInUnits(QuantityKind.ACCELERATION, CurrentModel.Units)
+            loadYj = CurrentModel.ElementalLoad(elementIndex - 1).fYj.ValueInUnits(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationY.ValueInUnits(QuantityKind.ACCELERATION, CurrentModel.Units)
 
             'Elemental loads in local coordinates
             loadPointI = New TwoDPoint(loadXi, loadYi)
@@ -1139,7 +1142,7 @@ Module ViewRenderer
             ReDim points(CInt(segments))
             For station = 0 To segments
                 position = station / segments * lengthSI
-                Dim deflection As TwoDPoint = CurrentModel.DeflectionAt(elementIndex, position)
+                Dim deflection As TwoDPoint = CurrentModel.ElementDisplacementAt(elementIndex, position)
                 localU = deflection.X
                 Dim localV As Double = deflection.Y
                 displacementU = UnitConversion.ConvertToBase(localU, QuantityKind.Length1, CurrentModel.Units)
@@ -1222,15 +1225,15 @@ Module ViewRenderer
 
         ' The same maxima as the nodal loads in the reactions view, so both are drawn to one
         ' scale.
-        maxForce = CurrentModel.MaxForce(True)
-        maxMoment = CurrentModel.MaxMoment(True)
+        maxForce = CurrentModel.MaxAbsoluteForce(True)
+        maxMoment = CurrentModel.MaxAbsoluteMoment(True)
 
         momentPen.EndCap = Drawing2D.LineCap.Round
 
         text = String.Empty
         Dim totalX, totalY, totalM As Double
 
-        For nodeIndex = 1 To CInt(CurrentModel.NumNODES())
+        For nodeIndex = 1 To CInt(CurrentModel.NodeCount())
             x = CurrentModel.Node(nodeIndex - 1).X.GivenValue : y = CurrentModel.Node(nodeIndex - 1).Y.GivenValue
             'Horizontal reactions of constraints and springs
             If CurrentModel.Constraint(nodeIndex - 1).DXCon = True OrElse CurrentModel.Spring(nodeIndex - 1).KXStif.GivenValue <> 0 Then
@@ -1329,8 +1332,8 @@ Module ViewRenderer
         Next nodeIndex
 
         'Equilibrium calculations
-        Dim totals() As Double = CurrentModel.ReactionTotals()
-        ' ReactionTotals gives the sums in X, Y and moment, each converted like the single
+        Dim totals() As Double = CurrentModel.TotalNodalLoads()
+        ' TotalNodalLoads gives the sums in X, Y and moment, each converted like the single
         ' reactions.
         totalX = UnitConversion.ConvertToBase(totals(0), QuantityKind.Reactive_Forces_FR, CurrentModel.Units)
         totalY = UnitConversion.ConvertToBase(totals(1), QuantityKind.Reactive_Forces_FR, CurrentModel.Units)
@@ -1422,12 +1425,12 @@ Module ViewRenderer
             pointI.X = CSng(CurrentModel.Node(nodeI - 1).X.GivenValue) : pointI.Y = CSng(CurrentModel.Node(nodeI - 1).Y.GivenValue)
             pointJ.X = CSng(CurrentModel.Node(nodeJ - 1).X.GivenValue) : pointJ.Y = CSng(CurrentModel.Node(nodeJ - 1).Y.GivenValue)
 
-            lengthSI = CurrentModel.LengthSI(elementIndex)
-            CurrentModel.LengthDisplay(elementIndex)
-            lengthGiven = CurrentModel.LengthGiven(elementIndex)
-            CurrentModel.Material(CInt(CurrentModel.Element(elementIndex - 1).Material - 1)).E.ToBase(QuantityKind.Tensile_Stiffness_ElasticModulus, CurrentModel.Units)
-            density = CurrentModel.Material(CInt(CurrentModel.Element(elementIndex - 1).Material - 1)).Density.ToBase(QuantityKind.MassDensity, CurrentModel.Units)
-            area = CurrentModel.Section(CInt(CurrentModel.Element(elementIndex - 1).Section - 1)).Area.ToBase(QuantityKind.SectionArea, CurrentModel.Units)
+            lengthSI = CurrentModel.ElementLength(elementIndex)
+            CurrentModel.ElementLengthDisplay(elementIndex)
+            lengthGiven = CurrentModel.ElementLengthRaw(elementIndex)
+            CurrentModel.Material(CInt(CurrentModel.Element(elementIndex - 1).Material - 1)).E.ValueInUnits(QuantityKind.Tensile_Stiffness_ElasticModulus, CurrentModel.Units)
+            density = CurrentModel.Material(CInt(CurrentModel.Element(elementIndex - 1).Material - 1)).d.ValueInUnits(QuantityKind.MassDensity, CurrentModel.Units)
+            area = CurrentModel.Section(CInt(CurrentModel.Element(elementIndex - 1).Section - 1)).Area.ValueInUnits(QuantityKind.SectionArea, CurrentModel.Units)
 
             Dim startValuePoint, startOffset, endOffset, stationOffset As PointF
             Dim zeroDistance As Double
@@ -1449,10 +1452,10 @@ Module ViewRenderer
             yj = GraphDrawing.ToAxisLongWithOffset(CurrentModel.Node(CInt(CurrentModel.Element(elementIndex - 1).NodeJ - 1)).Y.GivenValue, state.View, height)
             screenLength = CSng(Math.Sqrt((xi - xj) ^ 2 + (yi - yj) ^ 2))
 
-            fXi = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fXi.ToBase(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationX.ToBase(QuantityKind.ACCELERATION, CurrentModel.Units)
-            fXj = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fXj.ToBase(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationX.ToBase(QuantityKind.ACCELERATION, CurrentModel.Units)
-            fYi = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fYi.ToBase(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationY.ToBase(QuantityKind.ACCELERATION, CurrentModel.Units)
-            fYj = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fYj.ToBase(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationY.ToBase(QuantityKind.ACCELERATION, CurrentModel.Units)
+            fXi = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fXi.ValueInUnits(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationX.ValueInUnits(QuantityKind.ACCELERATION, CurrentModel.Units)
+            fXj = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fXj.ValueInUnits(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationX.ValueInUnits(QuantityKind.ACCELERATION, CurrentModel.Units)
+            fYi = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fYi.ValueInUnits(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationY.ValueInUnits(QuantityKind.ACCELERATION, CurrentModel.Units)
+            fYj = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fYj.ValueInUnits(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationY.ValueInUnits(QuantityKind.ACCELERATION, CurrentModel.Units)
 
             ' One station interval per 12 px, rounded by RoundToMultiple to a multiple of 4, then
             ' clamped to 8 to 32. Example: 200 px gives 16. A multiple of 4 lets the Mod 2 and Mod
@@ -1535,7 +1538,7 @@ Module ViewRenderer
                 ' including self weight.
                 If fXi <> 0 OrElse fXj <> 0 OrElse fYi <> 0 OrElse fYj <> 0 Then
                     ReDim zeroPoints(1)
-                    zeroPoints = CurrentModel.AxialZeroPoints(elementIndex)
+                    zeroPoints = CurrentModel.ElementMomentZeroesWithLoad(elementIndex)
                     For zeroIndex = 0 To 1
                         ' NaN marks a missing zero, and a second zero equal to the first is shown
                         ' only once.
@@ -1566,7 +1569,7 @@ Module ViewRenderer
 
             'Axial force extreme value
             If AppSettings.Current2.DrawNVM_ShowMinMaxValues = True Then
-                extremePoint = CurrentModel.AxialExtremePoint(elementIndex)
+                extremePoint = CurrentModel.FindElementXCrossing(elementIndex)
                 extremeDistance = UnitConversion.ConvertToBase(extremePoint, QuantityKind.dDistance_Locations_x, CurrentModel.Units)
                 ' NaN means the element has no inner extreme.
                 If Not Double.IsNaN(extremePoint) Then
@@ -1607,8 +1610,8 @@ Module ViewRenderer
     'Shear force diagram
     Public Sub DrawShearForceDiagram(ByVal g As Graphics, ByVal state As AppState.DiagramState)
         ' Same layout as the axial diagram, using shear from column 1 and the shear scale. Shear
-        ' zero points are drawn whenever the element has distributed load, regardless of the
-        ' zero-values setting. Zero and extreme labels here depend on the nodal-values setting.
+        ' zero points are searched whenever the element has distributed load. Zero and extreme
+        ' labels follow the zero-values and min/max settings, as in the axial diagram.
         Dim pointI, pointJ As PointF
         Dim elementIndex As Long
         Dim divisions, station As Integer
@@ -1679,13 +1682,13 @@ Module ViewRenderer
             pointI.X = CSng(CurrentModel.Node(nodeI - 1).X.GivenValue) : pointI.Y = CSng(CurrentModel.Node(nodeI - 1).Y.GivenValue)
             pointJ.X = CSng(CurrentModel.Node(nodeJ - 1).X.GivenValue) : pointJ.Y = CSng(CurrentModel.Node(nodeJ - 1).Y.GivenValue)
 
-            lengthSI = CurrentModel.LengthSI(elementIndex)
-            CurrentModel.LengthDisplay(elementIndex)
-            lengthGiven = CurrentModel.LengthGiven(elementIndex)
+            lengthSI = CurrentModel.ElementLength(elementIndex)
+            CurrentModel.ElementLengthDisplay(elementIndex)
+            lengthGiven = CurrentModel.ElementLengthRaw(elementIndex)
 
-            CurrentModel.Material(CInt(CurrentModel.Element(elementIndex - 1).Material - 1)).E.ToBase(QuantityKind.Tensile_Stiffness_ElasticModulus, CurrentModel.Units)
-            density = CurrentModel.Material(CInt(CurrentModel.Element(elementIndex - 1).Material - 1)).Density.ToBase(QuantityKind.MassDensity, CurrentModel.Units)
-            area = CurrentModel.Section(CInt(CurrentModel.Element(elementIndex - 1).Section - 1)).Area.ToBase(QuantityKind.SectionArea, CurrentModel.Units)
+            CurrentModel.Material(CInt(CurrentModel.Element(elementIndex - 1).Material - 1)).E.ValueInUnits(QuantityKind.Tensile_Stiffness_ElasticModulus, CurrentModel.Units)
+            density = CurrentModel.Material(CInt(CurrentModel.Element(elementIndex - 1).Material - 1)).d.ValueInUnits(QuantityKind.MassDensity, CurrentModel.Units)
+            area = CurrentModel.Section(CInt(CurrentModel.Element(elementIndex - 1).Section - 1)).Area.ValueInUnits(QuantityKind.SectionArea, CurrentModel.Units)
 
             Dim startValuePoint, startOffset, endOffset As PointF
             Dim extremeDistance As Double
@@ -1707,17 +1710,17 @@ Module ViewRenderer
             yj = GraphDrawing.ToAxisLongWithOffset(CurrentModel.Node(CInt(CurrentModel.Element(elementIndex - 1).NodeJ - 1)).Y.GivenValue, state.View, height)
             screenLength = CSng(Math.Sqrt((xi - xj) ^ 2 + (yi - yj) ^ 2))
 
-            fXi = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fXi.ToBase(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationX.ToBase(QuantityKind.ACCELERATION, CurrentModel.Units)
-            fXj = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fXj.ToBase(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationX.ToBase(QuantityKind.ACCELERATION, CurrentModel.Units)
-            fYi = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fYi.ToBase(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationY.ToBase(QuantityKind.ACCELERATION, CurrentModel.Units)
-            fYj = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fYj.ToBase(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationY.ToBase(QuantityKind.ACCELERATION, CurrentModel.Units)
+            fXi = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fXi.ValueInUnits(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationX.ValueInUnits(QuantityKind.ACCELERATION, CurrentModel.Units)
+            fXj = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fXj.ValueInUnits(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationX.ValueInUnits(QuantityKind.ACCELERATION, CurrentModel.Units)
+            fYi = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fYi.ValueInUnits(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationY.ValueInUnits(QuantityKind.ACCELERATION, CurrentModel.Units)
+            fYj = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fYj.ValueInUnits(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationY.ValueInUnits(QuantityKind.ACCELERATION, CurrentModel.Units)
 
-            ' Here the clamp to 8 to 32 comes before rounding to a multiple of 4; the axial and
-            ' moment diagrams round first.
+            ' Rounded to a multiple of 4, then clamped to 8 to 32, as in the axial and moment
+            ' diagrams, so the count is never 0.
             divisions = CInt(Int(screenLength / 12))
+            divisions = CInt(NumericMath.RoundToMultiple(divisions, 4))
             If divisions < 8 Then divisions = 8
             If divisions > 32 Then divisions = 32
-            divisions = CInt(NumericMath.RoundToMultiple(divisions, 4))
 
             stepX = CSng((xj - xi) / divisions)
             stepY = CSng((yj - yi) / divisions)
@@ -1777,7 +1780,7 @@ Module ViewRenderer
             'Shear force zero points
             If fXi <> 0 OrElse fXj <> 0 OrElse fYi <> 0 OrElse fYj <> 0 Then
                 ReDim zeroPoints(1)
-                zeroPoints = CurrentModel.ShearZeroPoints(elementIndex)
+                zeroPoints = CurrentModel.ElementMomentZeroes(elementIndex)
                 For zeroIndex = 0 To 1
                     If Not Double.IsNaN(zeroPoints(zeroIndex)) AndAlso Not (zeroIndex = 1 And zeroPoints(1) = zeroPoints(0)) Then
                         zeroPoint = zeroPoints(zeroIndex)
@@ -1788,7 +1791,7 @@ Module ViewRenderer
                             zeroValue = UnitConversion.ConvertToBase(BeamFormulas.SegmentMomentNegative(shearI, fXi, fXj, fYi, fYj, zeroProjX, zeroProjY, lengthSI, zeroPoint), QuantityKind.Reactive_Forces_FR, CurrentModel.Units)
                             labelFormat.LineAlignment = StringAlignment.Far
                             Dim zeroBase As New PointF(CSng(xi + stepX), CSng(yi + stepY))
-                            If AppSettings.Current2.DrawNVM_ShowNodalValues = True AndAlso zeroPoint <> 0 AndAlso zeroPoint <> lengthSI Then
+                            If AppSettings.Current2.DrawNVM_ShowZeroValues = True AndAlso zeroPoint <> 0 AndAlso zeroPoint <> lengthSI Then
                                 zeroLabelPoint = New PointF(zeroBase.X, zeroBase.Y)
                                 zeroText = NumericMath.FormatFixedDecimals(zeroValue * shearSign, CurrentModel.Decimals.Force)
                                 If AppSettings.Current2.DrawModel_ShowUnitsOnDrawing = True Then zeroText = zeroText & AlphabetLabel.GetUnitLabel(CurrentModel.Units.Force)
@@ -1802,7 +1805,7 @@ Module ViewRenderer
             End If
 
             'Shear force extreme value
-            extremePoint = CurrentModel.ShearExtremePoint(elementIndex)
+            extremePoint = CurrentModel.FindElementYCrossing(elementIndex)
             extremeDistance = UnitConversion.ConvertToBase(extremePoint, QuantityKind.dDistance_Locations_x, CurrentModel.Units)
             If Not Double.IsNaN(extremePoint) Then
                 extremeProjX = extremePoint * dx / lengthGiven : extremeProjY = extremePoint * dy / lengthGiven
@@ -1811,7 +1814,7 @@ Module ViewRenderer
                 If extremeValue * shearSign * fiberSign >= 0 Then labelFormat.LineAlignment = StringAlignment.Far Else labelFormat.LineAlignment = StringAlignment.Near
                 Dim extremeBase As New PointF(CSng(xi + extremeDx), CSng(yi + extremeDy))
                 extremeOffset = CType(MathGeometry.Rotate(CType(New PointF(0, CSng(-diagramScale * extremeValue * shearSign * fiberSign)), TwoDPoint), -angle), PointF)
-                If AppSettings.Current2.DrawNVM_ShowNodalValues = True AndAlso extremePoint <> 0 AndAlso extremePoint <> lengthSI Then
+                If AppSettings.Current2.DrawNVM_ShowMinMaxValues = True AndAlso extremePoint <> 0 AndAlso extremePoint <> lengthSI Then
                     GraphDrawing.DrawSegmentOffset(g, leaderPen, CInt(extremeBase.X), CInt(extremeBase.Y), CInt(extremeOffset.X), CInt(extremeOffset.Y))
                     extremeLabelPoint = New PointF(extremeBase.X + extremeOffset.X, extremeBase.Y + extremeOffset.Y)
                     extremeText = NumericMath.FormatFixedDecimals(-extremeValue * shearSign, CurrentModel.Decimals.Force)
@@ -1912,12 +1915,12 @@ Module ViewRenderer
             pointI.X = CSng(CurrentModel.Node(nodeI - 1).X.GivenValue) : pointI.Y = CSng(CurrentModel.Node(nodeI - 1).Y.GivenValue)
             pointJ.X = CSng(CurrentModel.Node(nodeJ - 1).X.GivenValue) : pointJ.Y = CSng(CurrentModel.Node(nodeJ - 1).Y.GivenValue)
 
-            lengthSI = CurrentModel.LengthSI(elementIndex)
-            CurrentModel.LengthDisplay(elementIndex)
-            lengthGiven = CurrentModel.LengthGiven(elementIndex)
-            CurrentModel.Material(CInt(CurrentModel.Element(elementIndex - 1).Material - 1)).E.ToBase(QuantityKind.Tensile_Stiffness_ElasticModulus, CurrentModel.Units)
-            density = CurrentModel.Material(CInt(CurrentModel.Element(elementIndex - 1).Material - 1)).Density.ToBase(QuantityKind.MassDensity, CurrentModel.Units)
-            area = CurrentModel.Section(CInt(CurrentModel.Element(elementIndex - 1).Section - 1)).Area.ToBase(QuantityKind.SectionArea, CurrentModel.Units)
+            lengthSI = CurrentModel.ElementLength(elementIndex)
+            CurrentModel.ElementLengthDisplay(elementIndex)
+            lengthGiven = CurrentModel.ElementLengthRaw(elementIndex)
+            CurrentModel.Material(CInt(CurrentModel.Element(elementIndex - 1).Material - 1)).E.ValueInUnits(QuantityKind.Tensile_Stiffness_ElasticModulus, CurrentModel.Units)
+            density = CurrentModel.Material(CInt(CurrentModel.Element(elementIndex - 1).Material - 1)).d.ValueInUnits(QuantityKind.MassDensity, CurrentModel.Units)
+            area = CurrentModel.Section(CInt(CurrentModel.Element(elementIndex - 1).Section - 1)).Area.ValueInUnits(QuantityKind.SectionArea, CurrentModel.Units)
 
             Dim startValuePoint, startOffset, endOffset, stationOffset As PointF
             Dim extremeDistance As Double
@@ -1943,10 +1946,10 @@ Module ViewRenderer
             xj = GraphDrawing.ToAxisLong(CurrentModel.Node(CInt(CurrentModel.Element(elementIndex - 1).NodeJ - 1)).X.GivenValue, state.View)
             yj = GraphDrawing.ToAxisLongWithOffset(CurrentModel.Node(CInt(CurrentModel.Element(elementIndex - 1).NodeJ - 1)).Y.GivenValue, state.View, height)
 
-            fXi = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fXi.ToBase(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationX.ToBase(QuantityKind.ACCELERATION, CurrentModel.Units)
-            fXj = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fXj.ToBase(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationX.ToBase(QuantityKind.ACCELERATION, CurrentModel.Units)
-            fYi = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fYi.ToBase(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationY.ToBase(QuantityKind.ACCELERATION, CurrentModel.Units)
-            fYj = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fYj.ToBase(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationY.ToBase(QuantityKind.ACCELERATION, CurrentModel.Units)
+            fXi = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fXi.ValueInUnits(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationX.ValueInUnits(QuantityKind.ACCELERATION, CurrentModel.Units)
+            fXj = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fXj.ValueInUnits(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationX.ValueInUnits(QuantityKind.ACCELERATION, CurrentModel.Units)
+            fYi = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fYi.ValueInUnits(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationY.ValueInUnits(QuantityKind.ACCELERATION, CurrentModel.Units)
+            fYj = CurrentModel.ElementalLoad(CInt(elementIndex - 1)).fYj.ValueInUnits(QuantityKind.Tensile_LoadFXi, CurrentModel.Units) + density * area * CurrentModel.AccelerationY.ValueInUnits(QuantityKind.ACCELERATION, CurrentModel.Units)
 
             ' Same station rule as the axial diagram: one per 12 px, rounded to a multiple of 4,
             ' clamped to 8 to 32.
@@ -2013,7 +2016,7 @@ Module ViewRenderer
                 ' exist only with distributed load.
                 If fXi <> 0 OrElse fXj <> 0 OrElse fYi <> 0 OrElse fYj <> 0 Then
                     ReDim extremePoints(1)
-                    extremePoints = CurrentModel.ShearZeroPoints(elementIndex)
+                    extremePoints = CurrentModel.ElementMomentZeroes(elementIndex)
                     For extremeIndex = 0 To 1
                         If Not Double.IsNaN(extremePoints(extremeIndex)) AndAlso Not (extremeIndex = 1 And extremePoints(1) = extremePoints(0)) Then
                             extremeCandidate = extremePoints(extremeIndex)
@@ -2044,8 +2047,8 @@ Module ViewRenderer
 
             'Bending moment zero points
             If AppSettings.Current2.DrawNVM_ShowZeroValues = True Then
-                zeroPoints = CurrentModel.MomentZeroPoints(elementIndex)
-                ' MomentZeroPoints may return Nothing or any number of entries. Nothing shows no
+                zeroPoints = CurrentModel.ElementPassPositions(elementIndex)
+                ' ElementPassPositions may return Nothing or any number of entries. Nothing shows no
                 ' zeros.
                 If zeroPoints IsNot Nothing Then
                     lastZeroIndex = zeroPoints.Length - 1
@@ -2205,7 +2208,7 @@ Module ViewRenderer
         End If
         ' The status bar is refreshed only when the caller asks for it.
         If refreshStatus = True Then
-            AnalysisController.UpdateStatus()
+            My.Forms.FrmMain.SetStatusBarItems()
         End If
     End Sub
 
@@ -2272,7 +2275,7 @@ Module ViewRenderer
                 RenderToPictureBox(picture, state, kind)
             Next stepIndex
         End If
-        AnalysisController.UpdateStatus()
+        My.Forms.FrmMain.SetStatusBarItems()
     End Sub
 
     'View that shows the whole model
@@ -2288,8 +2291,10 @@ Module ViewRenderer
 
         margin = Math.Min(pictureWidth, pictureHeight) * 0.2
 
-        nodeCount = CurrentModel.NumNODES()
+        nodeCount = CurrentModel.NodeCount()
         ' With no nodes there is nothing to fit, so the scale is kept and fixed offsets are used.
+        ' The symbol and diagram scales are kept too.
+        view.Scales = state.Scales
         If nodeCount = 0 Then
             view.View.Scale = state.View.Scale
             view.View.OffsetX = -100
@@ -2302,8 +2307,8 @@ Module ViewRenderer
             Dim bounds() As TwoDPoint
             Dim lowerCorner As TwoDPoint
             Dim upperCorner As TwoDPoint
-            ' The first two entries of ModelBounds are the corners passed to the fit.
-            bounds = CurrentModel.ModelBounds()
+            ' The first two entries of BoundingBoxCorners are the corners passed to the fit.
+            bounds = CurrentModel.BoundingBoxCorners()
             lowerCorner = bounds(0)
             upperCorner = bounds(1)
             view = ComputeViewFromBounds(picture, lowerCorner, upperCorner, CInt(margin), state, True, kind)
@@ -2334,10 +2339,10 @@ Module ViewRenderer
         Dim available As Double
         Dim availableWidth As Integer
         Dim availableHeight As Integer
-        ' When both corners are equal, neither scale can be computed, so a New DiagramState is
+        ' When both corners are equal, neither scale can be computed, so the copy of state is
         ' returned instead of a fit.
         If minPoint.X = maxPoint.X AndAlso minPoint.Y = maxPoint.Y Then
-            Return New AppState.DiagramState
+            Return view
         End If
         ' A zero extent leaves scaleX at 0, and the selection below then relies on the other axis.
         ' When the picture is not wider than two margins, the whole width is used instead.
@@ -2381,18 +2386,19 @@ Module ViewRenderer
         ' The result maxima are read only for result views. The model view leaves them at zero and
         ' does not use them.
         If kind <> AppState.ResultKind2.Model Then
-            Dim maxima() As Double = CurrentModel.MaxResults()
+            Dim maxima() As Double = CurrentModel.MaxForcesInUnits()
             maxAxial = maxima(0)
             maxShear = maxima(1)
             maxMoment = maxima(2)
-            maxDeflection = CurrentModel.MaxDeflection()
+            maxDeflection = CurrentModel.MaxDisplacementInUnits()
         End If
         ' Only the scale that belongs to kind is recomputed. The others keep the values copied
         ' from state.
         If computeScales = True Then
             Select Case kind
                 Case AppState.ResultKind2.Model, AppState.ResultKind2.SupportReactions
-                    view.Scales.SymbolSize = GraphDrawing.ToAxisScaled(AppState.DefaultSymbolSize, view.View) * 10
+                    ' SymbolSize is a model length: 10 × DefaultSymbolSize pixels at the fitted scale.
+                    view.Scales.SymbolSize = GraphDrawing.ScaleAxisValue(AppState.DefaultSymbolSize, view.View) * 10
                 Case AppState.ResultKind2.AxialForce
                     ' A largest value within 1e-10 of zero keeps the previous scale, so a diagram
                     ' that is zero everywhere never divides by its maximum.
@@ -2436,9 +2442,9 @@ Module ViewRenderer
         If CurrentModel.Analyzed = True Then
             ' Reached only after analysis. Before that, the diagram scales are left untouched.
             Dim maxima() As Double
-            maxima = CurrentModel.MaxResults()
+            maxima = CurrentModel.MaxForcesInUnits()
             Dim maxDeflection As Double
-            maxDeflection = CurrentModel.MaxDeflection()
+            maxDeflection = CurrentModel.MaxDisplacementInUnits()
             If state.View.Scale * state.Scales.AxialScale * maxima(0) > 10000.0 Then state.Scales.AxialScale = 10000.0 / maxima(0) / state.View.Scale
             If state.View.Scale * state.Scales.ShearScale * maxima(1) > 10000.0 Then state.Scales.ShearScale = 10000.0 / maxima(1) / state.View.Scale
             If state.View.Scale * state.Scales.MomentScale * maxima(2) > 10000.0 Then state.Scales.MomentScale = 10000.0 / maxima(2) / state.View.Scale

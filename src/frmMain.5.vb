@@ -16,7 +16,7 @@ Partial Public Class FrmMain
 
     ''' <summary>
     ''' METHOD:     PaintCanvas
-    ''' Handles the PictureBox1 Paint event. Draws the objects (selection rectangle labels etc.) which are to be drawn on the buffer because PictureBox1 color is another and the translucent rectangles won't be cool!
+    ''' Handles the PbxDrawing Paint event. Draws the objects (selection rectangle labels etc.) which are to be drawn on the buffer because PbxDrawing color is another and the translucent rectangles won't be cool!
     ''' </summary>
     ''' <param name="e">Is and argument which comes from raising the PictureBox Paint event</param>
     Private Sub PaintCanvas(sender As Object, e As PaintEventArgs)
@@ -35,7 +35,7 @@ Partial Public Class FrmMain
         Dim objPenPositions As New Pen(AppSettings.Current2.ColorsModel_Elements, 2) With {.EndCap = LineCap.RoundAnchor}
         ' The buffer must be rendered before AppState.Canvas is copied to the screen, or the
         ' previous frame would be shown.
-        ViewRenderer.RenderBackBuffer(PictureBox1, AppState.Scale, AppState.ResultKind) 'Draws to the PictureBox Buffer
+        ViewRenderer.RenderBackBuffer(PbxDrawing, AppState.Scale, AppState.ResultKind) 'Draws to the PictureBox Buffer
 
         objGraphics.DrawImage(AppState.Canvas, 0, 0)
 
@@ -52,7 +52,7 @@ Partial Public Class FrmMain
             ' recreating the pen.
             _zoomWindowPen.Color = AppSettings.Current2.ColorsGUI_ZoomWindow
             objGraphics.DrawRectangle(_zoomWindowPen, intMinWinX, intMinWinY, intWinWidth, intWinHeight)
-        ElseIf _selectedIndex <= ModelAndAnalysis.CurrentModel.GetNodeCount() AndAlso _currentStep <= ModelAndAnalysis.CurrentModel.NumELEMENTS Then
+        ElseIf _selectedIndex <= ModelAndAnalysis.CurrentModel.NodeCount() AndAlso _currentStep <= ModelAndAnalysis.CurrentModel.NumELEMENTS Then
             'GRAPHICS
             'ACTIVE NODE (MARK A NODE WHICH IS ACTIVE AND THE CORRESPONDING ACTIVE STRING FORMAT AND FONT
             Dim objPenActiveNode As Pen
@@ -75,11 +75,11 @@ Partial Public Class FrmMain
                 ' _selectedIndex is a 1-based node number, while Node() takes a 0-based index,
                 ' hence the -1. The -16 offset with a 32 by 32 box centres a circle of radius 16
                 ' on the node's screen point.
-                objGraphics.FillEllipse(objBrushActiveNodeBackground, CInt(GraphDrawing.ToAxisLong(ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).X.GivenValue, AppState.Scale.Axis) - 16), CInt(GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).Y.GivenValue, AppState.Scale.Axis, PictureBox1.Height) - 16), 32, 32)
-                objGraphics.DrawEllipse(objPenActiveNode, CInt(GraphDrawing.ToAxisLong(ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).X.GivenValue, AppState.Scale.Axis) - 16), CInt(GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).Y.GivenValue, AppState.Scale.Axis, PictureBox1.Height) - 16), 32, 32)
+                objGraphics.FillEllipse(objBrushActiveNodeBackground, CInt(GraphDrawing.ToAxisLong(ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).X.GivenValue, AppState.Scale.View) - 16), CInt(GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).Y.GivenValue, AppState.Scale.View, PbxDrawing.Height) - 16), 32, 32)
+                objGraphics.DrawEllipse(objPenActiveNode, CInt(GraphDrawing.ToAxisLong(ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).X.GivenValue, AppState.Scale.View) - 16), CInt(GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).Y.GivenValue, AppState.Scale.View, PbxDrawing.Height) - 16), 32, 32)
 
                 ' The label shows the 1-based number at the same top-left corner as the circle.
-                objGraphics.DrawString(CStr(_selectedIndex), objFontNumberOfNode, objBrushActiveNodeText, CInt(GraphDrawing.ToAxisLong(ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).X.GivenValue, AppState.Scale.Axis) - 16), CInt(GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).Y.GivenValue, AppState.Scale.Axis, PictureBox1.Height) - 16), _bottomFormat)
+                objGraphics.DrawString(CStr(_selectedIndex), objFontNumberOfNode, objBrushActiveNodeText, CInt(GraphDrawing.ToAxisLong(ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).X.GivenValue, AppState.Scale.View) - 16), CInt(GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).Y.GivenValue, AppState.Scale.View, PbxDrawing.Height) - 16), _bottomFormat)
             End If
 
             'DRAWS SNAPMODE 1
@@ -101,7 +101,7 @@ Partial Public Class FrmMain
                 ' Y is negated because screen Y grows downward, while the vector angle is measured
                 ' with Y up.
                 Dim objTwoDVector As New Geometry2.Vector2(deltaX, -deltaY)
-                Dim objAngle As Double = NumericMath.RadiansToDegrees(objTwoDVector.GetAngle())
+                Dim objAngle As Double = NumericMath.RadiansToDegrees(objTwoDVector.Angle())
                 Dim objStringFormatAngle As StringFormat = GraphDrawing.CreateAngleFormat(objAngle)
 
                 objGraphics.DrawLine(objPenPositions, _anchorScreenX, _anchorScreenY, _dimensionEndX, _dimensionEndY)
@@ -163,11 +163,11 @@ Partial Public Class FrmMain
                 ' The text is measured once so its backing rectangle matches the size of the drawn
                 ' string.
                 objSizeOfForces = objGraphics.MeasureString(_currentFileName, objFontOfForces)
-                Dim objAngle As Double = NumericMath.RadiansToDegrees(objTwoDVector.GetAngle())
+                Dim objAngle As Double = NumericMath.RadiansToDegrees(objTwoDVector.Angle())
                 Dim objStringFormatAngle As StringFormat = GraphDrawing.CreateAngleFormat(objAngle)
                 ' Adding 180 degrees points this format the opposite way, so the equilibrium text
                 ' sits on the far side from the cursor value.
-                Dim objStringFormatAngleforCursorValues As StringFormat = GraphDrawing.CreateAngleFormat(NumericMath.RadiansToDegrees(objTwoDVector.GetAngle()) + 180)
+                Dim objStringFormatAngleforCursorValues As StringFormat = GraphDrawing.CreateAngleFormat(NumericMath.RadiansToDegrees(objTwoDVector.Angle()) + 180)
                 Dim dblXAlignment, dblYAlignment As Double
                 Dim intMoveX, intMoveY As Integer
                 ' Each alignment becomes a fraction of the text size that moves the backing
@@ -221,7 +221,7 @@ Partial Public Class FrmMain
                 Dim objFontOfFrame3DDResults As New Font(ResourceStrings.Lookup(-418954743), CSng(AppSettings.Current2.FontSize_NVMDFCursorPositions), FontStyle.Regular)
                 ' Adding PI reverses the direction, so the cursor position text is aligned to face
                 ' away from the value text at the other end of the line.
-                objStringFormatAngle = GraphDrawing.CreateAngleFormat(NumericMath.RadiansToDegrees(PI + objTwoDVector.GetAngle()))
+                objStringFormatAngle = GraphDrawing.CreateAngleFormat(NumericMath.RadiansToDegrees(PI + objTwoDVector.Angle()))
                 Dim strPrintCursor As String = ResourceStrings.Lookup(-418967084) & _positionText
 
                 ' The text is measured again, and the alignment factors recomputed below, because
@@ -275,13 +275,13 @@ Partial Public Class FrmMain
                 Dim nodeA As Long = ModelAndAnalysis.CurrentModel.Element(_currentStep - 1).NodeI
                 Dim nodeB As Long = ModelAndAnalysis.CurrentModel.Element(_currentStep - 1).NodeJ
                 Dim ptA As New MathGeometry.TwoDPoint() With {
-                    .X = GraphDrawing.ToAxisLong(ModelAndAnalysis.CurrentModel.Node(CInt(nodeA - 1)).X.GivenValue, AppState.Scale.Axis),
-                    .Y = GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.CurrentModel.Node(CInt(nodeA - 1)).Y.GivenValue, AppState.Scale.Axis, PictureBox1.Height)
+                    .X = GraphDrawing.ToAxisLong(ModelAndAnalysis.CurrentModel.Node(CInt(nodeA - 1)).X.GivenValue, AppState.Scale.View),
+                    .Y = GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.CurrentModel.Node(CInt(nodeA - 1)).Y.GivenValue, AppState.Scale.View, PbxDrawing.Height)
                 }
 
                 Dim ptB As New MathGeometry.TwoDPoint() With {
-                    .X = GraphDrawing.ToAxisLong(ModelAndAnalysis.CurrentModel.Node(CInt(nodeB - 1)).X.GivenValue, AppState.Scale.Axis),
-                    .Y = GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.CurrentModel.Node(CInt(nodeB - 1)).Y.GivenValue, AppState.Scale.Axis, PictureBox1.Height)
+                    .X = GraphDrawing.ToAxisLong(ModelAndAnalysis.CurrentModel.Node(CInt(nodeB - 1)).X.GivenValue, AppState.Scale.View),
+                    .Y = GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.CurrentModel.Node(CInt(nodeB - 1)).Y.GivenValue, AppState.Scale.View, PbxDrawing.Height)
                 }
 
                 ' Width 6 makes the selected element stand out over the normal element lines.
@@ -309,12 +309,12 @@ Partial Public Class FrmMain
 
                     forcesFont = New Font(ResourceStrings.Lookup(-418954743), CSng(AppSettings.Current2.FontSize_FElementEndForces), FontStyle.Bold)
                     forcesBrush = New SolidBrush(AppSettings.Current2.ColorsF_ElementEndForces)
-                    ' Arrow sizes are fractions of the model's largest extent, converted to screen
-                    ' units: full arrow 50%, head length 10%, head width 6%. Example: an extent of
+                    ' Arrow sizes are fractions of the symbol size, converted to screen
+                    ' units: full arrow 50%, head length 10%, head width 6%. Example: a symbol size of
                     ' 10 gives 5, 1 and 0.6 in model units before scaling.
-                    Dim maxArrowLength As Integer = CInt(GraphDrawing.ToAxisScaled(0.5 * AppState.Scale.Extents.MaxLength, AppState.Scale.Axis))
-                    Dim arrowHeadLength As Integer = CInt(GraphDrawing.ToAxisScaled(0.1 * AppState.Scale.Extents.MaxLength, AppState.Scale.Axis))
-                    Dim arrowHeadWidth As Integer = CInt(GraphDrawing.ToAxisScaled(0.06 * AppState.Scale.Extents.MaxLength, AppState.Scale.Axis))
+                    Dim maxArrowLength As Integer = CInt(GraphDrawing.ToAxisScaled(0.5 * AppState.Scale.Scales.SymbolSize, AppState.Scale.View))
+                    Dim arrowHeadLength As Integer = CInt(GraphDrawing.ToAxisScaled(0.1 * AppState.Scale.Scales.SymbolSize, AppState.Scale.View))
+                    Dim arrowHeadWidth As Integer = CInt(GraphDrawing.ToAxisScaled(0.06 * AppState.Scale.Scales.SymbolSize, AppState.Scale.View))
                     Dim arrowRectangleWidth As Double = 3
                     Dim arrowHalfLength As Double = 2
                     Dim forcesPen As New Pen(AppSettings.Current2.ColorsF_ElementEndForces) With {.Width = 5}
@@ -354,9 +354,9 @@ Partial Public Class FrmMain
                     Dim arrowStartBY As Double
                     Dim arrowEndBX As Double
                     Dim arrowEndBY As Double
-                    ' This is the radius for the moment arcs: 14% of the model extent plus 6 px.
+                    ' This is the radius for the moment arcs: 14% of the symbol size plus 6 px.
                     Dim add As Integer =
-                        CInt(GraphDrawing.ToAxisScaled(0.14 * AppState.Scale.Extents.MaxLength, AppState.Scale.Axis) + 6)
+                        CInt(GraphDrawing.ToAxisScaled(0.14 * AppState.Scale.Scales.SymbolSize, AppState.Scale.View) + 6)
                     ' Force arrows are scaled against this model-wide value, so arrow lengths can
                     ' be compared across elements.
                     Dim maximumLoadMagn As Double = ModelAndAnalysis.CurrentModel.GetMaxElementEndForce(True)
@@ -371,7 +371,7 @@ Partial Public Class FrmMain
                     ptBEnd.X = ModelAndAnalysis.CurrentModel.Node(CInt(nodeB - 1)).X.GivenValue
                     ptBEnd.Y = ModelAndAnalysis.CurrentModel.Node(CInt(nodeB - 1)).Y.GivenValue
                     Dim objTwoDVectorForResults As New Geometry2.Vector2(ptBEnd.X - ptAStart.X, ptBEnd.Y - ptAStart.Y)
-                    angle = CType(NumericMath.RadiansToDegrees(objTwoDVectorForResults.GetAngle()), Single)
+                    angle = CType(NumericMath.RadiansToDegrees(objTwoDVectorForResults.Angle()), Single)
 
                     'DRAWS NODE A CONTRIBUTION
                     If axialForceEndI <> 0 AndAlso Abs(axialForceEndI) > 0.0000000001 Then
@@ -391,12 +391,12 @@ Partial Public Class FrmMain
                         Else
                             reactionStrDirection = 18
                         End If
-                        GraphDrawing.DrawTriangleMarker(objGraphics, AppState.Scale.Axis, forcesPen, forcesThinPen, ptAStart.X, ptAStart.Y, reactionStrDirection, 0, angle + forceAngle, CInt(forceMagnitude), arrowHeadLength, arrowHeadWidth, True, forcesArrowBrush, True)
+                        GraphDrawing.DrawTriangleMarker(objGraphics, AppState.Scale.View, forcesPen, forcesThinPen, ptAStart.X, ptAStart.Y, reactionStrDirection, 0, angle + forceAngle, CInt(forceMagnitude), arrowHeadLength, arrowHeadWidth, True, forcesArrowBrush, True)
                         dblValue = NumericMath.FormatFixedDecimals(Abs(axialForceEndI), ModelAndAnalysis.CurrentModel.Decimals.Force)
 
                         If AppSettings.Current2.DrawModel_ShowUnitsOnDrawing Then dblValue += AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Force)
 
-                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.Axis, forcesFont, forcesBrush, ptAStart.X, ptAStart.Y, dblValue, angle, Nothing, GraphDrawing.CreateAngleFormat(180), CInt(-(forceMagnitude + 18)), 0)
+                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.View, forcesFont, forcesBrush, ptAStart.X, ptAStart.Y, dblValue, angle, Nothing, GraphDrawing.CreateAngleFormat(180), CInt(-(forceMagnitude + 18)), 0)
                     End If
 
                     'DRAWS NODE B CONTRIBUTION
@@ -413,13 +413,13 @@ Partial Public Class FrmMain
 
                         reactionStrDirection = If(currentForceSign > 0, 18, CInt(-(forceMagnitude + 18)))
 
-                        GraphDrawing.DrawTriangleMarker(objGraphics, AppState.Scale.Axis, forcesPen, forcesThinPen, ptBEnd.X, ptBEnd.Y, reactionStrDirection, 0, angle + forceAngle, CInt(forceMagnitude), arrowHeadLength, arrowHeadWidth, True, forcesArrowBrush, True)
+                        GraphDrawing.DrawTriangleMarker(objGraphics, AppState.Scale.View, forcesPen, forcesThinPen, ptBEnd.X, ptBEnd.Y, reactionStrDirection, 0, angle + forceAngle, CInt(forceMagnitude), arrowHeadLength, arrowHeadWidth, True, forcesArrowBrush, True)
 
                         dblValue = NumericMath.FormatFixedDecimals(Abs(axialForceEndJ), ModelAndAnalysis.CurrentModel.Decimals.Force)
 
                         If AppSettings.Current2.DrawModel_ShowUnitsOnDrawing Then dblValue += AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Force)
 
-                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.Axis, forcesFont, forcesBrush, ptBEnd.X, ptBEnd.Y, dblValue, angle, Nothing, GraphDrawing.CreateAngleFormat(0), CInt(forceMagnitude + 18), 0)
+                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.View, forcesFont, forcesBrush, ptBEnd.X, ptBEnd.Y, dblValue, angle, Nothing, GraphDrawing.CreateAngleFormat(0), CInt(forceMagnitude + 18), 0)
                     End If
 
 
@@ -435,7 +435,7 @@ Partial Public Class FrmMain
                         End If
                         forceMagnitude = maxArrowLength * Abs(shearForceEndI) / maximumLoadMagn
                         If forceMagnitude < 8 Then forceMagnitude = 8
-                        GraphDrawing.DrawTriangleMarker(objGraphics, AppState.Scale.Axis, forcesPen, forcesThinPen, ptAStart.X, ptAStart.Y, 18, 0, angle + forceAngle, CInt(forceMagnitude), arrowHeadLength, arrowHeadWidth, True, forcesArrowBrush, True)
+                        GraphDrawing.DrawTriangleMarker(objGraphics, AppState.Scale.View, forcesPen, forcesThinPen, ptAStart.X, ptAStart.Y, 18, 0, angle + forceAngle, CInt(forceMagnitude), arrowHeadLength, arrowHeadWidth, True, forcesArrowBrush, True)
 
                         dblValue = NumericMath.FormatFixedDecimals(Abs(shearForceEndI), ModelAndAnalysis.CurrentModel.Decimals.Force)
 
@@ -445,7 +445,7 @@ Partial Public Class FrmMain
 
                         ' The label offset is perpendicular and opposite the arrow's sign, pushed
                         ' past the arrow length plus 18 px.
-                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.Axis, forcesFont, forcesBrush, ptAStart.X, ptAStart.Y, dblValue, angle, Nothing, GraphDrawing.CreateAngleFormat(forceAngle), 0, CInt(Sign(-currentForceSign) * (forceMagnitude + 18)))
+                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.View, forcesFont, forcesBrush, ptAStart.X, ptAStart.Y, dblValue, angle, Nothing, GraphDrawing.CreateAngleFormat(forceAngle), 0, CInt(Sign(-currentForceSign) * (forceMagnitude + 18)))
                     End If
 
                     'DRAWS NODAL JOINT CONTRIBUTION
@@ -458,13 +458,13 @@ Partial Public Class FrmMain
                         End If
                         forceMagnitude = maxArrowLength * Abs(shearForceEndJ) / maximumLoadMagn
                         If forceMagnitude < 8 Then forceMagnitude = 8
-                        GraphDrawing.DrawTriangleMarker(objGraphics, AppState.Scale.Axis, forcesPen, forcesThinPen, ptBEnd.X, ptBEnd.Y, 18, 0, angle + forceAngle, CInt(forceMagnitude), arrowHeadLength, arrowHeadWidth, True, forcesArrowBrush, True)
+                        GraphDrawing.DrawTriangleMarker(objGraphics, AppState.Scale.View, forcesPen, forcesThinPen, ptBEnd.X, ptBEnd.Y, 18, 0, angle + forceAngle, CInt(forceMagnitude), arrowHeadLength, arrowHeadWidth, True, forcesArrowBrush, True)
 
                         dblValue = NumericMath.FormatFixedDecimals(Abs(shearForceEndJ), ModelAndAnalysis.CurrentModel.Decimals.Force)
 
                         If AppSettings.Current2.DrawModel_ShowUnitsOnDrawing Then dblValue += AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Force)
 
-                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.Axis, forcesFont, forcesBrush, ptBEnd.X, ptBEnd.Y, dblValue, angle, Nothing, GraphDrawing.CreateAngleFormat(forceAngle), 0, CInt(Sign(-currentForceSign) * (forceMagnitude + 18)))
+                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.View, forcesFont, forcesBrush, ptBEnd.X, ptBEnd.Y, dblValue, angle, Nothing, GraphDrawing.CreateAngleFormat(forceAngle), 0, CInt(Sign(-currentForceSign) * (forceMagnitude + 18)))
 
                     End If
 
@@ -498,7 +498,7 @@ Partial Public Class FrmMain
                         reactionLineEndPtI = MathGeometry.Rotate(reactionLineStartPtI, reactionLineAngleI)
                         deltaByToPgtBstartX = matrix1Pt1I.X
                         deltaByToPgtBstartY = matrix1Pt1I.Y
-                        GraphDrawing.DrawArcAtInt(objGraphics, AppState.Scale.Axis, forcesPen, ModelAndAnalysis.CurrentModel.Node(CInt(nodeA - 1)).X.GivenValue, ModelAndAnalysis.CurrentModel.Node(CInt(nodeA - 1)).Y.GivenValue, add, 0!, CSng(forceMagnitude))
+                        GraphDrawing.DrawArcAtInt(objGraphics, AppState.Scale.View, forcesPen, ModelAndAnalysis.CurrentModel.Node(CInt(nodeA - 1)).X.GivenValue, ModelAndAnalysis.CurrentModel.Node(CInt(nodeA - 1)).Y.GivenValue, add, 0!, CSng(forceMagnitude))
                         'DRAWS ARROWS
                         'ARROWRECTANGLE WIDTH,ARROWRECTSIZE,ARROWROTATIONMAT,ARROWPGTAPOINTMAT,ARROWPGTBPOINTMAT
                         'ARROWPGTBROTATED,ARROWPGTBROTATED
@@ -523,15 +523,15 @@ Partial Public Class FrmMain
                         arrowEndAX = arrowPgtBRotated.Item(0, 0)
                         arrowEndAY = arrowPgtBRotated.Item(1, 0)
                         'DRAWS THE MOMENT ARROWS AND STRING WEIGHTS
-                        GraphDrawing.DrawBarOffset(objGraphics, AppState.Scale.Axis, forcesPen, ptAStart.X, ptAStart.Y, CInt(deltaByToPgtBstartX), CInt(deltaByToPgtBstartY), CInt(arrowStartAX), CInt(arrowStartAY))
-                        GraphDrawing.DrawBarOffset(objGraphics, AppState.Scale.Axis, forcesPen, ptAStart.X, ptAStart.Y, CInt(deltaByToPgtBstartX), CInt(deltaByToPgtBstartY), CInt(arrowEndAX), CInt(arrowEndAY))
+                        GraphDrawing.DrawBarOffset(objGraphics, AppState.Scale.View, forcesPen, ptAStart.X, ptAStart.Y, CInt(deltaByToPgtBstartX), CInt(deltaByToPgtBstartY), CInt(arrowStartAX), CInt(arrowStartAY))
+                        GraphDrawing.DrawBarOffset(objGraphics, AppState.Scale.View, forcesPen, ptAStart.X, ptAStart.Y, CInt(deltaByToPgtBstartX), CInt(deltaByToPgtBstartY), CInt(arrowEndAX), CInt(arrowEndAY))
                         dblValue = NumericMath.FormatFixedDecimals(Abs(momentEndI), ModelAndAnalysis.CurrentModel.Decimals.Moment)
                         If AppSettings.Current2.DrawModel_ShowUnitsOnDrawing Then
                             dblValue = dblValue + AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Moment)
                         End If
                         ' The text angle follows the arc sweep minus the element angle, turned 90
                         ' degrees in the sweep's direction.
-                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.Axis, forcesFont, forcesBrush, ptAStart.X, ptAStart.Y, dblValue, angle, Nothing, GraphDrawing.CreateAngleFormat(forceMagnitude - angle + 90 * Sign(forceMagnitude - angle)), CInt(reactionLineEndPtI.X), CInt(reactionLineEndPtI.Y))
+                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.View, forcesFont, forcesBrush, ptAStart.X, ptAStart.Y, dblValue, angle, Nothing, GraphDrawing.CreateAngleFormat(forceMagnitude - angle + 90 * Sign(forceMagnitude - angle)), CInt(reactionLineEndPtI.X), CInt(reactionLineEndPtI.Y))
                     End If
                     If momentEndJ <> 0 AndAlso Abs(momentEndJ) > 0.0000000001 Then
                         currentForceSign = Math.Sign(momentEndJ)
@@ -560,7 +560,7 @@ Partial Public Class FrmMain
 
                         ' The end J arc uses the same radius and sweep rules as end I, centred on
                         ' node J.
-                        GraphDrawing.DrawArcAtInt(objGraphics, AppState.Scale.Axis, forcesPen, ModelAndAnalysis.CurrentModel.Node(CInt(nodeB - 1)).X.GivenValue, ModelAndAnalysis.CurrentModel.Node(CInt(nodeB - 1)).Y.GivenValue, add, 0!, CSng(forceMagnitude))
+                        GraphDrawing.DrawArcAtInt(objGraphics, AppState.Scale.View, forcesPen, ModelAndAnalysis.CurrentModel.Node(CInt(nodeB - 1)).X.GivenValue, ModelAndAnalysis.CurrentModel.Node(CInt(nodeB - 1)).Y.GivenValue, add, 0!, CSng(forceMagnitude))
 
                         'DRAWS ARROWS
                         'ARROWRECTANGLEWIDTH,ARROWRECTSIZE,ARROWROTATIONMAT,ARROWPGTAPOINTMAT,ARROWPGTBPOINTMAT
@@ -583,13 +583,13 @@ Partial Public Class FrmMain
                         arrowStartBY = arrowPgtARotated.Item(1, 0)
                         arrowEndBX = arrowPgtBRotated.Item(0, 0)
                         arrowEndBY = arrowPgtBRotated.Item(1, 0)
-                        GraphDrawing.DrawBarOffset(objGraphics, AppState.Scale.Axis, forcesPen, ptBEnd.X, ptBEnd.Y, CInt(deltaByToPgtBstartX), CInt(deltaByToPgtBstartY), CInt(arrowStartBX), CInt(arrowStartBY))
-                        GraphDrawing.DrawBarOffset(objGraphics, AppState.Scale.Axis, forcesPen, ptBEnd.X, ptBEnd.Y, CInt(deltaByToPgtBstartX), CInt(deltaByToPgtBstartY), CInt(arrowEndBX), CInt(arrowEndBY))
+                        GraphDrawing.DrawBarOffset(objGraphics, AppState.Scale.View, forcesPen, ptBEnd.X, ptBEnd.Y, CInt(deltaByToPgtBstartX), CInt(deltaByToPgtBstartY), CInt(arrowStartBX), CInt(arrowStartBY))
+                        GraphDrawing.DrawBarOffset(objGraphics, AppState.Scale.View, forcesPen, ptBEnd.X, ptBEnd.Y, CInt(deltaByToPgtBstartX), CInt(deltaByToPgtBstartY), CInt(arrowEndBX), CInt(arrowEndBY))
                         dblValue = NumericMath.FormatFixedDecimals(Abs(momentEndJ), ModelAndAnalysis.CurrentModel.Decimals.Moment)
                         If AppSettings.Current2.DrawModel_ShowUnitsOnDrawing Then
                             dblValue = dblValue + AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Moment)
                         End If
-                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.Axis, forcesFont, forcesBrush, ptBEnd.X, ptBEnd.Y, dblValue, angle, Nothing, GraphDrawing.CreateAngleFormat(forceMagnitude - angle + 90 * Sign(forceMagnitude - angle)), CInt(reactionLineEndPtJ.X), CInt(reactionLineEndPtJ.Y))
+                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.View, forcesFont, forcesBrush, ptBEnd.X, ptBEnd.Y, dblValue, angle, Nothing, GraphDrawing.CreateAngleFormat(forceMagnitude - angle + 90 * Sign(forceMagnitude - angle)), CInt(reactionLineEndPtJ.X), CInt(reactionLineEndPtJ.Y))
                     End If
                 End If
             End If

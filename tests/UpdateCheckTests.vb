@@ -1,7 +1,3 @@
-' ModelFileIO is not in the default build yet (see README, "Not yet in the build"): set this to True
-' when it comes in. The tests are off until then so the default build keeps compiling.
-#Const ModelFileIOInBuild = False
-#If ModelFileIOInBuild Then
 Imports ProductInfoServer
 
 ''' <summary>
@@ -122,4 +118,3 @@ Public Class UpdateCheckTests
     End Sub
 
 End Class
-#End If

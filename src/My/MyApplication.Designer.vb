@@ -17,11 +17,11 @@ Namespace My
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.PelsaNex.Form12
+            Me.MainForm = Global.PelsaNex.FrmMain
         End Sub
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateSplashScreen()
-            Me.SplashScreen = Global.PelsaNex.SplashForm
+            Me.SplashScreen = Global.PelsaNex.FrmSplashScreen
         End Sub
     End Class
 End Namespace
