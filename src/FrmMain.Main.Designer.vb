@@ -724,6 +724,7 @@ Partial Class FrmMain
         AddHandler Me.PbxDrawing.MouseDown, AddressOf OnCanvasMouseDown
         AddHandler Me.PbxDrawing.MouseUp, AddressOf OnCanvasMouseUp
         AddHandler Me.PbxDrawing.Resize, AddressOf RedrawDrawingArea
+        AddHandler Me.PbxDrawing.Paint, AddressOf PaintCanvas
         AddHandler Me.PnlInfo.MouseDown, AddressOf InfoPanelMouseDown
         AddHandler Me.PnlInfo.MouseMove, AddressOf InfoPanelMouseMove
         AddHandler Me.PnlInfo.MouseUp, AddressOf InfoPanelMouseUp

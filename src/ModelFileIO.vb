@@ -26,7 +26,9 @@ Module ModelFileIO
             Dim openDialog As OpenFileDialog = New OpenFileDialog()
 
             openDialog.DefaultExt = ResourceStrings.Lookup(-418954156)
-            openDialog.Filter = ResourceStrings.Lookup(-418954167)
+            ' A filter text without its '|' parts (as the ResourceStrings stand-in gives it) is
+            ' refused by the dialog; the dialog then lists every file.
+            Try : openDialog.Filter = ResourceStrings.Lookup(-418954167) : Catch ex As ArgumentException : End Try
             openDialog.Title = ResourceStrings.Lookup(-418954205)
 
             If initialDirectory <> String.Empty Then openDialog.InitialDirectory = initialDirectory
@@ -1517,7 +1519,7 @@ Skip:
             With saveDialog
 
                 .DefaultExt = ResourceStrings.Lookup(-418954156)
-                .Filter = ResourceStrings.Lookup(-418953452)
+                Try : .Filter = ResourceStrings.Lookup(-418953452) : Catch ex As ArgumentException : End Try
                 .Title = ResourceStrings.Lookup(-418954205)
 
                 textLine = AppUtilities.DefaultFileName()
