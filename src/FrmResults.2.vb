@@ -358,7 +358,9 @@ Partial Public Class FrmResults
     Private Sub SaveResultsToFile()
         Dim saveDialog As New SaveFileDialog()
         saveDialog.DefaultExt = ResourceStrings.Lookup(-418932561)
-        saveDialog.Filter = ResourceStrings.Lookup(-418932573)
+        ' A filter text without its '|' parts (as the ResourceStrings stand-in gives it) is refused
+        ' by the dialog; the dialog then lists every file.
+        Try : saveDialog.Filter = ResourceStrings.Lookup(-418932573) : Catch ex As ArgumentException : End Try
         saveDialog.Title = ResourceStrings.Lookup(-418932599)
         saveDialog.FileName = AppUtilities.GetModelFileTitle() & ResourceStrings.Lookup(-418932388)
         If saveDialog.ShowDialog() = DialogResult.OK Then
