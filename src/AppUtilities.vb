@@ -71,12 +71,14 @@ Module AppUtilities
         If AppState.HistoryIndex < 1 Then Return
         AppState.HistoryIndex -= 1
         CurrentModel = DeepCopy(AppState.History(AppState.HistoryIndex))
+        AnalysisController.RefreshResults()
     End Sub
 
     Public Sub Redo()
         If AppState.HistoryIndex >= AppState.History.Length - 1 Then Return
         AppState.HistoryIndex += 1
         CurrentModel = DeepCopy(AppState.History(AppState.HistoryIndex))
+        AnalysisController.RefreshResults()
     End Sub
 
     Public Sub ZoomIn()

@@ -365,6 +365,9 @@ Partial Public Class FrmMain
     Private Sub OnFormShown(sender As Object, e As System.EventArgs) Handles Me.Shown
 
         PbxDrawing.Visible = True
+        ' Now that the drawing has its size, the model (one given on the command line, or the
+        ' empty one) is fitted to it.
+        ViewRenderer.AnimateView(PbxDrawing, AppState.Scale, False, True, AppState.ResultKind)
 
     End Sub
 
@@ -476,7 +479,7 @@ Partial Public Class FrmMain
         '-------------------------------------------------------------------------------------------------------------
         If ModelFileIO.LoadModel(ModelAndAnalysis.CurrentModel, AppState.Scale, True, fileName, False, String.Empty) = True Then
             PrepareForNewFileOpenFile()
-            ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
+            ViewRenderer.AnimateView(PbxDrawing, AppState.Scale, False, True, AppState.ResultKind)
         Else
             ' Unsuccessful Load, restore the previous Model Structure
             '-----------------------------------------------------------------------------------------
@@ -548,6 +551,8 @@ Partial Public Class FrmMain
                 Else
                     LblSnapToNode.ForeColor = SystemColors.InactiveCaption
                 End If
+                MnuSnapToNode.Checked = My.Settings.DrawGeneral_SnapToNodeOption
+                ApplySettingsToControls(1)
                 ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
                 e.Handled = True
                 Exit Sub
@@ -559,6 +564,8 @@ Partial Public Class FrmMain
                 Else
                     LblGrid.ForeColor = SystemColors.InactiveCaption
                 End If
+                MnuShowGrid.Checked = My.Settings.DrawGeneral_ShowGrid
+                ApplySettingsToControls(1)
                 ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
                 e.Handled = True
                 Exit Sub
@@ -570,7 +577,9 @@ Partial Public Class FrmMain
                 Else
                     LblSnapMode.ForeColor = SystemColors.InactiveCaption
                 End If
-                ' F9 only changes the setting and the button colour, with no redraw, unlike F3
+                MnuSnapMode.Checked = My.Settings.DrawGeneral_SnapModeOption
+                ApplySettingsToControls(1)
+                ' F9 changes the setting and its indicators, with no redraw, unlike F3
                 ' and F7.
                 e.Handled = True
                 Exit Sub

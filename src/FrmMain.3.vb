@@ -12,11 +12,14 @@ Partial Public Class FrmMain
         Dim SaveFileDialog1 As New SaveFileDialog
 
         'Save Image Dialog
-        ViewRenderer.RenderBackBuffer(PbxDrawing, AppState.Scale, AppState.ResultKind)
-
         Try
             SaveFileDialog1.DefaultExt = ResourceStrings.Lookup(-418969270)
-            SaveFileDialog1.Filter = ResourceStrings.Lookup(-418969282)
+            ' A filter text without its '|' parts (as the ResourceStrings stand-in gives it) is
+            ' refused by the dialog; the dialog then lists every file.
+            Try
+                SaveFileDialog1.Filter = ResourceStrings.Lookup(-418969282)
+            Catch ex As ArgumentException
+            End Try
             SaveFileDialog1.Title = ResourceStrings.Lookup(-418969145)
             dialogFilt = String.Empty
             imageName = String.Empty
@@ -53,6 +56,9 @@ Partial Public Class FrmMain
             End If
 
             'Save active image to dialog selected filename
+            ' The picture is drawn once the dialog is closed: the canvas' repaint while the dialog
+            ' covered it has disposed the picture drawn before.
+            ViewRenderer.RenderBackBuffer(PbxDrawing, AppState.Scale, AppState.ResultKind)
             Dim extens As String = System.IO.Path.GetExtension(fileImgName)
             ' Each file type is matched by its extension. JPEG and TIFF each accept two spellings.
             Select Case extens
@@ -75,9 +81,11 @@ Partial Public Class FrmMain
         End Try
     End Sub
     Private Sub InvokeHmCommand(a As System.Object, b As System.EventArgs)
+        StoreViewForUndo()
         AppUtilities.ZoomIn()
     End Sub
     Private Sub InvokeHnCommand(a As System.Object, b As System.EventArgs)
+        StoreViewForUndo()
         AppUtilities.ZoomOut()
     End Sub
     Private Sub ToggleModeOneTool(a As System.Object, b As System.EventArgs)
@@ -138,6 +146,7 @@ Partial Public Class FrmMain
         End If
     End Sub
     Private Sub RefreshDrawingView(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        StoreViewForUndo()
         ViewRenderer.AnimateView(PbxDrawing, AppState.Scale, True, True, AppState.ResultKind)
     End Sub
     Private Sub ResetCursorMode(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -155,12 +164,13 @@ Partial Public Class FrmMain
             If ModelFileIO.HasModelChanged() Then
                 ' Yes saves the current file and then starts a new model whatever the save
                 ' returns. No skips saving, and Cancel or any other result opens nothing. The
-                ' three other save-prompt handlers follow the same rule.
+                ' three other save-prompt handlers follow the same rule. NewModel asks again
+                ' only when the save did not happen; after No it is told not to ask.
                 Dim result As DialogResult = PromptSaveChanges()
                 If result = Windows.Forms.DialogResult.Cancel Then
                     Exit Sub
                 ElseIf result = Windows.Forms.DialogResult.No Then
-                    NewModel()
+                    NewModel(False)
                     Exit Sub
                 ElseIf result = Windows.Forms.DialogResult.Yes Then
                     SaveCurrentFile()
@@ -202,7 +212,7 @@ Partial Public Class FrmMain
                 If result = Windows.Forms.DialogResult.Cancel Then
                     Exit Sub
                 ElseIf result = Windows.Forms.DialogResult.No Then
-                    SaveModel(String.Empty)
+                    SaveModel(String.Empty, False)
                     Exit Sub
                 ElseIf result = Windows.Forms.DialogResult.Yes Then
                     SaveCurrentFile()
@@ -261,7 +271,7 @@ Partial Public Class FrmMain
                 If result = Windows.Forms.DialogResult.Cancel Then
                     Exit Sub
                 ElseIf result = Windows.Forms.DialogResult.No Then
-                    NewModel()
+                    NewModel(False)
                     Exit Sub
                 ElseIf result = Windows.Forms.DialogResult.Yes Then
                     SaveCurrentFile()
@@ -384,6 +394,21 @@ Partial Public Class FrmMain
         End If
 
         ModelAndAnalysis.AnalysisModel.FinalizeModification()
+        ' FinalizeModification shows nothing itself: a model it cannot analyse (no element, or a
+        ' mechanism) leaves Analyzed False and is reported here, and the model view is shown.
+        If Not ModelAndAnalysis.AnalysisModel.Analyzed Then
+            AppState.ResultKind = AppState.ResultKind2.None
+            MessageBox.Show("The model cannot be analysed: it has no element, or it is a mechanism (check the supports and hinges).", AppState.ProgramTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Else
+            ' Each diagram gets the scale a fit to the whole model gives it (as Zoom extents does
+            ' for the diagram shown), so it can be read when it is first shown.
+            AppState.Scale.Scales.AxialScale = ViewRenderer.GetInitialView(PbxDrawing, AppState.Scale, AppState.ResultKind2.AxialForce).Scales.AxialScale
+            AppState.Scale.Scales.ShearScale = ViewRenderer.GetInitialView(PbxDrawing, AppState.Scale, AppState.ResultKind2.ShearForce).Scales.ShearScale
+            AppState.Scale.Scales.MomentScale = ViewRenderer.GetInitialView(PbxDrawing, AppState.Scale, AppState.ResultKind2.BendingMoment).Scales.MomentScale
+            AppState.Scale.Scales.DeflectionScale = ViewRenderer.GetInitialView(PbxDrawing, AppState.Scale, AppState.ResultKind2.Deflection).Scales.DeflectionScale
+        End If
+        SetToolStripItems()
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
     Private Sub SetViewModeZero(ByVal sender As System.Object, ByVal e As System.EventArgs)
         AppState.ResultKind = AppState.ResultKind2.None
@@ -447,7 +472,13 @@ Partial Public Class FrmMain
         SaveModel(nome)
     End Sub
     Private Sub OpenWebsite(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        System.Diagnostics.Process.Start(ResourceStrings.Lookup(-418965956))
+        ' Without a program that opens the address (or with an address it cannot open), Start
+        ' throws; that is told to the user rather than ending the program.
+        Try
+            System.Diagnostics.Process.Start(ResourceStrings.Lookup(-418965956))
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, AppState.ProgramTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
     Private Sub ShowDDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
         My.Forms.UserRegistration.ShowDialog()
@@ -474,6 +505,11 @@ Partial Public Class FrmMain
         Else
             LblSnapToNode.ForeColor = SystemColors.InactiveCaption
         End If
+        ' The View menu's check marks show the same four settings.
+        MnuShowAxes.Checked = AppSettings.Current2.DrawGeneral_ShowAxes
+        MnuShowGrid.Checked = AppSettings.Current2.DrawGeneral_ShowGrid
+        MnuSnapMode.Checked = AppSettings.Current2.DrawGeneral_SnapModeOption
+        MnuSnapToNode.Checked = AppSettings.Current2.DrawGeneral_SnapToNodeOption
 
         LblUnits.Text = ResourceStrings.Lookup(-418968034) & ModelAndAnalysis.AnalysisModel.Units.UnitSystemName()
 
@@ -511,8 +547,8 @@ Partial Public Class FrmMain
     End Sub
 
     ''' <summary>
-    ''' The label and check mark are set to the inverse of the current setting, and the setting
-    ''' itself is not changed here.
+    ''' The label and check mark are set to the inverse of the current setting, then the setting
+    ''' follows the check mark, the settings panel shows it and the drawing is redrawn.
     ''' </summary>
     Private Sub UpdateAxesMenuItem(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If AppSettings.Current2.DrawGeneral_ShowAxes Then
@@ -522,6 +558,9 @@ Partial Public Class FrmMain
             LblAxes.ForeColor = SystemColors.ControlText
             MnuShowAxes.Checked = True
         End If
+        AppSettings.Current2.DrawGeneral_ShowAxes = MnuShowAxes.Checked
+        ApplySettingsToControls(1)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
     Private Sub UpdateGridMenuItem(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If AppSettings.Current2.DrawGeneral_ShowGrid Then
@@ -531,6 +570,9 @@ Partial Public Class FrmMain
             LblGrid.ForeColor = SystemColors.ControlText
             MnuShowGrid.Checked = True
         End If
+        AppSettings.Current2.DrawGeneral_ShowGrid = MnuShowGrid.Checked
+        ApplySettingsToControls(1)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
     Private Sub UpdateSnapModeMenuItem(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If AppSettings.Current2.DrawGeneral_SnapModeOption Then
@@ -540,6 +582,9 @@ Partial Public Class FrmMain
             LblSnapMode.ForeColor = SystemColors.ControlText
             MnuSnapMode.Checked = True
         End If
+        AppSettings.Current2.DrawGeneral_SnapModeOption = MnuSnapMode.Checked
+        ApplySettingsToControls(1)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
     Private Sub UpdateSnapToNodeMenuItem(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If AppSettings.Current2.DrawGeneral_SnapToNodeOption Then
@@ -549,6 +594,9 @@ Partial Public Class FrmMain
             LblSnapToNode.ForeColor = SystemColors.ControlText
             MnuSnapToNode.Checked = True
         End If
+        AppSettings.Current2.DrawGeneral_SnapToNodeOption = MnuSnapToNode.Checked
+        ApplySettingsToControls(1)
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
     Private Sub ShowUDialogAgain(ByVal sender As System.Object, ByVal e As System.EventArgs)
         SaveCurrentFile()
@@ -580,6 +628,56 @@ Partial Public Class FrmMain
                 AnalysisController.ShowMessage(LblMessages, ResourceStrings.Lookup(-418965667), AnalysisController.MessageKind.Error, 4)
             End If
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the current view (scale and offsets) as the newest row of AppState.vals, the rows
+    ''' UndoLastStep takes back one by one. A view equal to the newest row is not kept twice; when
+    ''' all 100 rows are used, the oldest view is dropped.
+    ''' </summary>
+    Private Sub StoreViewForUndo()
+        If AppState.vals Is Nothing Then ReDim AppState.vals(99, 2)
+        If AppState.countundo > 0 AndAlso AppState.vals(AppState.countundo - 1, 0) = AppState.Scale.View.Scale AndAlso
+           AppState.vals(AppState.countundo - 1, 1) = AppState.Scale.View.OffsetX AndAlso AppState.vals(AppState.countundo - 1, 2) = AppState.Scale.View.OffsetY Then Exit Sub
+        If AppState.countundo > AppState.vals.GetUpperBound(0) Then
+            ' The rows are stored one after the other, so moving the array by one row drops row 0.
+            Array.Copy(AppState.vals, 3, AppState.vals, 0, AppState.vals.Length - 3)
+            AppState.countundo -= 1
+        End If
+        AppState.vals(AppState.countundo, 0) = AppState.Scale.View.Scale
+        AppState.vals(AppState.countundo, 1) = AppState.Scale.View.OffsetX
+        AppState.vals(AppState.countundo, 2) = AppState.Scale.View.OffsetY
+        AppState.countundo += 1
+        BTTOOL_UNDO.Enabled = True
+    End Sub
+    ''' <summary>
+    ''' Joined to the canvas' MouseWheel and MouseDown ahead of the canvas handlers: the wheel
+    ''' zooms, and a middle press, or a left press in the pan or zoom-window mode, pans or fits the
+    ''' view, so the view before it is kept for UndoLastStep.
+    ''' </summary>
+    Private Sub OnCanvasViewChanging(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If e.Delta <> 0 OrElse e.Button = MouseButtons.Middle OrElse (e.Button = MouseButtons.Left AndAlso
+           (AppState.SelectionMode = AppState.DrawMode.ZoomMode OrElse AppState.SelectionMode = AppState.DrawMode.ZoomWindowMode)) Then
+            StoreViewForUndo()
+        End If
+    End Sub
+    Private Sub StartZoomWindow(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' The canvas mouse handlers draw the window while the left button is held and fit the
+        ' view to it when it is let go.
+        AppState.SelectionMode = AppState.DrawMode.ZoomWindowMode
+        PbxDrawing.Cursor = System.Windows.Forms.Cursors.Cross
+    End Sub
+    Private Sub StartPan(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' In this mode a drag with the left button moves the view, as the middle button always does.
+        AppState.SelectionMode = AppState.DrawMode.ZoomMode
+        PbxDrawing.Cursor = System.Windows.Forms.Cursors.SizeAll
+    End Sub
+    Private Sub ShowAboutBox(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        My.Forms.frmAbout.ShowDialog()
+    End Sub
+    ''' <summary>The units label of the status strip opens the units dialog.</summary>
+    Private Sub ShowUnitsDialog(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LblUnits.Click
+        My.Forms.FrmUnits.ShowDialog()
     End Sub
 
 End Class

@@ -38,11 +38,12 @@ Partial Public Class FrmMain
 
 #Region "File Operations"
 
-    Private Sub SaveModel(strFileName As String)
+    Private Sub SaveModel(strFileName As String, Optional askToSave As Boolean = True)
 
         ' Unsaved changes are offered for saving before the current model is replaced. Returning
         ' False here (Cancel or a failed save) leaves the current model untouched.
-        If CheckSaveAllOKToProceed() Then
+        ' A caller that has already asked passes askToSave False, so the question is not put twice.
+        If Not askToSave OrElse CheckSaveAllOKToProceed() Then
 
             ' The model is snapshotted before loading so a failed load can restore the previous
             ' model in place of leaving a partial one.
@@ -51,7 +52,8 @@ Partial Public Class FrmMain
 
                 PrepareForNewFileOpenFile()
 
-                ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
+                ' The opened model is fitted to the drawing, as a version 1 file is inside LoadModel.
+                ViewRenderer.AnimateView(PbxDrawing, AppState.Scale, False, True, AppState.ResultKind)
             Else
                 ModelAndAnalysis.CurrentModel = ModelAndAnalysis.DeepCopy(Of ModelAndAnalysis.ModelStructure)(AppState.PreviousModel)
                 ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
@@ -153,9 +155,9 @@ Partial Public Class FrmMain
     ''' Here we will create a new file.
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub NewModel()
+    Private Sub NewModel(Optional askToSave As Boolean = True)
 
-        If CheckSaveAllOKToProceed() Then
+        If Not askToSave OrElse CheckSaveAllOKToProceed() Then
 
             'reset all default settings
             ModelAndAnalysis.CurrentModel.DefaultMaterial = 0

@@ -30,9 +30,12 @@ Partial Class FrmMain
     Friend WithEvents MnuShowGrid As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuSnapMode As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuSnapToNode As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuViewPreviousView As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuViewRefresh As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuViewLeftPanel As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuViewMessages As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuResults As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuResultsAnalyse As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuResultsTable As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuResultsColorBar As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuHelp As System.Windows.Forms.ToolStripMenuItem
@@ -180,9 +183,14 @@ Partial Class FrmMain
         Me.MnuShowGrid = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuSnapMode = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuSnapToNode = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuViewPreviousView = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuViewRefresh = New System.Windows.Forms.ToolStripMenuItem()
+        Me._zoomWindowMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me._aboutMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuViewLeftPanel = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuViewMessages = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuResults = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuResultsAnalyse = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuResultsTable = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuResultsColorBar = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuHelp = New System.Windows.Forms.ToolStripMenuItem()
@@ -200,6 +208,9 @@ Partial Class FrmMain
         Me.BtnZoomOut = New System.Windows.Forms.ToolStripButton()
         Me.BtnZoomExtents = New System.Windows.Forms.ToolStripButton()
         Me.BTTOOL_UNDO = New System.Windows.Forms.ToolStripButton()
+        Me._zoomWindowButton = New System.Windows.Forms.ToolStripButton()
+        Me._panButton = New System.Windows.Forms.ToolStripButton()
+        Me._runAnalysisButton = New System.Windows.Forms.ToolStripButton()
         Me.BtnSelect = New System.Windows.Forms.ToolStripButton()
         Me.BtnAddNode = New System.Windows.Forms.ToolStripButton()
         Me.cmdAddMembers = New System.Windows.Forms.ToolStripButton()
@@ -354,10 +365,10 @@ Partial Class FrmMain
         Me.MnuEditAssignProperties.Name = "MnuEditAssignProperties"
         Me.MnuEditAssignProperties.Text = "&Assign properties..."
         Me.MnuEditCleanModel.Name = "MnuEditCleanModel"
-        Me.MnuEditCleanModel.Text = "C&lean model"
+        Me.MnuEditCleanModel.Text = "C&lean model and analyse"
         Me.MnuEditDeleteAll.Name = "MnuEditDeleteAll"
         Me.MnuEditDeleteAll.Text = "&Delete all"
-        Me.MnuView.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuViewZoomIn, Me.MnuViewZoomOut, Me.MnuViewZoomExtents, New System.Windows.Forms.ToolStripSeparator(), Me.MnuShowAxes, Me.MnuShowGrid, Me.MnuSnapMode, Me.MnuSnapToNode, New System.Windows.Forms.ToolStripSeparator(), Me.MnuViewLeftPanel, Me.MnuViewMessages})
+        Me.MnuView.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuViewZoomIn, Me.MnuViewZoomOut, Me.MnuViewZoomExtents, Me._zoomWindowMenuItem, Me.MnuViewPreviousView, Me.MnuViewRefresh, New System.Windows.Forms.ToolStripSeparator(), Me.MnuShowAxes, Me.MnuShowGrid, Me.MnuSnapMode, Me.MnuSnapToNode, New System.Windows.Forms.ToolStripSeparator(), Me.MnuViewLeftPanel, Me.MnuViewMessages})
         Me.MnuView.Name = "MnuView"
         Me.MnuView.Text = "&View"
         Me.MnuViewZoomIn.Name = "MnuViewZoomIn"
@@ -366,6 +377,13 @@ Partial Class FrmMain
         Me.MnuViewZoomOut.Text = "Zoom &out"
         Me.MnuViewZoomExtents.Name = "MnuViewZoomExtents"
         Me.MnuViewZoomExtents.Text = "Zoom &extents"
+        Me._zoomWindowMenuItem.Name = "MnuViewZoomWindow"
+        Me._zoomWindowMenuItem.Text = "Zoom &window"
+        Me.MnuViewPreviousView.Name = "MnuViewPreviousView"
+        Me.MnuViewPreviousView.Text = "&Previous view"
+        Me.MnuViewRefresh.Name = "MnuViewRefresh"
+        Me.MnuViewRefresh.Text = "Re&fresh"
+        Me.MnuViewRefresh.ShortcutKeys = System.Windows.Forms.Keys.F5
         Me.MnuShowAxes.Name = "MnuShowAxes"
         Me.MnuShowAxes.Text = "Show a&xes"
         Me.MnuShowGrid.Name = "MnuShowGrid"
@@ -378,14 +396,16 @@ Partial Class FrmMain
         Me.MnuViewLeftPanel.Text = "Side &panel"
         Me.MnuViewMessages.Name = "MnuViewMessages"
         Me.MnuViewMessages.Text = "&Messages..."
-        Me.MnuResults.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuResultsTable, Me.MnuResultsColorBar})
+        Me.MnuResults.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuResultsAnalyse, New System.Windows.Forms.ToolStripSeparator(), Me.MnuResultsTable, Me.MnuResultsColorBar})
         Me.MnuResults.Name = "MnuResults"
         Me.MnuResults.Text = "&Results"
+        Me.MnuResultsAnalyse.Name = "MnuResultsAnalyse"
+        Me.MnuResultsAnalyse.Text = "&Analyse"
         Me.MnuResultsTable.Name = "MnuResultsTable"
         Me.MnuResultsTable.Text = "Results &tables..."
         Me.MnuResultsColorBar.Name = "MnuResultsColorBar"
         Me.MnuResultsColorBar.Text = "&Colour bar..."
-        Me.MnuHelp.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuHelpContents, Me.MnuHelpExamples, Me.MnuHelpWebsite, New System.Windows.Forms.ToolStripSeparator(), Me.MnuHelpRegister})
+        Me.MnuHelp.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuHelpContents, Me.MnuHelpExamples, Me.MnuHelpWebsite, New System.Windows.Forms.ToolStripSeparator(), Me.MnuHelpRegister, Me._aboutMenuItem})
         Me.MnuHelp.Name = "MnuHelp"
         Me.MnuHelp.Text = "&Help"
         Me.MnuHelpContents.Name = "MnuHelpContents"
@@ -396,11 +416,13 @@ Partial Class FrmMain
         Me.MnuHelpWebsite.Text = "&Website"
         Me.MnuHelpRegister.Name = "MnuHelpRegister"
         Me.MnuHelpRegister.Text = "&Registration..."
+        Me._aboutMenuItem.Name = "MnuHelpAbout"
+        Me._aboutMenuItem.Text = "&About..."
 
         '
         'ToolStripMain
         '
-        Me.ToolStripMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BtnNew, Me.BtnOpen, Me.BtnSave, New System.Windows.Forms.ToolStripSeparator(), Me.BtnUndo, Me.BtnRedo, New System.Windows.Forms.ToolStripSeparator(), Me.BtnZoomIn, Me.BtnZoomOut, Me.BtnZoomExtents, Me.BTTOOL_UNDO, Me.BtnSelect, New System.Windows.Forms.ToolStripSeparator(), Me.BtnAddNode, Me.cmdAddMembers, Me.BtnAddSupport, New System.Windows.Forms.ToolStripSeparator(), Me.cmdAddNodes, Me.cmdAddSupports, Me.cmdAddMemberLoads, New System.Windows.Forms.ToolStripSeparator(), Me.BtnViewModel, Me.cmdComputeAndShowreactions, Me.cmdAnalysisSummary, Me.cmdLoadCombinationsAnalysisSummary, Me.cmdEndShearsAllLoads, Me.cmdEndBMsAllLoads, Me.cmdPrintJRA, Me.BtnColorBar, New System.Windows.Forms.ToolStripSeparator(), Me.BtnShowHideLeftPanel, Me.cmdDeActivateNode, Me.cmdAddJointLoads, Me.cmdModifyNodes, Me.cmdActivateMembers, Me.cmdShowDispatSelectedNodeMonitor, Me.cmdPrintJDR, Me.cmdPrintMPZM, Me.cmdPrintStabilityAnalysisSummary, Me.cmdEndStressesAllLoads, Me.cmdResultsExtra, Me.cmdPreviousLoadCase, Me.cmdNextLoadCase})
+        Me.ToolStripMain.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BtnNew, Me.BtnOpen, Me.BtnSave, New System.Windows.Forms.ToolStripSeparator(), Me.BtnUndo, Me.BtnRedo, New System.Windows.Forms.ToolStripSeparator(), Me.BtnZoomIn, Me.BtnZoomOut, Me.BtnZoomExtents, Me._zoomWindowButton, Me._panButton, Me.BTTOOL_UNDO, Me.BtnSelect, New System.Windows.Forms.ToolStripSeparator(), Me.BtnAddNode, Me.cmdAddMembers, Me.BtnAddSupport, New System.Windows.Forms.ToolStripSeparator(), Me.cmdAddNodes, Me.cmdAddSupports, Me.cmdAddMemberLoads, New System.Windows.Forms.ToolStripSeparator(), Me._runAnalysisButton, Me.BtnViewModel, Me.cmdComputeAndShowreactions, Me.cmdAnalysisSummary, Me.cmdLoadCombinationsAnalysisSummary, Me.cmdEndShearsAllLoads, Me.cmdEndBMsAllLoads, Me.cmdPrintJRA, Me.BtnColorBar, New System.Windows.Forms.ToolStripSeparator(), Me.BtnShowHideLeftPanel, Me.cmdDeActivateNode, Me.cmdAddJointLoads, Me.cmdModifyNodes, Me.cmdActivateMembers, Me.cmdShowDispatSelectedNodeMonitor, Me.cmdPrintJDR, Me.cmdPrintMPZM, Me.cmdPrintStabilityAnalysisSummary, Me.cmdEndStressesAllLoads, Me.cmdResultsExtra, Me.cmdPreviousLoadCase, Me.cmdNextLoadCase})
         Me.ToolStripMain.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
         Me.ToolStripMain.Location = New System.Drawing.Point(0, 24)
         Me.ToolStripMain.Name = "ToolStripMain"
@@ -414,6 +436,8 @@ Partial Class FrmMain
         SetToolButton(Me.BtnZoomIn, "BtnZoomIn", "Zoom in")
         SetToolButton(Me.BtnZoomOut, "BtnZoomOut", "Zoom out")
         SetToolButton(Me.BtnZoomExtents, "BtnZoomExtents", "Extents")
+        SetToolButton(Me._zoomWindowButton, "BtnZoomWindow", "Window")
+        SetToolButton(Me._panButton, "BtnPan", "Pan")
         SetToolButton(Me.BTTOOL_UNDO, "BTTOOL_UNDO", "Previous view")
         Me.BTTOOL_UNDO.Enabled = False
         SetToolButton(Me.BtnSelect, "BtnSelect", "Select")
@@ -423,6 +447,7 @@ Partial Class FrmMain
         SetToolButton(Me.cmdAddNodes, "cmdAddNodes", "Elements...")
         SetToolButton(Me.cmdAddSupports, "cmdAddSupports", "Supports...")
         SetToolButton(Me.cmdAddMemberLoads, "cmdAddMemberLoads", "Loads...")
+        SetToolButton(Me._runAnalysisButton, "BtnAnalyse", "Analyse")
         SetToolButton(Me.BtnViewModel, "BtnViewModel", "Model")
         SetToolButton(Me.cmdComputeAndShowreactions, "cmdComputeAndShowreactions", "N")
         SetToolButton(Me.cmdAnalysisSummary, "cmdAnalysisSummary", "V")
@@ -672,18 +697,23 @@ Partial Class FrmMain
         AddHandler Me.MnuViewZoomIn.Click, AddressOf InvokeHmCommand
         AddHandler Me.MnuViewZoomOut.Click, AddressOf InvokeHnCommand
         AddHandler Me.MnuViewZoomExtents.Click, AddressOf RefreshDrawingView
+        AddHandler Me._zoomWindowMenuItem.Click, AddressOf StartZoomWindow
+        AddHandler Me.MnuViewPreviousView.Click, AddressOf UndoLastStep
+        AddHandler Me.MnuViewRefresh.Click, AddressOf RedrawDrawingArea
         AddHandler Me.MnuShowAxes.Click, AddressOf UpdateAxesMenuItem
         AddHandler Me.MnuShowGrid.Click, AddressOf UpdateGridMenuItem
         AddHandler Me.MnuSnapMode.Click, AddressOf UpdateSnapModeMenuItem
         AddHandler Me.MnuSnapToNode.Click, AddressOf UpdateSnapToNodeMenuItem
         AddHandler Me.MnuViewLeftPanel.Click, AddressOf ToggleSecondaryPanel
         AddHandler Me.MnuViewMessages.Click, AddressOf ShowJDialog
+        AddHandler Me.MnuResultsAnalyse.Click, AddressOf CleanupInvalidEntities
         AddHandler Me.MnuResultsTable.Click, AddressOf ShowQDialog
         AddHandler Me.MnuResultsColorBar.Click, AddressOf ShowVDialog
         AddHandler Me.MnuHelpContents.Click, AddressOf ShowHelpContents
         AddHandler Me.MnuHelpExamples.Click, AddressOf OpenApplicationFolder
         AddHandler Me.MnuHelpWebsite.Click, AddressOf OpenWebsite
         AddHandler Me.MnuHelpRegister.Click, AddressOf ShowDDialog
+        AddHandler Me._aboutMenuItem.Click, AddressOf ShowAboutBox
 
         AddHandler Me.BtnNew.Click, AddressOf OpenMainDialogWithSavePrompt
         AddHandler Me.BtnOpen.Click, AddressOf OpenTertiaryDialogWithSavePrompt
@@ -694,6 +724,9 @@ Partial Class FrmMain
         AddHandler Me.BtnZoomOut.Click, AddressOf InvokeHnCommand
         AddHandler Me.BtnZoomExtents.Click, AddressOf RefreshDrawingView
         AddHandler Me.BTTOOL_UNDO.Click, AddressOf UndoLastStep
+        AddHandler Me._zoomWindowButton.Click, AddressOf StartZoomWindow
+        AddHandler Me._panButton.Click, AddressOf StartPan
+        AddHandler Me._runAnalysisButton.Click, AddressOf CleanupInvalidEntities
         AddHandler Me.BtnSelect.Click, AddressOf ResetCursorMode
         AddHandler Me.BtnAddNode.Click, AddressOf ToggleModeOneTool
         AddHandler Me.cmdAddMembers.Click, AddressOf ToggleModeTwoTool
@@ -720,6 +753,9 @@ Partial Class FrmMain
 
         AddHandler Me.PbxDrawing.MouseEnter, AddressOf OnCanvasEnter
         AddHandler Me.PbxDrawing.MouseLeave, AddressOf OnCanvasLeave
+        ' OnCanvasViewChanging is joined first, so it keeps the view before the canvas handlers change it.
+        AddHandler Me.PbxDrawing.MouseWheel, AddressOf OnCanvasViewChanging
+        AddHandler Me.PbxDrawing.MouseDown, AddressOf OnCanvasViewChanging
         AddHandler Me.PbxDrawing.MouseWheel, AddressOf OnCanvasMouseMove
         AddHandler Me.PbxDrawing.MouseDown, AddressOf OnCanvasMouseDown
         AddHandler Me.PbxDrawing.MouseUp, AddressOf OnCanvasMouseUp
