@@ -53,17 +53,17 @@ Module AppState
         EndForces = SupportReactions
     End Enum
 
-    ''' <summary>The mouse tool on the drawing.</summary>
+    ''' <summary>The mouse tool on the drawing; selecting is the state with no tool.</summary>
     Public Enum DrawMode
         None
-        Selecting
+        SelectMode
         AddingNode
         AddingElement
         AddingSupport
         ZoomMode
         ZoomWindowMode
         Normal = None
-        SelectMode = Selecting
+        Selecting = None
         DrawingMode = None
         ZoomWindow = ZoomWindowMode
     End Enum

@@ -108,6 +108,16 @@ Partial Public Class FrmMain
         _mouseDownX = e.X
         _mouseDownY = e.Y
         Dim stringNumberToDisplay As String
+        ' A press gives the drawing the focus, which brings it the wheel under Mono, selects the
+        ' node or element under the pointer (set by OnCanvasPointerMove), and places a move or
+        ' copy picked in the canvas menu.
+        PbxDrawing.Focus()
+        If _hasSelectedNode Then AppState.SelectedNode = _selectedIndex
+        If _hasElementForces Then AppState.SelectedElement = _currentStep
+        If e.Button = Windows.Forms.MouseButtons.Left AndAlso _pendingMoveCopy IsNot Nothing Then
+            PlaceMoveOrCopy(_rotationAngle, _worldCursorY)
+            Exit Sub
+        End If
 
         If e.Button = Windows.Forms.MouseButtons.Middle Then
             ' A middle double-click calls AnimateView; a single middle press only starts a pan.
@@ -117,6 +127,7 @@ Partial Public Class FrmMain
         End If
 
         If e.Button = Windows.Forms.MouseButtons.Middle OrElse (e.Button = Windows.Forms.MouseButtons.Left AndAlso AppState.SelectionMode = AppState.DrawMode.ZoomMode) Then
+            _cursorBeforePan = PbxDrawing.Cursor
             PbxDrawing.Cursor = New Cursor(Me.GetType(), "ZoomCursor.ico")
         End If
 
@@ -148,14 +159,14 @@ Partial Public Class FrmMain
                 SupportEditSupport.Visible = False
             End If
             NodeMove.Text = "Move " & stringNumberToDisplay
-            NodeCopy.Text = "Move " & stringNumberToDisplay & "..."
+            NodeCopy.Text = "Copy " & stringNumberToDisplay & "..."
             NodeRotate.Text = "Rotate " & stringNumberToDisplay
             NodeDelete.Text = "Delete " & stringNumberToDisplay
             If (ModelAndAnalysis.CurrentModel.IsNodeConstrained(CLng(_selectedIndex)) OrElse ModelAndAnalysis.CurrentModel.HasSpring(CLng(_selectedIndex))) Then
                 SupportDeleteSupport.Text = "Delete " & stringNumberToDisplay & "..."
                 SupportEditSupport.Text = "Edit " & stringNumberToDisplay
             Else
-                SupportDeleteSupport.Text = "Delete Support" & stringNumberToDisplay
+                SupportDeleteSupport.Text = "Delete Support " & stringNumberToDisplay
             End If
         Else
             NodeMove.Visible = False
@@ -187,7 +198,7 @@ Partial Public Class FrmMain
                 Hinge_Release_Displacement2.Visible = False
             End If
             BarMove.Text = "Move " & stringNumberToDisplay
-            BarCopy.Text = "Move " & stringNumberToDisplay & "..."
+            BarCopy.Text = "Copy " & stringNumberToDisplay & "..."
             BarRotate.Text = "Rotate " & stringNumberToDisplay
             BarDivide.Text = "Divide " & stringNumberToDisplay
             BarDelete.Text = "Delete " & stringNumberToDisplay
@@ -195,7 +206,7 @@ Partial Public Class FrmMain
                 Hinge_Release_Displacement.Text = "Delete " & stringNumberToDisplay & "..."
                 Hinge_Release_Displacement2.Text = "Edit " & stringNumberToDisplay
             Else
-                Hinge_Release_Displacement.Text = "Hinge..." & stringNumberToDisplay
+                Hinge_Release_Displacement.Text = "Hinge " & stringNumberToDisplay & "..."
             End If
         Else
             BarMove.Visible = False
@@ -207,6 +218,10 @@ Partial Public Class FrmMain
             Hinge_Release_Displacement2.Visible = False
         End If
 
+
+        ' The node and element commands that are always in the drawing menu follow the items above.
+        For Each item As ToolStripItem In {MnuCtxNodeProperties, MnuCtxNodalLoad, MnuCtxClearNodalLoad} : item.Available = NodeDelete.Available : Next
+        For Each item As ToolStripItem In {MnuCtxElementProperties, MnuCtxFlipElement, MnuCtxElementalLoad, MnuCtxClearElementalLoad} : item.Available = BarDelete.Available : Next
 
         ' The numbering item needs both a node and an element selected.
         If ((_hasSelectedNode = True AndAlso _hasElementForces = True) AndAlso (AppState.SelectionMode = AppState.DrawMode.DrawingMode) AndAlso (AppState.ResultKind = AppState.ResultKind2.None)) Then
@@ -239,10 +254,10 @@ Partial Public Class FrmMain
             ' currentx and Currenty are set only when snap is on and are read only in the snap
             ' branch below.
             If AppSettings.Current2().DrawGeneral_SnapModeOption Then
-                currentx = SnapToGrid(realX)
-                Currenty = SnapToGrid(realY)
+                currentx = SnapToSnapSize(realX)
+                Currenty = SnapToSnapSize(realY)
             End If
-            If e.Button = Windows.Forms.MouseButtons.Left AndAlso AppState.SelectionMode = AppState.DrawMode.DrawingMode AndAlso AppState.ResultKind = AppState.ResultKind2.None Then
+            If e.Button = Windows.Forms.MouseButtons.Left AndAlso AppState.SelectionMode = AppState.DrawMode.AddingElement AndAlso AppState.ResultKind = AppState.ResultKind2.None Then
                 ' While results exist, a drawing click asks first; no bar is started on this
                 ' click.
                 If ModelAndAnalysis.CurrentModel.Analyzed = True AndAlso AppState.m_bEscaped = False Then
@@ -291,6 +306,17 @@ Partial Public Class FrmMain
                 End If
                 PbxDrawing.Invalidate()
             End If
+            ' The node tool adds a node where no node is, snapped as above; the support tool steps
+            ' the restraint of the node under the pointer.
+            If e.Button = Windows.Forms.MouseButtons.Left AndAlso AppState.SelectionMode = AppState.DrawMode.AddingNode AndAlso AppState.ResultKind = AppState.ResultKind2.None AndAlso Not _hasSelectedNode Then
+                ModelAndAnalysis.CurrentModel.AddNode(If(AppSettings.Current2().DrawGeneral_SnapModeOption, currentx, realX), If(AppSettings.Current2().DrawGeneral_SnapModeOption, Currenty, realY))
+                ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
+                AnalysisController.ClearResults()
+            End If
+            If e.Button = Windows.Forms.MouseButtons.Left AndAlso AppState.SelectionMode = AppState.DrawMode.AddingSupport AndAlso AppState.ResultKind = AppState.ResultKind2.None AndAlso _hasSelectedNode Then
+                CycleNodeConstraint(sender, e)
+                AnalysisController.ClearResults()
+            End If
         End If
         SetToolStripItems()
     End Sub
@@ -303,6 +329,9 @@ Partial Public Class FrmMain
         Dim scrY As Integer = e.Y
         Dim realX As Double = GraphDrawing.ToAxisValue(scrX, AppState.Scale.View)
         Dim realY As Double = GraphDrawing.ToAxisValueWithOffset(scrY, AppState.Scale.View, PbxDrawing.Height)
+        ' The end of a pan puts back the cursor that the press replaced.
+        If _cursorBeforePan IsNot Nothing Then PbxDrawing.Cursor = _cursorBeforePan
+        _cursorBeforePan = Nothing
 
 
         ' _isModelDirty is set by a left press in window-zoom mode and marks that a zoom window is
@@ -323,15 +352,15 @@ Partial Public Class FrmMain
                 PEndRealWorld.X = GraphDrawing.ToAxisValue(_cursorPoint.X, AppState.Scale.View)
                 PEndRealWorld.Y = GraphDrawing.ToAxisValueWithOffset(_cursorPoint.Y, AppState.Scale.View, PbxDrawing.Height)
 
-                ViewRenderer.FitViewToPoints(PbxDrawing, AppState.Scale, PStartRealWorld, PEndRealWorld, AppState.ResultKind2.None, False, True)
+                ViewRenderer.FitViewToPoints(PbxDrawing, AppState.Scale, PStartRealWorld, PEndRealWorld, AppState.ResultKind, False, True)
                 Exit Sub
             End If
         End If
 
 
         If AppSettings.Current2().DrawGeneral_SnapModeOption Then
-            nex = SnapToGrid(realX)
-            Ney = SnapToGrid(realY)
+            nex = SnapToSnapSize(realX)
+            Ney = SnapToSnapSize(realY)
             ' The snapped screen position is kept for the next press, which uses it as the anchor
             ' when snap is on.
             _mouseDownY2 = CInt(GraphDrawing.ToAxisLong(nex, AppState.Scale.View))
@@ -341,8 +370,8 @@ Partial Public Class FrmMain
         ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
 
         If e.Button = Windows.Forms.MouseButtons.Left Then  ' If LeftButton pressed...
-            ' Drawing ends with no bar when the press created its own start node, or when the
-            ' release is on the node the press started from.
+            ' Drawing ends with no bar when the press created its own start node and the pointer
+            ' never left it, or when the release is on the node the press started from.
             If _hasDimensionEnd OrElse (_mouseDownX2 = _selectedIndex) Then
                 _isDimensioning = False
             End If
@@ -353,7 +382,7 @@ Partial Public Class FrmMain
                 ' With no material, Yes adds a default one and makes it number 1, No opens the
                 ' material form, and Cancel stops drawing.
                 If _isDimensioning AndAlso ModelAndAnalysis.CurrentModel.NumMATERIALS = 0 Then
-                    Dim ResultMaterial As DialogResult = ShowSaveUnitsPrompt()
+                    Dim ResultMaterial As DialogResult = MessageBox.Show("There is no material. Do you want to add a default one (steel)? No opens the materials editor.", AppState.ProgramTitle, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                     Const eda As Double = 210 ' Default E
                     Const rhoa As Double = 7850 ' Default Rho
                     If ResultMaterial = Windows.Forms.DialogResult.Yes Then
@@ -379,7 +408,7 @@ Partial Public Class FrmMain
 
                 ' Same pattern for sections; Cancel stops drawing.
                 If _isDimensioning AndAlso ModelAndAnalysis.CurrentModel.NumSECTIONS = 0 Then
-                    Dim ResultSection As DialogResult = ShowUnitsChangePrompt()
+                    Dim ResultSection As DialogResult = MessageBox.Show("There is no section. Do you want to add a default one (IPE 200)? No opens the sections editor.", AppState.ProgramTitle, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                     If ResultSection = Windows.Forms.DialogResult.Yes Then
                         Dim AN As Double = 28.5
                         Dim Is2N As Double = 1943
@@ -392,7 +421,7 @@ Partial Public Class FrmMain
                     End If
 
                     If ResultSection = Windows.Forms.DialogResult.No Then
-                        My.Forms.FrmAddMaterialProperty.ShowDialog()
+                        My.Forms.FrmSectionsEditor.ShowDialog()
                     End If
                     If ResultSection = Windows.Forms.DialogResult.Cancel Then
                         _isDimensioning = False
@@ -456,9 +485,201 @@ Partial Public Class FrmMain
 
                 ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
                 SetToolStripItems()
+                SetStatusBarItems()
             End If
         End If
     End Sub
+
+    ''' <summary>The cursor a pan press replaced with the zoom cursor; its release puts it back.</summary>
+    Private _cursorBeforePan As Cursor
+    ''' <summary>
+    ''' The Move or Copy item of the drawing menu waiting for the left press that places it, and
+    ''' the node (node items) or element (bar items) it acts on.
+    ''' </summary>
+    Private _pendingMoveCopy As ToolStripMenuItem
+    Private _pendingNumber As Integer
+
+    ''' <summary>
+    ''' Pointer moves on the drawing. A middle drag pans. Otherwise the pointer is kept for the
+    ''' zoom window, the node and the element under it become the active ones (highlighted by
+    ''' PaintCanvas and described in the info panel), and the snapped point is kept for the snap
+    ''' marker, the rubber band of a bar being drawn and a pending move or copy.
+    ''' </summary>
+    Private Sub OnCanvasPointerMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles PbxDrawing.MouseMove
+        _cursorPoint = e.Location
+        ' The wheel zooms while the pointer is on the drawing, also in a window that was never
+        ' activated (under X with no window manager Mono raises no Activated, so OnCanvasEnter
+        ' does not set this).
+        _canvasHovered = True
+        If e.Button = Windows.Forms.MouseButtons.Middle OrElse (e.Button = Windows.Forms.MouseButtons.Left AndAlso AppState.SelectionMode = AppState.DrawMode.ZoomMode) Then
+            ' The press stored offset + pointer, so the pressed point stays under the pointer.
+            AppState.Scale.View.OffsetX = _dragStartX - e.X
+            AppState.Scale.View.OffsetY = _dragStartY - e.Y
+            ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
+            Exit Sub
+        End If
+        Dim model As ModelAndAnalysis.ModelStructure = ModelAndAnalysis.CurrentModel
+        Dim pointer As New MathGeometry.TwoDPoint(GraphDrawing.ToAxisValue(e.X, AppState.Scale.View), GraphDrawing.ToAxisValueWithOffset(e.Y, AppState.Scale.View, PbxDrawing.Height))
+        ' Tolerances in model units: a node within 10 pixels with snap to node on (3 without), an
+        ' element within 5 pixels of its line and between its ends.
+        Dim pixel As Double = 1 / AppState.Scale.View.Scale
+        _selectedIndex = CInt(model.FindNodeAt(pointer, If(AppSettings.Current2().DrawGeneral_SnapToNodeOption, 10, 3) * pixel))
+        _hasSelectedNode = _selectedIndex > 0
+        _currentStep = 0
+        For i As Integer = CInt(model.NumELEMENTS) To 1 Step -1
+            Dim endI As New MathGeometry.TwoDPoint(model.Node(CInt(model.Element(i - 1).NodeI) - 1).X.GivenValue, model.Node(CInt(model.Element(i - 1).NodeI) - 1).Y.GivenValue)
+            Dim endJ As New MathGeometry.TwoDPoint(model.Node(CInt(model.Element(i - 1).NodeJ) - 1).X.GivenValue, model.Node(CInt(model.Element(i - 1).NodeJ) - 1).Y.GivenValue)
+            If MathGeometry.DistancePointToLine2D(endI, endJ, pointer) <= 5 * pixel AndAlso MathGeometry.Distance2D(pointer, endI) + MathGeometry.Distance2D(pointer, endJ) <= MathGeometry.Distance2D(endI, endJ) + 10 * pixel Then _currentStep = i
+        Next
+        _hasElementForces = _currentStep > 0
+
+        ' The point a press would use: the node under the pointer, else the grid point with snap
+        ' on, else the pointer itself.
+        If _hasSelectedNode Then
+            _rotationAngle = model.Node(_selectedIndex - 1).X.GivenValue
+            _worldCursorY = model.Node(_selectedIndex - 1).Y.GivenValue
+        ElseIf AppSettings.Current2().DrawGeneral_SnapModeOption Then
+            _rotationAngle = SnapToSnapSize(pointer.X)
+            _worldCursorY = SnapToSnapSize(pointer.Y)
+        Else
+            _rotationAngle = pointer.X
+            _worldCursorY = pointer.Y
+        End If
+        _mouseDownY2 = CInt(GraphDrawing.ToAxisLong(_rotationAngle, AppState.Scale.View))
+        _selectionCount = CInt(GraphDrawing.ToAxisLongWithOffset(_worldCursorY, AppState.Scale.View, PbxDrawing.Height))
+        _dimensionEndX = _mouseDownY2
+        _dimensionEndY = _selectionCount
+        ' A bar started on empty canvas is drawn from its new start node once the pointer leaves it.
+        If _isDimensioning AndAlso _selectedIndex <> _mouseDownX2 Then _hasDimensionEnd = False
+
+        If _hasSelectedNode Then
+            ShowNodeInfo(_selectedIndex)
+        ElseIf _hasElementForces Then
+            ShowElementInfo(_currentStep)
+        Else
+            InfoPanelClear()
+        End If
+        PbxDrawing.Invalidate()
+    End Sub
+
+    ''' <summary>
+    ''' The nearest multiple of the snap size. SnapToGrid gives 0 for every value: its
+    ''' NumericMath.RoundToDigits reads the number back from a format string that is a
+    ''' ResourceStrings token.
+    ''' </summary>
+    Private Function SnapToSnapSize(ByVal value As Double) As Double
+        Return Math.Round(value / CDbl(My.Settings.DrawGeneral_SnapSize)) * CDbl(My.Settings.DrawGeneral_SnapSize)
+    End Function
+
+#End Region
+
+#Region " DRAWING MENU COMMANDS "
+
+    ''' <summary>Move and Copy of a node or an element wait for the left press that places them.</summary>
+    Private Sub OnMoveOrCopyClick(ByVal sender As Object, ByVal e As EventArgs) Handles NodeMove.Click, NodeCopy.Click, BarMove.Click, BarCopy.Click
+        _pendingMoveCopy = DirectCast(sender, ToolStripMenuItem)
+        If sender Is NodeMove OrElse sender Is NodeCopy Then
+            _pendingNumber = _selectedIndex
+            AnalysisController.ShowMessage(LblMessages, "Click the new place of node " & ModelAndAnalysis.FormatNodeLabel(_pendingNumber) & ".", AnalysisController.MessageKind.Information, 6)
+        Else
+            _pendingNumber = _currentStep
+            AnalysisController.ShowMessage(LblMessages, "Click the new place of the first node of element " & ModelAndAnalysis.FormatElementLabel(_pendingNumber) & ".", AnalysisController.MessageKind.Information, 6)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Moves or copies the pending node or element by the step that brings the node (the first
+    ''' node of the element) to x, y. A copied node takes the supports, springs and load of its
+    ''' original; a copied element joins nodes already at its new ends.
+    ''' </summary>
+    Private Sub PlaceMoveOrCopy(ByVal x As Double, ByVal y As Double)
+        Dim model As ModelAndAnalysis.ModelStructure = ModelAndAnalysis.CurrentModel
+        Dim ends() As Long = {_pendingNumber}
+        If _pendingMoveCopy Is BarMove OrElse _pendingMoveCopy Is BarCopy Then ends = {model.Element(_pendingNumber - 1).NodeI, model.Element(_pendingNumber - 1).NodeJ}
+        Dim dx As Double = x - model.Node(CInt(ends(0)) - 1).X.GivenValue
+        Dim dy As Double = y - model.Node(CInt(ends(0)) - 1).Y.GivenValue
+        For k As Integer = 0 To ends.Length - 1
+            Dim n As Integer = CInt(ends(k)) - 1
+            If _pendingMoveCopy Is NodeMove OrElse _pendingMoveCopy Is BarMove Then
+                model.Node(n).X.GivenValue += dx
+                model.Node(n).Y.GivenValue += dy
+            Else
+                ends(k) = model.FindNodeAt(New MathGeometry.TwoDPoint(model.Node(n).X.GivenValue + dx, model.Node(n).Y.GivenValue + dy), 0.000001)
+                If ends(k) = 0 OrElse _pendingMoveCopy Is NodeCopy Then
+                    model.AddNode(model.Node(n).X.GivenValue + dx, model.Node(n).Y.GivenValue + dy)
+                    ends(k) = model.NodeCount()
+                End If
+                If _pendingMoveCopy Is NodeCopy Then
+                    model.Constraint(CInt(ends(k)) - 1) = model.Constraint(n)
+                    model.Spring(CInt(ends(k)) - 1) = model.Spring(n)
+                    model.NodalLoad(CInt(ends(k)) - 1) = model.NodalLoad(n)
+                End If
+            End If
+        Next
+        If _pendingMoveCopy Is BarCopy Then
+            Dim bar As ModelAndAnalysis.ModelStructure.ElementStructure = model.Element(_pendingNumber - 1)
+            model.AddElement(bar.Material, bar.Section, ends(0), ends(1), bar.HingeI, bar.HingeJ)
+        End If
+        _pendingMoveCopy = Nothing
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
+        AnalysisController.ClearResults()
+    End Sub
+
+    ''' <summary>Takes the supports and springs off the node.</summary>
+    Private Sub OnDeleteSupportClick(ByVal sender As Object, ByVal e As EventArgs) Handles SupportDeleteSupport.Click
+        ModelAndAnalysis.CurrentModel.Constraint(_selectedIndex - 1) = Nothing
+        ModelAndAnalysis.CurrentModel.Spring(_selectedIndex - 1) = Nothing
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
+        AnalysisController.ClearResults()
+    End Sub
+
+    ''' <summary>Divides the element into the number of equal parts the user gives.</summary>
+    Private Sub OnDivideElementClick(ByVal sender As Object, ByVal e As EventArgs) Handles BarDivide.Click
+        Dim parts As Double = Val(InputBox("Equal parts of element " & ModelAndAnalysis.FormatElementLabel(_currentStep) & ":", AppState.ProgramTitle, "2"))
+        If parts < 2 Then Exit Sub
+        ModelAndAnalysis.CurrentModel.SubdivideElement(_currentStep, CInt(parts))
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
+        AnalysisController.ClearResults()
+    End Sub
+
+    ''' <summary>The hinge items open the hinges of the element.</summary>
+    Private Sub OnHingeClick(ByVal sender As Object, ByVal e As EventArgs) Handles Hinge_Release_Displacement.Click, Hinge_Release_Displacement2.Click
+        AppState.SelectedElement = _currentStep
+        My.Forms.FrmDeleteHingeEnd.ElementNumber = _currentStep
+        My.Forms.FrmDeleteHingeEnd.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' Gives the node, then the element, the number the user types: the node or element that had
+    ''' that number takes the old one. An empty or unknown number leaves the numbering as it is.
+    ''' </summary>
+    Private Sub OnNumberingClick(ByVal sender As Object, ByVal e As EventArgs) Handles NumberingChange.Click
+        Dim model As ModelAndAnalysis.ModelStructure = ModelAndAnalysis.CurrentModel
+        Dim a As Integer = _selectedIndex
+        Dim b As Integer = CInt(Val(InputBox("New number of node " & a & ":", AppState.ProgramTitle, CStr(a))))
+        If b >= 1 AndAlso b <= model.NodeCount() AndAlso b <> a Then
+            SwapItems(model.Node, a, b) : SwapItems(model.Constraint, a, b) : SwapItems(model.Spring, a, b) : SwapItems(model.NodalLoad, a, b)
+            For i As Integer = 0 To CInt(model.NumELEMENTS) - 1
+                If model.Element(i).NodeI = a Then model.Element(i).NodeI = b Else If model.Element(i).NodeI = b Then model.Element(i).NodeI = a
+                If model.Element(i).NodeJ = a Then model.Element(i).NodeJ = b Else If model.Element(i).NodeJ = b Then model.Element(i).NodeJ = a
+            Next
+        End If
+        a = _currentStep
+        b = CInt(Val(InputBox("New number of element " & a & ":", AppState.ProgramTitle, CStr(a))))
+        If b >= 1 AndAlso b <= model.NumELEMENTS AndAlso b <> a Then
+            SwapItems(model.Element, a, b) : SwapItems(model.ElementalLoad, a, b)
+        End If
+        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
+        AnalysisController.ClearResults()
+    End Sub
+
+    ''' <summary>Swaps items a and b (1-based) of a model array.</summary>
+    Private Shared Sub SwapItems(Of T)(ByVal items() As T, ByVal a As Integer, ByVal b As Integer)
+        Dim item As T = items(a - 1)
+        items(a - 1) = items(b - 1)
+        items(b - 1) = item
+    End Sub
+
 #End Region
 
 #Region " MENU DISPLAY PANEL CHECK SUB "

@@ -62,7 +62,7 @@ Partial Public Class FrmMain
 
 
             'DRAWS ACTIVE NODE
-            If _hasSelectedNode AndAlso AppState.DrawMode.Normal = AppState.SelectionMode AndAlso AppState.ResultKind2.None = AppState.ResultKind Then
+            If _hasSelectedNode AndAlso AppState.DrawMode.ZoomWindow <> AppState.SelectionMode AndAlso AppState.ResultKind2.None = AppState.ResultKind Then
                 objPenActiveNode = New Pen(AppSettings.Current2.ColorsGUI_ActiveNode, 3)
                 objBrushActiveNodeText = New SolidBrush(AppSettings.Current2.ColorsGUI_ActiveNode)
                 ' Alpha 60 keeps the filled disc translucent, so the node drawn in the buffer
@@ -83,7 +83,7 @@ Partial Public Class FrmMain
             End If
 
             'DRAWS SNAPMODE 1
-            If AppSettings.Current2.DrawGeneral_SnapModeOption AndAlso Not _hasSelectedNode AndAlso AppState.ResultKind2.None = AppState.ResultKind AndAlso AppState.DrawMode.Normal = AppState.SelectionMode Then
+            If AppSettings.Current2.DrawGeneral_SnapModeOption AndAlso Not _hasSelectedNode AndAlso AppState.ResultKind2.None = AppState.ResultKind AndAlso (AppState.DrawMode.AddingNode = AppState.SelectionMode OrElse AppState.DrawMode.AddingElement = AppState.SelectionMode) Then
                 _snapPen.Color = AppSettings.Current2.ColorsGUI_SnapRectangle
                 ' The 12 by 12 square is offset by 6 on each axis, so it is centred on the stored
                 ' point.
@@ -269,7 +269,7 @@ Partial Public Class FrmMain
 
 
             'DRAWS ACTIVE ELEMENT WHEN IS SELECTED
-            If _hasElementForces AndAlso AppState.DrawMode.Normal = AppState.SelectionMode Then
+            If _hasElementForces AndAlso AppState.DrawMode.ZoomWindow <> AppState.SelectionMode Then
                 ' _currentStep is a 1-based element number, and NodeI and NodeJ are 1-based node
                 ' numbers, hence the -1 in each lookup.
                 Dim nodeA As Long = ModelAndAnalysis.CurrentModel.Element(_currentStep - 1).NodeI
