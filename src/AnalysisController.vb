@@ -23,6 +23,7 @@ Module AnalysisController
         If target Is Nothing Then Return
         target.Text = text
         target.ForeColor = KindColor(kind)
+        target.Visible = True
         Dim clock As Timer = Nothing
         If Not _clearTimers.TryGetValue(target, clock) Then
             clock = New Timer

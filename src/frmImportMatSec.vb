@@ -178,10 +178,12 @@ Public Class frmImportMatSec
 
             MsgBox(sRETURN, MsgBoxStyle.Information, AppState.ProgramTitle)
 
-            Dispose()
+            ' Close (FormClosing disposes the form): a modal form disposed from its own handler
+            ' without closing leaves its owner window disabled under Mono.
+            Close()
 
         Else
-            Dispose()
+            Close()
         End If
     End Sub
 

@@ -532,7 +532,9 @@ Public Class frmSectionPropertiesCalculator
         My.Forms.FrmSectionsEditor.txt_I.Text = DataGridView1.Rows(3).Cells(2).Value
         ' The form is disposed right after the values are written, so nothing may touch its
         ' controls later.
-        Me.Dispose()
+        ' Close (FormClosing disposes the form), not Dispose: under Mono a modal form disposed
+        ' without closing leaves its owner disabled.
+        Me.Close()
     End Sub
 
     Private Sub Apply2_Click(sender As Object, e As EventArgs) Handles lblMinus1.Click
@@ -544,7 +546,7 @@ Public Class frmSectionPropertiesCalculator
         ' This button writes row 4 into txt_I, where the Plot button writes row 3.
         My.Forms.FrmSectionsEditor.txt_A.Text = DataGridView1.Rows(2).Cells(2).Value
         My.Forms.FrmSectionsEditor.txt_I.Text = DataGridView1.Rows(4).Cells(2).Value
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub NNumericUpDown2_ValueChanged(sender As Object, e As EventArgs) Handles NNumericUpDown2.ValueChanged
