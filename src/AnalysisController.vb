@@ -69,9 +69,16 @@ Module AnalysisController
         AppState.History(AppState.HistoryIndex) = DeepCopy(CurrentModel)
     End Sub
 
+    ''' <summary>Starts the undo history afresh at the current model (a new or opened model).</summary>
+    Public Sub ResetHistory()
+        AppState.History = {}
+        AppState.HistoryIndex = -1
+        CaptureModelAction()
+    End Sub
+
     ''' <summary>After a model edit: the results no longer hold, the drawing shows the model.</summary>
     Public Sub ClearResults()
-        CurrentModel.Analyzed = False
+        CurrentModel.ClearResults()
         AppState.ResultKind = AppState.ResultKind2.Model
         My.Forms.FrmMain.SetToolStripItems()
     End Sub

@@ -133,6 +133,7 @@ Partial Public Class FrmMain
         AnalysisController.ClearMessages()
 
         ' Undo is enabled only when AppState.History holds a step before the current one.
+        AnalysisController.ResetHistory()
         If AppState.HistoryIndex <= 0 Then
             BtnUndo.Enabled = False
         Else

@@ -95,6 +95,11 @@ Partial Module ModelAndAnalysis
             KffMAT = StiffnessMATRearranged.Submatrix(1, 1, nf, nf)
             KsfMAT = StiffnessMATRearranged.Submatrix(nf + 1, 1, NumDOFs, nf)
             PartitionDisplacements()
+            ' A rotation that no member end holds (every end at its node hinged) has no stiffness and,
+            ' unloaded, no effect on the frame: it is held at 0 rather than taken for a mechanism.
+            For i = 0 To CInt(nf) - 1
+                If KffMAT.Item(i, i) = 0 AndAlso UnknownDisplacementsVEC.Item(i, 0) = 0 AndAlso DofDirection(CLng(DOFsRearrangedOrderVEC.Item(i, 0))) = 3 Then KffMAT.Item(i, i) = 1
+            Next
             ' A mechanism makes Kff singular, but round-off seldom leaves the exact zero pivot at
             ' which Solve stops. Eliminating Kff in order, a free DOF whose pivot falls to 1e-12 of
             ' its own stiffness or below is held by nothing: the frame is a mechanism.

@@ -42,20 +42,11 @@ Partial Module ModelAndAnalysis
         MomentOfInertiaZZ = MomentOfInertia
         CSectI_J = MomentOfInertia
         Tensile_LoadFXi = DistributedLoad
-        Forces = Force
         Reactive_Forces_FR = Force
-        Moments = Moment
         Reactive_Moments_MR = Moment
         Angles = Angle
         dDistance_Locations_x = Length1
-        Displacements = Displacement
-        Rotations = Rotation
-        CExtePLength = Volume
         CMass = Mass
-        epForce = Displacement
-        epMoment = Rotation
-        epDisplacement = Force
-        epRotation = Moment
     End Enum
 
 End Module

@@ -827,6 +827,7 @@ Skip:
 
                         Else
                             ' Any other version 3 text is not read, so the load fails.
+                            MsgBox(ResourceStrings.Lookup(-418953922), MsgBoxStyle.Critical, AppState.ProgramTitle)
                             Return False
                         End If
 
@@ -1467,6 +1468,7 @@ Skip:
                             Return False
                         Else
                             ' An older 4.x text is not read either.
+                            MsgBox(ResourceStrings.Lookup(-418953922), MsgBoxStyle.Critical, AppState.ProgramTitle)
                             Return False
                         End If
 

@@ -151,4 +151,22 @@ Public Class AnalysisTests
         Assert.False(m.Analyzed)
     End Sub
 
+    <Fact>
+    Public Sub TrussOfPinnedBarsIsNoMechanism()
+        ' Every bar end is hinged, so no node's rotation is held, yet the triangle stands:
+        ' the top load of 10 kN goes half to each support.
+        Dim m = NewModel(0, 0, 4, 0, 2, 3)
+        m.AddElement(1, 1, 1, 2, True, True)
+        m.AddElement(1, 1, 2, 3, True, True)
+        m.AddElement(1, 1, 3, 1, True, True)
+        m.Constraint(0).DXCon = True
+        m.Constraint(0).DYCon = True
+        m.Constraint(1).DYCon = True
+        m.SetNodalLoad(3, 0, -10, 0)
+        Assert.True(AnalysisModel.FinalizeModification())
+        Assert.Equal(5000, m.RESULTSConstraintSpringReactionsMAT.Item(0, 1), 6)
+        Assert.Equal(5000, m.RESULTSConstraintSpringReactionsMAT.Item(1, 1), 6)
+        AssertBalanced(m)
+    End Sub
+
 End Class

@@ -127,6 +127,7 @@ Public Class ResultsFormTests
             f.Show()
             Application.DoEvents()
             f.TabControl4.SelectedTab = f.TabPage12
+            AppSettings.Current2.Results_PictSize = 600
             f.TextBox29.Text = "1500"
             f.ValidateChildren()
             Assert.True(f.ErrorInTxt)

@@ -77,9 +77,8 @@ Friend Module DialogLayout
     ''' </summary>
     Friend Sub AfterModelEdit()
         AnalysisController.CaptureModelAction()
-        ViewRenderer.RenderToPictureBox(My.Forms.FrmMain.PbxDrawing, AppState.Scale, AppState.ResultKind)
         AnalysisController.ClearResults()
-        My.Forms.FrmMain.SetToolStripItems()
+        AnalysisController.RefreshResults()
     End Sub
 
 End Module
