@@ -396,8 +396,7 @@ Partial Public Class FrmMain
 
     ''' <summary>
     ''' Only sizes taken in the Normal state are kept, so closing while maximized still stores
-    ''' the last normal size. ResizeEnd fires only after a resize, so _canvasSize stays
-    ''' Size.Empty until one happens in Normal state, and OnFormClosing writes that value.
+    ''' the last normal size; until a resize, _canvasSize holds the size the form was loaded with.
     ''' </summary>
     Private Sub OnResizeSaveSize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
 
@@ -541,6 +540,7 @@ Partial Public Class FrmMain
             Case Keys.Escape
                 ' ESCAPE FROM ANY CURRENT ACTION
                 AppState.SelectionMode = DrawMode.None
+                _pendingMoveCopy = Nothing
                 PbxDrawing.Cursor = Cursors.Cross
                 e.Handled = True
 

@@ -51,7 +51,6 @@ Partial Public Class FrmMain
 
             ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         End If
-        ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         PbxDrawing.Cursor = currentCursor
     End Sub
 

@@ -350,6 +350,7 @@ Partial Public Class FrmMain
         Me.checkBoxResultsFBD = NewSettingsCheckBox(page, "checkBoxResultsFBD", "Free body diagram")
         Me.TextBox_ResultsDRPPictSize = NewSettingsTextBox(page, ResourceStrings.Lookup(-418962836), "Picture size (pixels)")
         Me.Button_ResultsDefaults = NewSettingsButton(page, "Button_ResultsDefaults", "Defaults")
+        AddHandler Button_ResultsDefaults.Click, AddressOf RestoreSettingsGroupSeven
         AddHandler RadioButton_ResultsElementLocalForcesAsDiagrams.CheckedChanged, AddressOf OnElementLocalForcesAsDiagramsChanged
         AddHandler RadioButton_ResultsReportUseColors.CheckedChanged, AddressOf OnAnalysisReportUseColorsChanged
         For Each box As CheckBox In New CheckBox() {checkBoxResultsModel, checkBoxResultsDisplacements, checkBoxResultsElemForces,

@@ -82,7 +82,7 @@ Public Class frmSectionPropertiesCalculator
     End Sub
 
     Private Sub btnOk_Click(sender As Object, e As EventArgs) Handles btnOk.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub NToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles NToolStripMenuItem1.Click
