@@ -25,9 +25,11 @@ Partial Public Class FrmUnits
         If Not ReadUnitsIfChanged() Then
             SaveDecimalSettings()
             My.Forms.FrmMain.SetStatusBarItems()        ' Put units labels on status bar
-            ' Cleared before Dispose so that the Closing handler does not click OK a second time.
+            ' Cleared before Close so that the Closing handler does not click OK a second time.
+            ' Close, not Dispose (FormClosed disposes the form): under Mono a modal form disposed
+            ' without closing leaves its owner disabled.
             _initializing = False
-            Me.Dispose()
+            Me.Close()
             AppState.UnitsConfirmed = True
             Exit Sub
         End If
@@ -52,9 +54,9 @@ Partial Public Class FrmUnits
             SaveDecimalSettings()
             My.Forms.FrmMain.SetStatusBarItems()
             AppState.UnitsConfirmed = True
-            ' Cleared before Dispose for the same reason as the early exit above.
+            ' Cleared before Close for the same reason as the early exit above.
             _initializing = False
-            Me.Dispose()              ' Quits the current version of units page
+            Me.Close()              ' Quits the current version of units page
             Exit Sub
 
         End If
@@ -196,7 +198,7 @@ Partial Public Class FrmUnits
 
 
         My.Forms.FrmMain.SetStatusBarItems()
-        ' Cleared before Dispose so that Closing does not trigger OK again.
+        ' Cleared before Close so that Closing does not trigger OK again.
         _initializing = False
         ' The redraw follows any coordinate unit difference, whether the answer was Yes or No.
         If doChangeCoords Then
@@ -205,7 +207,7 @@ Partial Public Class FrmUnits
             ViewRenderer.AnimateView(My.Forms.FrmMain.PbxDrawing, AppState.Scale, False, True, AppState.ResultKind)
             ViewRenderer.RenderToPictureBox(My.Forms.FrmMain.PbxDrawing, AppState.Scale, AppState.ResultKind)
         End If
-        Me.Dispose()
+        Me.Close()
 
     End Sub
 

@@ -18,7 +18,7 @@ Public Class MainWindowTests
     End Sub
 
     ''' <summary>The main window with the example loaded into an empty model (so no save question is asked).</summary>
-    Private Shared Function MainWithExample() As FrmMain
+    Friend Shared Function MainWithExample() As FrmMain
         Assert.True(File.Exists(ExamplePath), ExamplePath)
         CurrentModel = New ModelStructure
         CurrentModel.Reset()

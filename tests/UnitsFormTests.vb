@@ -67,4 +67,42 @@ Public Class UnitsFormTests
         Assert.Equal(0.00001943 / Inch ^ 4, m.Section(0).I.GivenValue, 6)
     End Sub
 
+    ''' <summary>
+    ''' Apply in the dialog as the units label opens it (ShowDialog over the shown main window, the
+    ''' example with no units): the dialog goes, the main window takes input again and the model keeps
+    ''' its values in the chosen units. A timer plays the user; the main window's Load reports the test
+    ''' runner's own file as no model, and the timer closes that message too.
+    ''' </summary>
+    <Fact>
+    Public Sub ApplyLeavesTheMainWindowEnabled()
+        Dim applied As Boolean
+        Dim clock As New Timer With {.Interval = 100}
+        AddHandler clock.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+                                       Dim units = TryCast(f, FrmUnits)
+                                       If units Is Nothing Then
+                                           f.DialogResult = DialogResult.OK
+                                       ElseIf Not applied Then
+                                           applied = True
+                                           units.Radio_el_bottom_left.Checked = True
+                                           units.BeginInvoke(New MethodInvoker(AddressOf units.btn_UnitApply.PerformClick))
+                                       End If
+                                   Next
+                               End Sub
+        clock.Start()
+        Dim main As FrmMain = Global.PelsaNex.My.MyProject.Forms.FrmMain
+        Try
+            main.Show()
+            MainWindowTests.MainWithExample()
+            main.LblUnits.PerformClick()
+            Assert.True(applied)
+            Assert.True(main.Enabled)
+            Assert.True(CurrentModel.Units = ImperialUnits)
+            Assert.Equal(4.0, CurrentModel.Node(1).Y.GivenValue)
+        Finally
+            clock.Stop()
+            main.Hide()
+        End Try
+    End Sub
+
 End Class
