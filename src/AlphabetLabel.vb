@@ -51,7 +51,7 @@ Module AlphabetLabel
         Return " [" & unitName & "]"
     End Function
 
-    ''' <summary>Appends text to the report in the given font, colours and alignment, then a line break when newLine is set.</summary>
+    ''' <summary>Appends text to the report in the given font, colours and alignment, on a new line when newLine is set.</summary>
     Public Sub AddTextToRichTextBox(ByVal rtb As RichTextBox, ByVal text As String, ByVal font As Font, ByVal fore As Color, ByVal back As Color, ByVal align As HorizontalAlignment, ByVal newLine As Boolean)
         rtb.SelectionStart = rtb.TextLength
         rtb.SelectionLength = 0
@@ -59,7 +59,7 @@ Module AlphabetLabel
         rtb.SelectionColor = fore
         rtb.SelectionBackColor = back
         rtb.SelectionAlignment = align
-        rtb.AppendText(If(newLine, text & vbLf, text))
+        rtb.AppendText(If(newLine, vbLf & text, text))
     End Sub
 
 End Module

@@ -103,6 +103,9 @@ Public Class ResultsFormTests
             Assert.Contains(Shown(-6000.0 * 8 / (3 * EI) * 1000, CurrentModel.Decimals.Displacement), report)
             Assert.Contains(Shown(12, CurrentModel.Decimals.Moment), report)
             Assert.DoesNotContain("NY_j", report)
+            ' A row's label and its values share one line: node 2 and its sag in the displacements.
+            Assert.Contains(report.Split(ChrW(10)), Function(line) line.TrimStart().StartsWith(FormatNodeLabel(2) & " ") AndAlso
+                                line.Contains(Shown(-6000.0 * 8 / (3 * EI) * 1000, CurrentModel.Decimals.Displacement)))
 
             ' Unticking the reactions and rebuilding leaves that table out.
             f.TabControl4.SelectedTab = f.TabPage12
