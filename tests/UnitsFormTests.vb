@@ -91,6 +91,8 @@ Public Class UnitsFormTests
                                End Sub
         clock.Start()
         Dim main As FrmMain = Global.PelsaNex.My.MyProject.Forms.FrmMain
+        ' The program starts with an empty model.
+        CurrentModel = New ModelStructure
         Try
             main.Show()
             MainWindowTests.MainWithExample()
