@@ -77,6 +77,30 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub NodeDialogActsOnATypedNodeNumberAfterApply()
+        MainWindowTests.MainWithExample()
+        AppState.SelectedNode = 1
+        Using f As New FrmNodeProperties
+            f.Show()
+            ' Numbers typed into the box: node 2 gets a load, Apply; node 3 shows its own values and gets a spring, OK.
+            f.NudNode.Text = "2"
+            f.TxtFY.Text = "-5"
+            f.BtnApply.PerformClick()
+            f.NudNode.Text = "3"
+            Assert.Equal("6", f.TxtX.Text)
+            Assert.Equal("0", f.TxtFX.Text)
+            f.TxtKX.Text = "5000"
+            f.BtnOk.PerformClick()
+        End Using
+        Assert.Equal(10.0, CurrentModel.NodalLoad(1).FX.GivenValue)
+        Assert.Equal(-5.0, CurrentModel.NodalLoad(1).FY.GivenValue)
+        Assert.Equal(0.0, CurrentModel.Spring(1).KXStif.GivenValue)
+        Assert.Equal(5000.0, CurrentModel.Spring(2).KXStif.GivenValue)
+        Assert.Equal(0.0, CurrentModel.NodalLoad(2).FX.GivenValue)
+        Assert.Equal(6.0, CurrentModel.Node(2).X.GivenValue)
+    End Sub
+
+    <Fact>
     Public Sub ElementLoadDialogWritesTheDistributedLoad()
         MakeTwoNodeModel()
         AppState.SelectedElement = 1
