@@ -50,6 +50,11 @@ Friend Module DialogLayout
     Friend Function AddNumber(ByVal owner As Control, ByVal caption As String, ByVal row As Integer) As NumericUpDown
         owner.Controls.Add(New Label With {.Text = caption, .AutoSize = True, .Left = 12, .Top = 15 + row * RowHeight})
         Dim picker As New NumericUpDown With {.Left = 150, .Top = 12 + row * RowHeight, .Width = 70, .Minimum = 1, .Maximum = 1}
+        ' A number typed into the picker counts at once: Mono does not always take typed text into Value.
+        AddHandler picker.TextChanged, Sub()
+                                           Dim n As Integer = CInt(Val(picker.Text))
+                                           If n >= picker.Minimum AndAlso n <= picker.Maximum Then picker.Value = n
+                                       End Sub
         owner.Controls.Add(picker)
         Return picker
     End Function

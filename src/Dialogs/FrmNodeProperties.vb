@@ -100,12 +100,6 @@ Public Class FrmNodeProperties
         If CInt(NudNode.Value) <> NodeNumber Then LoadNode(CInt(NudNode.Value))
     End Sub
 
-    ''' <summary>A node number typed into the box counts at once: Mono does not always take a typed number into Value.</summary>
-    Private Sub OnNodeTyped(ByVal sender As Object, ByVal e As EventArgs) Handles NudNode.TextChanged
-        Dim n As Integer = CInt(Val(NudNode.Text))
-        If n >= NudNode.Minimum AndAlso n <= NudNode.Maximum Then NudNode.Value = n
-    End Sub
-
     Private Sub OnApplyClick(ByVal sender As Object, ByVal e As EventArgs) Handles BtnApply.Click
         If ApplyChanges() Then DialogLayout.AfterModelEdit()
     End Sub
