@@ -16,7 +16,7 @@ Module ModelFileIO
     ''' this format, or any exception occurs.
     ''' </summary>
     Public Function LoadModel(ByVal model As PelsaNex.ModelAndAnalysis.ModelStructure, ByRef diagram As AppState.DiagramState,
-                              ByVal logResult As Boolean, ByVal fileName As String, ByVal keepFilePath As Boolean, ByVal initialDirectory As String) As Boolean
+                              ByVal logResult As Boolean, ByRef fileName As String, ByVal keepFilePath As Boolean, ByVal initialDirectory As String) As Boolean
         Dim textLine As String
         Dim fields() As String
         Dim minorVersion As String

@@ -24,7 +24,7 @@ Public Class frmImportMatSec
     Private Sub OkButton_Click(sender As Object, e As EventArgs) Handles OkButton.Click
         Dim bRETURN As Boolean
         Dim sRETURN As String = String.Empty
-        ' Empty, so LoadModel asks for the file to import.
+        ' Empty, so LoadModel asks for the file to import; it hands back the name of the file read.
         Dim btFILE As String = String.Empty
         Dim stFILE As New ModelStructure
         Dim iTMP As Integer
@@ -175,6 +175,11 @@ Public Class frmImportMatSec
                 sRETURN += "Section count found in file = " & CStr(nSEC) & vbCrLf
                 sRETURN += "Total section Data imported into current model = " & CStr(nSECdup) & vbCrLf
             End If
+
+            ' The main window shows the new materials and sections: its status bar (which also gives
+            ' the model its default material and section) and the tools that need them.
+            My.Forms.FrmMain.SetStatusBarItems()
+            My.Forms.FrmMain.SetToolStripItems()
 
             MsgBox(sRETURN, MsgBoxStyle.Information, AppState.ProgramTitle)
 

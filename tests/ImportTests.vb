@@ -131,6 +131,27 @@ Public Class ImportTests
     End Sub
 
     <Fact>
+    Public Sub ImportIntoANewModelEnablesTheMainWindowTools()
+        Dim file As String = WriteModelFile()
+        Try
+            UnitConversion.InitializeTables()
+            CurrentModel = New ModelStructure
+            CurrentModel.Reset()
+            Dim main As FrmMain = Global.PelsaNex.My.MyProject.Forms.FrmMain
+            main.SetToolStripItems()
+            Assert.False(main.cmdAddMembers.Enabled)
+            Import(file, True)
+            ' The Element tool and Elements... are enabled at once, with material 1 and section 1 as defaults.
+            Assert.True(main.cmdAddMembers.Enabled)
+            Assert.True(main.cmdAddNodes.Enabled)
+            Assert.Equal(1L, CurrentModel.DefaultMaterial)
+            Assert.Equal(1L, CurrentModel.DefaultSection)
+        Finally
+            Directory.Delete(Path.GetDirectoryName(file), True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CalculatorRectangleFillsTheSectionsEditor()
         Dim editor As FrmSectionsEditor = Global.PelsaNex.My.MyProject.Forms.FrmSectionsEditor
         editor.txt_A.Text = String.Empty
