@@ -76,9 +76,10 @@ Module AnalysisController
         CaptureModelAction()
     End Sub
 
-    ''' <summary>After a model edit: the results no longer hold, the drawing shows the model.</summary>
+    ''' <summary>After a model edit: the results no longer hold, the edit becomes a step of the undo history, the drawing shows the model.</summary>
     Public Sub ClearResults()
         CurrentModel.ClearResults()
+        CaptureModelAction()
         AppState.ResultKind = AppState.ResultKind2.Model
         My.Forms.FrmMain.SetToolStripItems()
     End Sub

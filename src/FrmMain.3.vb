@@ -294,6 +294,8 @@ Partial Public Class FrmMain
 
         Dim i, j As Integer
         Dim RedElem As Boolean = False
+        ' The elements and nodes before cleaning: a clean that deletes any is a step of the undo history.
+        Dim countBefore As Long = ModelAndAnalysis.AnalysisModel.NumELEMENTS + ModelAndAnalysis.AnalysisModel.NodeCount()
 
         ' This pass only detects a zero-length element and stops at the first one; deletion waits
         ' for the user's OK.
@@ -393,6 +395,7 @@ Partial Public Class FrmMain
             End If
         End If
 
+        If ModelAndAnalysis.AnalysisModel.NumELEMENTS + ModelAndAnalysis.AnalysisModel.NodeCount() <> countBefore Then AnalysisController.CaptureModelAction()
         ModelAndAnalysis.AnalysisModel.FinalizeModification()
         ' FinalizeModification shows nothing itself: a model it cannot analyse (no element, or a
         ' mechanism) leaves Analyzed False and is reported here, and the model view is shown.

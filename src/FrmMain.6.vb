@@ -481,6 +481,7 @@ Partial Public Class FrmMain
 
                 _isDimensioning = False
                 _isModelDirty = False
+                AnalysisController.CaptureModelAction()
 
                 ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
                 SetToolStripItems()

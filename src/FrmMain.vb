@@ -428,6 +428,9 @@ Partial Public Class FrmMain
         Else
             Me.cmdNextLoadCase.Enabled = False
         End If
+        ' Undo needs an earlier step of the model history, and redo a later one.
+        BtnUndo.Enabled = AppState.HistoryIndex >= 1
+        BtnRedo.Enabled = AppState.HistoryIndex < AppState.History.Length - 1
     End Sub
     ''' <summary>
     ''' Shows a notice in the lite version of the software. Calls to it are only compiled into the lite version.

@@ -73,4 +73,39 @@ Public Class CanvasTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A canvas edit is a step of the undo history: the main window's Undo button takes it back, Ctrl+Y
+    ''' brings it again, and the two buttons follow the history.
+    ''' </summary>
+    <Fact>
+    Public Sub UndoAndRedoStepThroughACanvasEdit()
+        UnitConversion.InitializeTables()
+        Dim main = MainWindowTests.MainWithExample()
+        Dim canvas As PictureBox = main.PbxDrawing
+        Assert.False(main.BtnUndo.Enabled)
+        Assert.False(main.BtnRedo.Enabled)
+        Try
+            ' The node tool adds node 5 at (4, 3).
+            AppState.SelectionMode = AppState.DrawMode.AddingNode
+            Click(canvas, CInt(GraphDrawing.ToAxisLong(4, AppState.Scale.View)), CInt(GraphDrawing.ToAxisLongWithOffset(3, AppState.Scale.View, canvas.Height)))
+            Assert.Equal(5L, CurrentModel.NodeCount())
+            Assert.True(main.BtnUndo.Enabled)
+            Assert.False(main.BtnRedo.Enabled)
+
+            main.BtnUndo.PerformClick()
+            Assert.Equal(4L, CurrentModel.NodeCount())
+            Assert.False(main.BtnUndo.Enabled)
+            Assert.True(main.BtnRedo.Enabled)
+
+            ' Ctrl+Y raises the window's KeyDown.
+            GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, New Object() {New KeyEventArgs(Keys.Control Or Keys.Y)})
+            Assert.Equal(5L, CurrentModel.NodeCount())
+            Assert.Equal(3.0, CurrentModel.Node(4).Y.GivenValue)
+            Assert.True(main.BtnUndo.Enabled)
+            Assert.False(main.BtnRedo.Enabled)
+        Finally
+            AppState.SelectionMode = AppState.DrawMode.None
+        End Try
+    End Sub
+
 End Class

@@ -77,11 +77,10 @@ Friend Module DialogLayout
     End Function
 
     ''' <summary>
-    ''' After a dialog changed the model: records the undo step, redraws the main window and
-    ''' clears the results, as the main window's own edit commands do.
+    ''' After a dialog changed the model: clears the results (which records the undo step) and
+    ''' redraws the main window, as the main window's own edit commands do.
     ''' </summary>
     Friend Sub AfterModelEdit()
-        AnalysisController.CaptureModelAction()
         AnalysisController.ClearResults()
         AnalysisController.RefreshResults()
     End Sub
