@@ -13,7 +13,8 @@ Module ModelFileIO
     ''' Fills the model and diagram passed in from a text model file in one of several layouts,
     ''' chosen by the header. Returns True only when the whole read finishes. Returns False when the
     ''' dialog is cancelled, the header is not recognised, a unit is unknown, the file is newer than
-    ''' this format, or any exception occurs.
+    ''' this format, or any exception occurs. An empty fileName is asked for with the open dialog,
+    ''' and the name chosen comes back in it.
     ''' </summary>
     Public Function LoadModel(ByVal model As PelsaNex.ModelAndAnalysis.ModelStructure, ByRef diagram As AppState.DiagramState,
                               ByVal logResult As Boolean, ByRef fileName As String, ByVal keepFilePath As Boolean, ByVal initialDirectory As String) As Boolean
