@@ -88,8 +88,9 @@ Module AnalysisController
         ClearResults()
     End Sub
 
-    ''' <summary>Redraws the main view and updates the commands after the model changed.</summary>
+    ''' <summary>Redraws the main view and updates the commands after the model changed (by an undo or redo too), dropping a move or copy still waiting for its press.</summary>
     Public Sub RefreshResults()
+        My.Forms.FrmMain.CancelPendingMoveCopy()
         If Not CurrentModel.Analyzed Then AppState.ResultKind = AppState.ResultKind2.Model
         ViewRenderer.RenderToPictureBox(My.Forms.FrmMain.PbxDrawing, AppState.Scale, AppState.ResultKind)
         My.Forms.FrmMain.SetToolStripItems()

@@ -122,9 +122,10 @@ Partial Public Class FrmMain
 
         'reset some variables
         AppState.ResultKind = AppState.ResultKind2.None
-        ' Results and any pending drawing mode are cleared so that nothing from the previous model
-        ' is shown or continued on the new one.
+        ' Results, any pending drawing mode and a move or copy waiting for its press are cleared so
+        ' that nothing from the previous model is shown or continued on the new one.
         AppState.SelectionMode = AppState.DrawMode.None
+        CancelPendingMoveCopy()
 
         'reset to initial state
         PbxDrawing.Cursor = Cursors.Cross

@@ -302,6 +302,7 @@ Partial Public Class FrmMain
                         _hasDimensionEnd = True
                     End If
                     ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
+                    AnalysisController.ClearResults()
                 End If
                 PbxDrawing.Invalidate()
             End If
@@ -498,6 +499,11 @@ Partial Public Class FrmMain
     ''' </summary>
     Private _pendingMoveCopy As ToolStripMenuItem
     Private _pendingNumber As Integer
+
+    ''' <summary>Drops a move or copy still waiting for its press, as Escape does; called where the model is replaced.</summary>
+    Friend Sub CancelPendingMoveCopy()
+        _pendingMoveCopy = Nothing
+    End Sub
 
     ''' <summary>
     ''' Pointer moves on the drawing. A middle drag pans. Otherwise the pointer is kept for the

@@ -75,7 +75,8 @@ Public Class CanvasTests
 
     ''' <summary>
     ''' A canvas edit is a step of the undo history: the main window's Undo button takes it back, Ctrl+Y
-    ''' brings it again, and the two buttons follow the history.
+    ''' brings it again, and the two buttons follow the history. Undo drops a move waiting for its
+    ''' press; the start node of a bar is a step of its own.
     ''' </summary>
     <Fact>
     Public Sub UndoAndRedoStepThroughACanvasEdit()
@@ -84,15 +85,24 @@ Public Class CanvasTests
         Dim canvas As PictureBox = main.PbxDrawing
         Assert.False(main.BtnUndo.Enabled)
         Assert.False(main.BtnRedo.Enabled)
+        Dim sx = Function(x As Double) CInt(GraphDrawing.ToAxisLong(x, AppState.Scale.View))
+        Dim sy = Function(y As Double) CInt(GraphDrawing.ToAxisLongWithOffset(y, AppState.Scale.View, canvas.Height))
         Try
             ' The node tool adds node 5 at (4, 3).
             AppState.SelectionMode = AppState.DrawMode.AddingNode
-            Click(canvas, CInt(GraphDrawing.ToAxisLong(4, AppState.Scale.View)), CInt(GraphDrawing.ToAxisLongWithOffset(3, AppState.Scale.View, canvas.Height)))
+            Click(canvas, sx(4), sy(3))
             Assert.Equal(5L, CurrentModel.NodeCount())
             Assert.True(main.BtnUndo.Enabled)
             Assert.False(main.BtnRedo.Enabled)
 
+            ' Move of node 3, picked in the drawing menu, waits for its press; Undo comes first.
+            AppState.SelectionMode = AppState.DrawMode.Selecting
+            Mouse(canvas, "MouseMove", MouseButtons.None, sx(6), sy(4))
+            Mouse(canvas, "MouseDown", MouseButtons.Right, sx(6), sy(4))
+            main.NodeMove.PerformClick()
             main.BtnUndo.PerformClick()
+            Click(canvas, sx(2), sy(1))
+            Assert.Equal(6.0, CurrentModel.Node(2).X.GivenValue)
             Assert.Equal(4L, CurrentModel.NodeCount())
             Assert.False(main.BtnUndo.Enabled)
             Assert.True(main.BtnRedo.Enabled)
@@ -103,6 +113,13 @@ Public Class CanvasTests
             Assert.Equal(3.0, CurrentModel.Node(4).Y.GivenValue)
             Assert.True(main.BtnUndo.Enabled)
             Assert.False(main.BtnRedo.Enabled)
+
+            ' One press of the element tool on empty canvas, no bar: Undo takes away only its node.
+            AppState.SelectionMode = AppState.DrawMode.AddingElement
+            Click(canvas, sx(2), sy(1))
+            Assert.Equal(6L, CurrentModel.NodeCount())
+            main.BtnUndo.PerformClick()
+            Assert.Equal(5L, CurrentModel.NodeCount())
         Finally
             AppState.SelectionMode = AppState.DrawMode.None
         End Try
