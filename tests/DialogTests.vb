@@ -82,6 +82,11 @@ Public Class DialogTests
         AppState.SelectedNode = 1
         Using f As New FrmNodeProperties
             f.Show()
+            ' A number past the last node, typed after another one, ends as the last node, and the fields follow it.
+            f.NudNode.Text = "2"
+            f.NudNode.Text = "12"
+            Assert.Equal("4", f.NudNode.Text)
+            Assert.Equal("6", f.TxtX.Text)
             ' Numbers typed into the box: node 2 gets a load, Apply; node 3 shows its own values and gets a spring, OK.
             f.NudNode.Text = "2"
             f.TxtFY.Text = "-5"

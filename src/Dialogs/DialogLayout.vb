@@ -50,11 +50,14 @@ Friend Module DialogLayout
     Friend Function AddNumber(ByVal owner As Control, ByVal caption As String, ByVal row As Integer) As NumericUpDown
         owner.Controls.Add(New Label With {.Text = caption, .AutoSize = True, .Left = 12, .Top = 15 + row * RowHeight})
         Dim picker As New NumericUpDown With {.Left = 150, .Top = 12 + row * RowHeight, .Width = 70, .Minimum = 1, .Maximum = 1}
-        ' A number typed into the picker counts at once: Mono does not always take typed text into Value.
+        ' A number typed into the picker counts at once, kept within its limits as the box shows it:
+        ' Mono does not always take typed text into Value. A box left empty shows Value again.
         AddHandler picker.TextChanged, Sub()
-                                           Dim n As Integer = CInt(Val(picker.Text))
-                                           If n >= picker.Minimum AndAlso n <= picker.Maximum Then picker.Value = n
+                                           If picker.Text.Trim = String.Empty Then Return
+                                           picker.Value = Math.Max(picker.Minimum, Math.Min(picker.Maximum, CInt(Val(picker.Text))))
+                                           If picker.Text <> CStr(picker.Value) Then picker.Text = CStr(picker.Value)
                                        End Sub
+        AddHandler picker.Leave, Sub() picker.Text = CStr(picker.Value)
         owner.Controls.Add(picker)
         Return picker
     End Function
