@@ -282,7 +282,7 @@ Partial Public Class FrmMain
                     _hasDimensionEnd = False
                 Else
                     ' Starting on empty canvas creates the start node at once; its number becomes
-                    ' the bar's first node.
+                    ' the bar's first node. The node is an undo step of its own.
                     If AppSettings.Current2().DrawGeneral_SnapModeOption Then
                         ' These screen values are the snapped ones stored by the last mouse-up.
                         _anchorScreenX = _mouseDownY2
