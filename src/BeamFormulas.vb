@@ -253,9 +253,10 @@ Module BeamFormulas
         Dim centroid As Object
         Dim xp As Object
 
-        ' When the total axial load is zero, rm3 is taken as 0 and no centroid is computed.
+        ' When the total axial load is zero, no centroid is computed and the linear constant is
+        ' taken directly as startLoadLocal.X * length / 6.
         If startLoadLocal.X + endLoadLocal.X = 0 Then
-            rm3 = 0
+            rm3 = (-(endLoadLocal.X - startLoadLocal.X) / (6 * length) * xc ^ 3 - startLoadLocal.X / 2 * xc ^ 2 + startLoadLocal.X * length / 6 * xc) / axialRigidity
         Else
             centroid = MathGeometry.WeightedMeanObject(startLoadLocal.X, endLoadLocal.X, length)
             xp = MathGeometry.TrapezoidAreaObject(startLoadLocal.X, endLoadLocal.X, length) * (length - centroid) / length

@@ -76,6 +76,20 @@ Public Class AnalysisTests
     End Sub
 
     <Fact>
+    Public Sub AxialLoadOfOppositeEndsSqueezesTheBar()
+        ' 5 kN/m along the bar at node 1 falling to -5 kN/m at node 2: the sum is zero, yet the bar
+        ' shortens, u(x) = -s·(x²/2 - x³/(3L))/EA, so u(1) = -5s/(12EA) on a 4 m bar.
+        Dim m = NewModel(0, 0, 4, 0)
+        m.AddElement(1, 1, 1, 2, False, False)
+        m.Constraint(0).DXCon = True
+        m.Constraint(0).DYCon = True
+        m.Constraint(1).DYCon = True
+        m.SetElementalLoad(1, 5, -5, 0, 0)
+        Assert.True(AnalysisModel.FinalizeModification())
+        Assert.Equal(-5 * 5000.0 / (12 * 210000000000.0 * 0.00285), m.ElementDisplacementAt(1, 1).X, 12)
+    End Sub
+
+    <Fact>
     Public Sub HingeCarriesNoMoment()
         ' A cantilever 1-2 carries, through a hinge at 2, a span 2-3 on a roller at 3 under 4 kN/m.
         Dim m = NewModel(0, 0, 2, 0, 5, 0)
