@@ -364,8 +364,12 @@ Partial Public Class FrmMain
                 Dim yr As Integer = CInt(GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.AnalysisModel.Node(CInt(ren(i - 1) - 1)).Y.GivenValue, AppState.Scale.View, PbxDrawing.Height))
                 ' The 32 pixel circle is offset by half its diameter, 16, so it is centred on the
                 ' node. The fill uses alpha 60 so the node stays visible under it.
-                PbxDrawing.CreateGraphics.FillEllipse(myBrush, xr - 16, yr - 16, 32, 32)
-                PbxDrawing.CreateGraphics.DrawEllipse(blackPen, xr - 16, yr - 16, 32, 32)
+                Using g As Graphics = PbxDrawing.CreateGraphics
+                    g.FillEllipse(myBrush, xr - 16, yr - 16, 32, 32)
+                    g.DrawEllipse(blackPen, xr - 16, yr - 16, 32, 32)
+                End Using
+                myBrush.Dispose()
+                blackPen.Dispose()
             Next
         End If
 
