@@ -24,7 +24,7 @@ Partial Public Class FrmMain
                 ' Val reads the leading number of the reply, and the accepted range is 1 to
                 ' NumSECTIONS because section numbers are 1-based. CLng rounds a fractional reply
                 ' with ties to even, so with three sections "2.5" becomes 2.
-                If Val(response) > 0 AndAlso Val(response) <= ModelAndAnalysis.CurrentModel.NumSECTIONS Then
+                If Val(response) > 0 AndAlso Val(response) <= ModelAndAnalysis.CurrentModel.NumSECTIONS AndAlso CLng(Val(response)) > 0 Then
                     ModelAndAnalysis.CurrentModel.DefaultSection = CLng(Val(response))
                     SetStatusBarItems()
                 Else
