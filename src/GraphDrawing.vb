@@ -260,6 +260,7 @@ Friend Module GraphDrawing
         osavedMatrix.RotateAt(angle_deg, r0)
 
         canvas.Transform = osavedMatrix
+        osavedMatrix.Dispose()
     End Sub
 
     ''' <summary>
@@ -342,6 +343,8 @@ Friend Module GraphDrawing
         ' near-identity transform rather than its earlier one.
         TMatrix.RotateAt(CSng(AngleInDegree), CType(pivot, PointF))
         canvas.Transform = TMatrix
+        path.Dispose()
+        TMatrix.Dispose()
     End Sub
 
     Public Function InvertColor(ByVal OrgColor As Color) As Color
