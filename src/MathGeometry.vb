@@ -595,6 +595,11 @@ Friend Module MathGeometry
     Else
       Inter = SolveLinearSystem2x2(L1.X, L1.Y, L1.Z, L2.X, L2.Y, L2.Z)
     End If
+    ' An axis-parallel segment fixes one coordinate of the point exactly.
+    If L1.Y = 0 Then Inter.X = a1.X
+    If L1.X = 0 Then Inter.Y = a1.Y
+    If L2.Y = 0 Then Inter.X = b1.X
+    If L2.X = 0 Then Inter.Y = b1.Y
     '交点必须在线上
     Dim Loopcase1 As Boolean
     Dim Loopcase2 As Boolean
@@ -657,6 +662,11 @@ Friend Module MathGeometry
     End If
 
     Inter = SolveLinearSystem2x2(L1.X, L1.Y, L1.Z, L2.X, L2.Y, L2.Z)
+    ' An axis-parallel segment fixes one coordinate of the point exactly.
+    If L1.Y = 0 Then Inter.X = a1.X
+    If L1.X = 0 Then Inter.Y = a1.Y
+    If L2.Y = 0 Then Inter.X = b1.X
+    If L2.X = 0 Then Inter.Y = b1.Y
     '交点必须在线上
     If Not ThrowException Then
       Return Inter
