@@ -44,7 +44,7 @@ Module NumericMath
 
     Public Function ProductOfRange(first As Long, last As Long) As Long
         If first > last Then
-            Return 0
+            Return 1
         Else
             Dim result As Long = 1
             For counter As Long = first To last
@@ -305,7 +305,7 @@ ByVal a21 As Double, ByVal a22 As Double) As Double
         value *= Math.Pow(10, -exponent)
         Dim intDigits As Integer = If(value = 0, 0, CInt(Math.Floor(Math.Log(value, 10))) + 1)
         ' Math.Round accepts at most 15 decimals.
-        Dim decimals As Integer = Math.Min(digits - intDigits, 15)
+        Dim decimals As Integer = Math.Max(0, Math.Min(digits - intDigits, 15))
         Dim zeros As String = New String("0"c, decimals)
         If exponent = 0 Then Return String.Format(Convert.ToString(ResourceStrings.Lookup(-419017026)) & zeros & ResourceStrings.Lookup(-419017043), If(valueSign < 0, ResourceStrings.Lookup(-418922036), String.Empty), Math.Round(value, decimals))
         Dim prefixIndex As Integer = CInt(exponent / 3 + 6)
