@@ -258,7 +258,7 @@ Partial Public Class FrmMain
                 End If
 
                 objGraphics.FillRectangle(objSolidBrushSemiTransparent, CSng(CInt(_anchorPoint.X + dblXAlignment * objSizeOfForces.Width + intMoveX)), CSng(CInt(_anchorPoint.Y + dblYAlignment * objSizeOfForces.Height) + intMoveY), objSizeOfForces.Width, CSng(CInt(objSizeOfForces.Height)))
-                objGraphics.DrawString(strPrintCursor, objFontOfFrame3DDResults, _redBrush, CSng(_anchorPoint.X - deltaX / deltaT * 12), CSng(_anchorPoint.Y - deltaY / deltaT * 12), objStringFormatAngle)
+                objGraphics.DrawString(strPrintCursor, objFontOfFrame3DDResults, _redBrush, CSng(_anchorPoint.X + intMoveX), CSng(_anchorPoint.Y + intMoveY), objStringFormatAngle)
 
                 ' The marker is drawn at the anchor and the leader line then joins it to the value
                 ' text point.
@@ -597,6 +597,8 @@ Partial Public Class FrmMain
             AppState.Buffer.Dispose()
             AppState.Canvas.Dispose()
         End If
+        objPenPositions.Dispose()
+        objSolidBrush.Dispose()
     End Sub
 
 End Class
