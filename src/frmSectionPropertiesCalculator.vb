@@ -1,6 +1,7 @@
 Public Class frmSectionPropertiesCalculator
 
     Public JustLoadedForm As Boolean = True
+    Private boldGridFont As Font
     Sub New()
 
         ' This call is required by the Windows Form Designer.
@@ -63,6 +64,13 @@ Public Class frmSectionPropertiesCalculator
 
     Private Sub frmSectionPropertiesCalculator_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Me.Dispose()
+    End Sub
+
+    Private Sub frmSectionPropertiesCalculator_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        If boldGridFont IsNot Nothing Then
+            boldGridFont.Dispose()
+            boldGridFont = Nothing
+        End If
     End Sub
 
     Private Sub NComboBox2_DrawItem(sender As Object, e As DrawItemEventArgs) Handles NComboBox2.DrawItem
@@ -245,7 +253,8 @@ Public Class frmSectionPropertiesCalculator
         ' assignment replaces the array, so indices 9 and 10 are never shown.
         Dim FaceGroundDimensions(8) As Double
         Dim FaceGroundStrings(8) As String
-        Dim strBoldFont As New Font(DefaultFont, FontStyle.Bold)
+        If boldGridFont Is Nothing Then boldGridFont = New Font(DefaultFont, FontStyle.Bold)
+        Dim strBoldFont As Font = boldGridFont
 
         dim1 = Val(NTextBox1.Text)                  'base exterior section
         dim2 = Val(NTextBox2.Text)                  'high exteior section
