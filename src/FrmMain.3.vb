@@ -628,7 +628,7 @@ Partial Public Class FrmMain
         If answer <> String.Empty Then
             ' Val reads the leading number of the text, so "2abc" gives 2. The range check runs
             ' before CLng rounds, so "2.7" passes with three materials and becomes 3.
-            If Val(answer) > 0 AndAlso Val(answer) <= ModelAndAnalysis.AnalysisModel.NumMATERIALS Then
+            If Val(answer) > 0 AndAlso Val(answer) <= ModelAndAnalysis.AnalysisModel.NumMATERIALS AndAlso CLng(Val(answer)) > 0 Then
                 ModelAndAnalysis.AnalysisModel.DefaultMaterial = CLng(Val(answer))
                 SetStatusBarItems()
             Else
