@@ -108,7 +108,7 @@ Partial Public Class FrmMain
                 ' The label shows world-coordinate differences, rounded to the model's coordinate
                 ' decimals. It is placed 7 px past the line end along the line direction. Example:
                 ' a delta of (30,40) gives deltaT 50 and an offset of (4.2, 5.6).
-                objGraphics.DrawString(ResourceStrings.Lookup(-418967061) & NumericMath.FormatFixedDecimals(_rotationAngle - _anchorWorldX, ModelAndAnalysis.CurrentModel.Decimals.Coordinates) & ResourceStrings.Lookup(-418967069) & NumericMath.FormatFixedDecimals(_worldCursorY - _anchorWorldY, ModelAndAnalysis.CurrentModel.Decimals.Coordinates), objFontPosition, objSolidBrush, CSng(_dimensionEndX + deltaX / deltaT * 7), CSng(_dimensionEndY + deltaY / deltaT * 7), objStringFormatAngle)
+                objGraphics.DrawString(ResourceStrings.Lookup(-418967061) & NumericMath.FormatFixedDecimals(_rotationAngle - _anchorWorldX, ModelAndAnalysis.CurrentModel.Decimals.Coordinates) & ResourceStrings.Lookup(-418967069) & NumericMath.FormatFixedDecimals(_worldCursorY - _anchorWorldY, ModelAndAnalysis.CurrentModel.Decimals.Coordinates), objFontPosition, objSolidBrush, CSng(_dimensionEndX + If(deltaT > 0, deltaX / deltaT * 7, 0)), CSng(_dimensionEndY + If(deltaT > 0, deltaY / deltaT * 7, 0)), objStringFormatAngle)
             End If
 
             'CURSOR VALUES COLOR
