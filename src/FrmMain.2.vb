@@ -763,7 +763,7 @@ Partial Public Class FrmMain
 
     Private Sub OnEditLayerClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        ' Node commands act on _selectedIndex and element commands on _currentStep, so those
+        ' Node commands act on _selectedIndex and element commands on _selectedElementNumber, so those
         ' must be set before the menu is used. Edit dialogs neither redraw nor clear results
         ' here.
         AppState.SelectedNode = _selectedIndex
@@ -799,14 +799,14 @@ Partial Public Class FrmMain
 
     Private Sub OnEditItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        AppState.LastElementId = _currentStep
+        AppState.LastElementId = _selectedElementNumber
         My.Forms.FrmElements.ShowDialog()
 
     End Sub
 
     Private Sub OnRemoveItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        ModelAndAnalysis.CurrentModel.FlipElement(_currentStep)
+        ModelAndAnalysis.CurrentModel.FlipElement(_selectedElementNumber)
         ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         AnalysisController.ClearResults()
 
@@ -814,7 +814,7 @@ Partial Public Class FrmMain
 
     Private Sub OnMoveItemUpClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        ModelAndAnalysis.CurrentModel.DeleteElement(_currentStep)
+        ModelAndAnalysis.CurrentModel.DeleteElement(_selectedElementNumber)
         ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         AnalysisController.ClearResults()
 
@@ -822,15 +822,15 @@ Partial Public Class FrmMain
 
     Private Sub OnEditGroupClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        AppState.SelectedElement = _currentStep
-        My.Forms.FrmElementalLoad.ElementNumber = _currentStep
+        AppState.SelectedElement = _selectedElementNumber
+        My.Forms.FrmElementalLoad.ElementNumber = _selectedElementNumber
         My.Forms.FrmElementalLoad.ShowDialog()
 
     End Sub
 
     Private Sub OnRemoveGroupClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        ModelAndAnalysis.CurrentModel.ClearElementalLoad(_currentStep)
+        ModelAndAnalysis.CurrentModel.ClearElementalLoad(_selectedElementNumber)
         ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         AnalysisController.ClearResults()
 

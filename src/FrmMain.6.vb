@@ -112,9 +112,9 @@ Partial Public Class FrmMain
         ' copy picked in the canvas menu.
         PbxDrawing.Focus()
         If _hasSelectedNode Then AppState.SelectedNode = _selectedIndex
-        If _hasElementForces Then AppState.SelectedElement = _currentStep
+        If _hasSelectedElement Then AppState.SelectedElement = _selectedElementNumber
         If e.Button = Windows.Forms.MouseButtons.Left AndAlso _pendingMoveCopy IsNot Nothing Then
-            PlaceMoveOrCopy(_rotationAngle, _worldCursorY)
+            PlaceMoveOrCopy(_worldCursorX, _worldCursorY)
             Exit Sub
         End If
 
@@ -176,9 +176,9 @@ Partial Public Class FrmMain
             SupportEditSupport.Visible = False
         End If
 
-        ' Bar items use _currentStep as the element number and follow the same mode rules as the
+        ' Bar items use _selectedElementNumber as the element number and follow the same mode rules as the
         ' node items.
-        If _hasElementForces = True AndAlso AppState.SelectionMode = AppState.DrawMode.DrawingMode AndAlso AppState.ResultKind = AppState.ResultKind2.None Then
+        If _hasSelectedElement = True AndAlso AppState.SelectionMode = AppState.DrawMode.DrawingMode AndAlso AppState.ResultKind = AppState.ResultKind2.None Then
             BarMove.Visible = True
             BarCopy.Visible = True
             BarRotate.Visible = True
@@ -186,12 +186,12 @@ Partial Public Class FrmMain
             BarDelete.Visible = True
             Hinge_Release_Displacement.Visible = True
             If AppSettings.Current2().DrawModel_EleABCNumbering = True Then
-                stringNumberToDisplay = AlphabetLabel.ToLetters(CLng(_currentStep))
+                stringNumberToDisplay = AlphabetLabel.ToLetters(CLng(_selectedElementNumber))
             Else
-                stringNumberToDisplay = CStr(_currentStep)
+                stringNumberToDisplay = CStr(_selectedElementNumber)
             End If
             ' The second hinge item appears only when the element has a hinged end.
-            If ModelAndAnalysis.CurrentModel.bIsAHingeEnd(CLng(_currentStep)) = True Then
+            If ModelAndAnalysis.CurrentModel.bIsAHingeEnd(CLng(_selectedElementNumber)) = True Then
                 Hinge_Release_Displacement2.Visible = True
             Else
                 Hinge_Release_Displacement2.Visible = False
@@ -201,7 +201,7 @@ Partial Public Class FrmMain
             BarRotate.Text = "Rotate " & stringNumberToDisplay
             BarDivide.Text = "Divide " & stringNumberToDisplay
             BarDelete.Text = "Delete " & stringNumberToDisplay
-            If ModelAndAnalysis.CurrentModel.bIsAHingeEnd(CLng(_currentStep)) = True Then
+            If ModelAndAnalysis.CurrentModel.bIsAHingeEnd(CLng(_selectedElementNumber)) = True Then
                 Hinge_Release_Displacement.Text = "Delete " & stringNumberToDisplay & "..."
                 Hinge_Release_Displacement2.Text = "Edit " & stringNumberToDisplay
             Else
@@ -223,14 +223,14 @@ Partial Public Class FrmMain
         For Each item As ToolStripItem In {MnuCtxElementProperties, MnuCtxFlipElement, MnuCtxElementalLoad, MnuCtxClearElementalLoad} : item.Available = BarDelete.Available : Next
 
         ' The numbering item needs both a node and an element selected.
-        If ((_hasSelectedNode = True AndAlso _hasElementForces = True) AndAlso (AppState.SelectionMode = AppState.DrawMode.DrawingMode) AndAlso (AppState.ResultKind = AppState.ResultKind2.None)) Then
+        If ((_hasSelectedNode = True AndAlso _hasSelectedElement = True) AndAlso (AppState.SelectionMode = AppState.DrawMode.DrawingMode) AndAlso (AppState.ResultKind = AppState.ResultKind2.None)) Then
             NumberingChange.Visible = True
         Else
             NumberingChange.Visible = False
         End If
 
         ' The drawing menu is disabled when nothing is selected.
-        If _hasSelectedNode = False AndAlso _hasElementForces = False Then
+        If _hasSelectedNode = False AndAlso _hasSelectedElement = False Then
             CMSPaintCanvasWhileDrawingLines.Enabled = False
         Else
             CMSPaintCanvasWhileDrawingLines.Enabled = True
@@ -239,7 +239,7 @@ Partial Public Class FrmMain
 
         ' Marks the start of a zoom-window drag; MouseUp clears it.
         If e.Button = Windows.Forms.MouseButtons.Left AndAlso AppState.SelectionMode = AppState.DrawMode.ZoomWindowMode Then
-            _isModelDirty = True
+            _isZoomWindowDragging = True
         End If
 
         If e.Button = Windows.Forms.MouseButtons.Middle OrElse (e.Button = Windows.Forms.MouseButtons.Left AndAlso AppState.SelectionMode = AppState.DrawMode.ZoomMode) Then
@@ -278,19 +278,19 @@ Partial Public Class FrmMain
                     _anchorScreenY = CInt(GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).Y.GivenValue, AppState.Scale.View, PbxDrawing.Height))
                     _anchorWorldX = ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).X.GivenValue
                     _anchorWorldY = ModelAndAnalysis.CurrentModel.Node(_selectedIndex - 1).Y.GivenValue
-                    _mouseDownX2 = _selectedIndex
+                    _startNodeNumber = _selectedIndex
                     _hasDimensionEnd = False
                 Else
                     ' Starting on empty canvas creates the start node at once; its number becomes
                     ' the bar's first node. The node is an undo step of its own.
                     If AppSettings.Current2().DrawGeneral_SnapModeOption Then
                         ' These screen values are the snapped ones stored by the last mouse-up.
-                        _anchorScreenX = _mouseDownY2
-                        _anchorScreenY = _selectionCount
+                        _anchorScreenX = _pointerScreenX
+                        _anchorScreenY = _pointerScreenY
                         _anchorWorldX = currentx
                         _anchorWorldY = Currenty
                         ModelAndAnalysis.CurrentModel.AddNode(currentx, Currenty)
-                        _mouseDownX2 = CInt(ModelAndAnalysis.CurrentModel.NodeCount())
+                        _startNodeNumber = CInt(ModelAndAnalysis.CurrentModel.NodeCount())
                         _hasDimensionEnd = True
                     Else
                         _anchorScreenX = e.X
@@ -298,7 +298,7 @@ Partial Public Class FrmMain
                         _anchorWorldX = realX
                         _anchorWorldY = realY
                         ModelAndAnalysis.CurrentModel.AddNode(realX, realY)
-                        _mouseDownX2 = CInt(ModelAndAnalysis.CurrentModel.NodeCount())
+                        _startNodeNumber = CInt(ModelAndAnalysis.CurrentModel.NodeCount())
                         _hasDimensionEnd = True
                     End If
                     ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
@@ -334,12 +334,12 @@ Partial Public Class FrmMain
         _cursorBeforePan = Nothing
 
 
-        ' _isModelDirty is set by a left press in window-zoom mode and marks that a zoom window is
+        ' _isZoomWindowDragging is set by a left press in window-zoom mode and marks that a zoom window is
         ' being dragged.
-        If _isModelDirty AndAlso (e.Button = Windows.Forms.MouseButtons.Left AndAlso AppState.SelectionMode = AppState.DrawMode.ZoomWindowMode) Then
+        If _isZoomWindowDragging AndAlso (e.Button = Windows.Forms.MouseButtons.Left AndAlso AppState.SelectionMode = AppState.DrawMode.ZoomWindowMode) Then
 
             PbxDrawing.Invalidate()
-            _isModelDirty = False
+            _isZoomWindowDragging = False
 
             ' A click with no movement would give a zero-size window, so it falls through instead
             ' of fitting the view.
@@ -363,8 +363,8 @@ Partial Public Class FrmMain
             Ney = SnapToSnapSize(realY)
             ' The snapped screen position is kept for the next press, which uses it as the anchor
             ' when snap is on.
-            _mouseDownY2 = CInt(GraphDrawing.ToAxisLong(nex, AppState.Scale.View))
-            _selectionCount = CInt(GraphDrawing.ToAxisLongWithOffset(Ney, AppState.Scale.View, PbxDrawing.Height))
+            _pointerScreenX = CInt(GraphDrawing.ToAxisLong(nex, AppState.Scale.View))
+            _pointerScreenY = CInt(GraphDrawing.ToAxisLongWithOffset(Ney, AppState.Scale.View, PbxDrawing.Height))
         End If
 
         ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
@@ -372,7 +372,7 @@ Partial Public Class FrmMain
         If e.Button = Windows.Forms.MouseButtons.Left Then  ' If LeftButton pressed...
             ' Drawing ends with no bar when the press created its own start node and the pointer
             ' never left it, or when the release is on the node the press started from.
-            If _hasDimensionEnd OrElse (_mouseDownX2 = _selectedIndex) Then
+            If _hasDimensionEnd OrElse (_startNodeNumber = _selectedIndex) Then
                 _isDimensioning = False
             End If
 
@@ -465,8 +465,8 @@ Partial Public Class FrmMain
                 End If
 
                 ' Releasing over a node other than the start node joins the two with a bar.
-                If _hasSelectedNode AndAlso _selectedIndex <> _mouseDownX2 Then
-                    ModelAndAnalysis.CurrentModel.AddElement(ModelAndAnalysis.CurrentModel.DefaultMaterial, ModelAndAnalysis.CurrentModel.DefaultSection, CLng(_mouseDownX2), CLng(_selectedIndex), False, False)
+                If _hasSelectedNode AndAlso _selectedIndex <> _startNodeNumber Then
+                    ModelAndAnalysis.CurrentModel.AddElement(ModelAndAnalysis.CurrentModel.DefaultMaterial, ModelAndAnalysis.CurrentModel.DefaultSection, CLng(_startNodeNumber), CLng(_selectedIndex), False, False)
                 End If
 
                 ' Releasing over empty space creates the end node, snapped or raw, and joins it to
@@ -477,11 +477,11 @@ Partial Public Class FrmMain
                     Else
                         ModelAndAnalysis.CurrentModel.AddNode(realX, realY)
                     End If
-                    ModelAndAnalysis.CurrentModel.AddElement(ModelAndAnalysis.CurrentModel.DefaultMaterial, ModelAndAnalysis.CurrentModel.DefaultSection, CLng(_mouseDownX2), ModelAndAnalysis.CurrentModel.NodeCount(), False, False)
+                    ModelAndAnalysis.CurrentModel.AddElement(ModelAndAnalysis.CurrentModel.DefaultMaterial, ModelAndAnalysis.CurrentModel.DefaultSection, CLng(_startNodeNumber), ModelAndAnalysis.CurrentModel.NodeCount(), False, False)
                 End If
 
                 _isDimensioning = False
-                _isModelDirty = False
+                _isZoomWindowDragging = False
                 AnalysisController.CaptureModelAction()
 
                 ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
@@ -531,37 +531,37 @@ Partial Public Class FrmMain
         Dim pixel As Double = 1 / AppState.Scale.View.Scale
         _selectedIndex = CInt(model.FindNodeAt(pointer, If(AppSettings.Current2().DrawGeneral_SnapToNodeOption, 10, 3) * pixel))
         _hasSelectedNode = _selectedIndex > 0
-        _currentStep = 0
+        _selectedElementNumber = 0
         For i As Integer = CInt(model.NumELEMENTS) To 1 Step -1
             Dim endI As New MathGeometry.TwoDPoint(model.Node(CInt(model.Element(i - 1).NodeI) - 1).X.GivenValue, model.Node(CInt(model.Element(i - 1).NodeI) - 1).Y.GivenValue)
             Dim endJ As New MathGeometry.TwoDPoint(model.Node(CInt(model.Element(i - 1).NodeJ) - 1).X.GivenValue, model.Node(CInt(model.Element(i - 1).NodeJ) - 1).Y.GivenValue)
-            If MathGeometry.DistancePointToLine2D(endI, endJ, pointer) <= 5 * pixel AndAlso MathGeometry.Distance2D(pointer, endI) + MathGeometry.Distance2D(pointer, endJ) <= MathGeometry.Distance2D(endI, endJ) + 10 * pixel Then _currentStep = i
+            If MathGeometry.DistancePointToLine2D(endI, endJ, pointer) <= 5 * pixel AndAlso MathGeometry.Distance2D(pointer, endI) + MathGeometry.Distance2D(pointer, endJ) <= MathGeometry.Distance2D(endI, endJ) + 10 * pixel Then _selectedElementNumber = i
         Next
-        _hasElementForces = _currentStep > 0
+        _hasSelectedElement = _selectedElementNumber > 0
 
         ' The point a press would use: the node under the pointer, else the grid point with snap
         ' on, else the pointer itself.
         If _hasSelectedNode Then
-            _rotationAngle = model.Node(_selectedIndex - 1).X.GivenValue
+            _worldCursorX = model.Node(_selectedIndex - 1).X.GivenValue
             _worldCursorY = model.Node(_selectedIndex - 1).Y.GivenValue
         ElseIf AppSettings.Current2().DrawGeneral_SnapModeOption Then
-            _rotationAngle = SnapToSnapSize(pointer.X)
+            _worldCursorX = SnapToSnapSize(pointer.X)
             _worldCursorY = SnapToSnapSize(pointer.Y)
         Else
-            _rotationAngle = pointer.X
+            _worldCursorX = pointer.X
             _worldCursorY = pointer.Y
         End If
-        _mouseDownY2 = CInt(GraphDrawing.ToAxisLong(_rotationAngle, AppState.Scale.View))
-        _selectionCount = CInt(GraphDrawing.ToAxisLongWithOffset(_worldCursorY, AppState.Scale.View, PbxDrawing.Height))
-        _dimensionEndX = _mouseDownY2
-        _dimensionEndY = _selectionCount
+        _pointerScreenX = CInt(GraphDrawing.ToAxisLong(_worldCursorX, AppState.Scale.View))
+        _pointerScreenY = CInt(GraphDrawing.ToAxisLongWithOffset(_worldCursorY, AppState.Scale.View, PbxDrawing.Height))
+        _dimensionEndX = _pointerScreenX
+        _dimensionEndY = _pointerScreenY
         ' A bar started on empty canvas is drawn from its new start node once the pointer leaves it.
-        If _isDimensioning AndAlso _selectedIndex <> _mouseDownX2 Then _hasDimensionEnd = False
+        If _isDimensioning AndAlso _selectedIndex <> _startNodeNumber Then _hasDimensionEnd = False
 
         If _hasSelectedNode Then
             ShowNodeInfo(_selectedIndex)
-        ElseIf _hasElementForces Then
-            ShowElementInfo(_currentStep)
+        ElseIf _hasSelectedElement Then
+            ShowElementInfo(_selectedElementNumber)
         Else
             InfoPanelClear()
         End If
@@ -588,7 +588,7 @@ Partial Public Class FrmMain
             _pendingNumber = _selectedIndex
             AnalysisController.ShowMessage(LblMessages, "Click the new place of node " & ModelAndAnalysis.FormatNodeLabel(_pendingNumber) & ".", AnalysisController.MessageKind.Information, 6)
         Else
-            _pendingNumber = _currentStep
+            _pendingNumber = _selectedElementNumber
             AnalysisController.ShowMessage(LblMessages, "Click the new place of the first node of element " & ModelAndAnalysis.FormatElementLabel(_pendingNumber) & ".", AnalysisController.MessageKind.Information, 6)
         End If
     End Sub
@@ -641,17 +641,17 @@ Partial Public Class FrmMain
 
     ''' <summary>Divides the element into the number of equal parts the user gives.</summary>
     Private Sub OnDivideElementClick(ByVal sender As Object, ByVal e As EventArgs) Handles BarDivide.Click
-        Dim parts As Double = Val(InputBox("Equal parts of element " & ModelAndAnalysis.FormatElementLabel(_currentStep) & ":", AppState.ProgramTitle, "2"))
+        Dim parts As Double = Val(InputBox("Equal parts of element " & ModelAndAnalysis.FormatElementLabel(_selectedElementNumber) & ":", AppState.ProgramTitle, "2"))
         If parts < 2 Then Exit Sub
-        ModelAndAnalysis.CurrentModel.SubdivideElement(_currentStep, CInt(parts))
+        ModelAndAnalysis.CurrentModel.SubdivideElement(_selectedElementNumber, CInt(parts))
         ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
         AnalysisController.ClearResults()
     End Sub
 
     ''' <summary>The hinge items open the hinges of the element.</summary>
     Private Sub OnHingeClick(ByVal sender As Object, ByVal e As EventArgs) Handles Hinge_Release_Displacement.Click, Hinge_Release_Displacement2.Click
-        AppState.SelectedElement = _currentStep
-        My.Forms.FrmDeleteHingeEnd.ElementNumber = _currentStep
+        AppState.SelectedElement = _selectedElementNumber
+        My.Forms.FrmDeleteHingeEnd.ElementNumber = _selectedElementNumber
         My.Forms.FrmDeleteHingeEnd.ShowDialog()
     End Sub
 
@@ -670,7 +670,7 @@ Partial Public Class FrmMain
                 If model.Element(i).NodeJ = a Then model.Element(i).NodeJ = b Else If model.Element(i).NodeJ = b Then model.Element(i).NodeJ = a
             Next
         End If
-        a = _currentStep
+        a = _selectedElementNumber
         b = CInt(Val(InputBox("New number of element " & a & ":", AppState.ProgramTitle, CStr(a))))
         If b >= 1 AndAlso b <= model.NumELEMENTS AndAlso b <> a Then
             SwapItems(model.Element, a, b) : SwapItems(model.ElementalLoad, a, b)

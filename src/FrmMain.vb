@@ -45,10 +45,10 @@ Partial Public Class FrmMain
     Private _hasSelectedNode As Boolean
     Private _selectedIndex As Integer
     Private _isDimensioning As Boolean = False
-    Private _isModelDirty As Boolean = False
-    Private _mouseDownX2 As Integer
-    Private _mouseDownY2 As Integer
-    Private _selectionCount As Integer
+    Private _isZoomWindowDragging As Boolean = False
+    Private _startNodeNumber As Integer
+    Private _pointerScreenX As Integer
+    Private _pointerScreenY As Integer
     Private _hasDimensionEnd As Boolean
     Private _canvasHovered As Boolean
     Private _anchorScreenX As Integer
@@ -57,12 +57,12 @@ Partial Public Class FrmMain
     Private _dimensionEndY As Integer
     Private _anchorWorldX As Double
     Private _anchorWorldY As Double
-    Private _rotationAngle As Double
+    Private _worldCursorX As Double
     Private _worldCursorY As Double
-    Private _currentStep As Integer
-    Private _hasElementForces As Boolean
-    Private _currentFileName As String
-    Private _currentDirectory As String
+    Private _selectedElementNumber As Integer
+    Private _hasSelectedElement As Boolean
+    Private _cursorValueText As String
+    Private _equilibriumText As String
     Private _worldOrigin As TwoDPoint
     Private _anchorPoint As Point
     Private _forceTextPoint As TwoDPoint

@@ -40,7 +40,7 @@ Partial Public Class FrmMain
         objGraphics.DrawImage(AppState.Canvas, 0, 0)
 
         'VARIABLES
-        If _isModelDirty AndAlso AppState.SelectionMode = AppState.DrawMode.ZoomWindow Then
+        If _isZoomWindowDragging AndAlso AppState.SelectionMode = AppState.DrawMode.ZoomWindow Then
             ' Min and Abs turn a drag in any direction into a rectangle with a top-left corner and
             ' positive size, which DrawRectangle needs. Example: down at (200,150), cursor at
             ' (120,90) gives a rectangle at (120,90) that is 80 by 60.
@@ -52,7 +52,7 @@ Partial Public Class FrmMain
             ' recreating the pen.
             _zoomWindowPen.Color = AppSettings.Current2.ColorsGUI_ZoomWindow
             objGraphics.DrawRectangle(_zoomWindowPen, intMinWinX, intMinWinY, intWinWidth, intWinHeight)
-        ElseIf _selectedIndex <= ModelAndAnalysis.CurrentModel.NodeCount() AndAlso _currentStep <= ModelAndAnalysis.CurrentModel.NumELEMENTS Then
+        ElseIf _selectedIndex <= ModelAndAnalysis.CurrentModel.NodeCount() AndAlso _selectedElementNumber <= ModelAndAnalysis.CurrentModel.NumELEMENTS Then
             'GRAPHICS
             'ACTIVE NODE (MARK A NODE WHICH IS ACTIVE AND THE CORRESPONDING ACTIVE STRING FORMAT AND FONT
             Dim objPenActiveNode As Pen
@@ -87,7 +87,7 @@ Partial Public Class FrmMain
                 _snapPen.Color = AppSettings.Current2.ColorsGUI_SnapRectangle
                 ' The 12 by 12 square is offset by 6 on each axis, so it is centred on the stored
                 ' point.
-                objGraphics.DrawRectangle(_snapPen, CInt(CDbl(_mouseDownY2) - 6), CInt(CDbl(_selectionCount) - 6), 12, 12)
+                objGraphics.DrawRectangle(_snapPen, CInt(CDbl(_pointerScreenX) - 6), CInt(CDbl(_pointerScreenY) - 6), 12, 12)
             End If
 
             'DRAWS RELATIVE COORDINATES OF ACTIVE POSITION
@@ -108,7 +108,7 @@ Partial Public Class FrmMain
                 ' The label shows world-coordinate differences, rounded to the model's coordinate
                 ' decimals. It is placed 7 px past the line end along the line direction. Example:
                 ' a delta of (30,40) gives deltaT 50 and an offset of (4.2, 5.6).
-                objGraphics.DrawString(ResourceStrings.Lookup(-418967061) & NumericMath.FormatFixedDecimals(_rotationAngle - _anchorWorldX, ModelAndAnalysis.CurrentModel.Decimals.Coordinates) & ResourceStrings.Lookup(-418967069) & NumericMath.FormatFixedDecimals(_worldCursorY - _anchorWorldY, ModelAndAnalysis.CurrentModel.Decimals.Coordinates), objFontPosition, objSolidBrush, CSng(_dimensionEndX + If(deltaT > 0, deltaX / deltaT * 7, 0)), CSng(_dimensionEndY + If(deltaT > 0, deltaY / deltaT * 7, 0)), objStringFormatAngle)
+                objGraphics.DrawString(ResourceStrings.Lookup(-418967061) & NumericMath.FormatFixedDecimals(_worldCursorX - _anchorWorldX, ModelAndAnalysis.CurrentModel.Decimals.Coordinates) & ResourceStrings.Lookup(-418967069) & NumericMath.FormatFixedDecimals(_worldCursorY - _anchorWorldY, ModelAndAnalysis.CurrentModel.Decimals.Coordinates), objFontPosition, objSolidBrush, CSng(_dimensionEndX + If(deltaT > 0, deltaX / deltaT * 7, 0)), CSng(_dimensionEndY + If(deltaT > 0, deltaY / deltaT * 7, 0)), objStringFormatAngle)
             End If
 
             'CURSOR VALUES COLOR
@@ -149,7 +149,7 @@ Partial Public Class FrmMain
             End Select
 
             'DRAWS FRAME3DD RESULTS (EIGENVECTORS,ELEMENT FORCES,DEFORMED SHAPES)
-            If AppState.DrawMode.Normal = AppState.SelectionMode AndAlso AppState.ResultKind2.None <> AppState.ResultKind AndAlso _hasElementForces AndAlso _currentFileName <> String.Empty Then
+            If AppState.DrawMode.Normal = AppState.SelectionMode AndAlso AppState.ResultKind2.None <> AppState.ResultKind AndAlso _hasSelectedElement AndAlso _cursorValueText <> String.Empty Then
 
                 Dim objSizeOfForces As New SizeF
                 ' Alpha 175 over the background color gives a see-through backing box that keeps
@@ -162,7 +162,7 @@ Partial Public Class FrmMain
                 Dim objFontOfForces As New Font(ResourceStrings.Lookup(-418954743), Convert.ToSingle(AppSettings.Current2.FontSize_NVMDFCursorValues), FontStyle.Bold)
                 ' The text is measured once so its backing rectangle matches the size of the drawn
                 ' string.
-                objSizeOfForces = objGraphics.MeasureString(_currentFileName, objFontOfForces)
+                objSizeOfForces = objGraphics.MeasureString(_cursorValueText, objFontOfForces)
                 Dim objAngle As Double = NumericMath.RadiansToDegrees(objTwoDVector.Angle())
                 Dim objStringFormatAngle As StringFormat = GraphDrawing.CreateAngleFormat(objAngle)
                 ' Adding 180 degrees points this format the opposite way, so the equilibrium text
@@ -208,14 +208,14 @@ Partial Public Class FrmMain
                     Case AppState.ResultKind2.AxialForce, AppState.ResultKind2.ShearForce, AppState.ResultKind2.BendingMoment, AppState.ResultKind2.DeformedShape, AppState.ResultKind2.EndForces
                         'CURSOR FRAME3DD,ELEMENTS,NODES
                         objGraphics.FillRectangle(objSolidBrushSemiTransparent, CSng(CInt(_forceTextPoint.X + dblXAlignment * objSizeOfForces.Width + intMoveX)), CSng(CInt(_forceTextPoint.Y + dblYAlignment * objSizeOfForces.Height) + intMoveY), objSizeOfForces.Width, CSng(CInt(objSizeOfForces.Height)))
-                        objGraphics.DrawString(_currentFileName, objFontOfForces, _redBrush, CSng(_forceTextPoint.X + intMoveX), CSng(_forceTextPoint.Y + intMoveY), objStringFormatAngle)
+                        objGraphics.DrawString(_cursorValueText, objFontOfForces, _redBrush, CSng(_forceTextPoint.X + intMoveX), CSng(_forceTextPoint.Y + intMoveY), objStringFormatAngle)
                 End Select
 
                 ' The equilibrium text is drawn only for end forces.
                 If AppState.ResultKind = AppState.ResultKind2.EndForces Then
                     Dim objBrushForcesEigenValues As New SolidBrush(AppSettings.Current2.ColorsF_EquilibriumCalculations)
                     Dim objFontOFEigenvalues As New Font(ResourceStrings.Lookup(-418954743), Convert.ToSingle(AppSettings.Current2.FontSize_FEquilibriumCalculations))
-                    objGraphics.DrawString(_currentDirectory, objFontOFEigenvalues, objBrushForcesEigenValues, CSng(_equilibriumPoint.X), CSng(_equilibriumPoint.Y), objStringFormatAngleforCursorValues)
+                    objGraphics.DrawString(_equilibriumText, objFontOFEigenvalues, objBrushForcesEigenValues, CSng(_equilibriumPoint.X), CSng(_equilibriumPoint.Y), objStringFormatAngleforCursorValues)
                 End If
                 '----------DRAWS FRAME3DD RESULT VALUES----------
                 Dim objFontOfFrame3DDResults As New Font(ResourceStrings.Lookup(-418954743), CSng(AppSettings.Current2.FontSize_NVMDFCursorPositions), FontStyle.Regular)
@@ -269,11 +269,11 @@ Partial Public Class FrmMain
 
 
             'DRAWS ACTIVE ELEMENT WHEN IS SELECTED
-            If _hasElementForces AndAlso AppState.DrawMode.ZoomWindow <> AppState.SelectionMode Then
-                ' _currentStep is a 1-based element number, and NodeI and NodeJ are 1-based node
+            If _hasSelectedElement AndAlso AppState.DrawMode.ZoomWindow <> AppState.SelectionMode Then
+                ' _selectedElementNumber is a 1-based element number, and NodeI and NodeJ are 1-based node
                 ' numbers, hence the -1 in each lookup.
-                Dim nodeA As Long = ModelAndAnalysis.CurrentModel.Element(_currentStep - 1).NodeI
-                Dim nodeB As Long = ModelAndAnalysis.CurrentModel.Element(_currentStep - 1).NodeJ
+                Dim nodeA As Long = ModelAndAnalysis.CurrentModel.Element(_selectedElementNumber - 1).NodeI
+                Dim nodeB As Long = ModelAndAnalysis.CurrentModel.Element(_selectedElementNumber - 1).NodeJ
                 Dim ptA As New MathGeometry.TwoDPoint() With {
                     .X = GraphDrawing.ToAxisLong(ModelAndAnalysis.CurrentModel.Node(CInt(nodeA - 1)).X.GivenValue, AppState.Scale.View),
                     .Y = GraphDrawing.ToAxisLongWithOffset(ModelAndAnalysis.CurrentModel.Node(CInt(nodeA - 1)).Y.GivenValue, AppState.Scale.View, PbxDrawing.Height)
@@ -298,12 +298,12 @@ Partial Public Class FrmMain
                 If AppState.ResultKind = AppState.ResultKind2.EndForces Then 'if is forces and reactions display
                     ' Column layout of the local force matrix: 0, 1, 2 are axial, shear and moment
                     ' at end I; 3, 4, 5 are the same at end J.
-                    Dim axialForceEndI As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSElementLocalForcesMAT.Item(_currentStep - 1, 0), ModelAndAnalysis.QuantityKind.Force, ModelAndAnalysis.CurrentModel.Units)
-                    Dim axialForceEndJ As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSElementLocalForcesMAT.Item(_currentStep - 1, 3), ModelAndAnalysis.QuantityKind.Force, ModelAndAnalysis.CurrentModel.Units)
-                    Dim shearForceEndI As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSElementLocalForcesMAT.Item(_currentStep - 1, 1), ModelAndAnalysis.QuantityKind.Force, ModelAndAnalysis.CurrentModel.Units)
-                    Dim shearForceEndJ As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSElementLocalForcesMAT.Item(_currentStep - 1, 4), ModelAndAnalysis.QuantityKind.Force, ModelAndAnalysis.CurrentModel.Units)
-                    Dim momentEndI As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSElementLocalForcesMAT.Item(_currentStep - 1, 2), ModelAndAnalysis.QuantityKind.Moment, ModelAndAnalysis.CurrentModel.Units)
-                    Dim momentEndJ As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSElementLocalForcesMAT.Item(_currentStep - 1, 5), ModelAndAnalysis.QuantityKind.Moment, ModelAndAnalysis.CurrentModel.Units)
+                    Dim axialForceEndI As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSElementLocalForcesMAT.Item(_selectedElementNumber - 1, 0), ModelAndAnalysis.QuantityKind.Force, ModelAndAnalysis.CurrentModel.Units)
+                    Dim axialForceEndJ As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSElementLocalForcesMAT.Item(_selectedElementNumber - 1, 3), ModelAndAnalysis.QuantityKind.Force, ModelAndAnalysis.CurrentModel.Units)
+                    Dim shearForceEndI As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSElementLocalForcesMAT.Item(_selectedElementNumber - 1, 1), ModelAndAnalysis.QuantityKind.Force, ModelAndAnalysis.CurrentModel.Units)
+                    Dim shearForceEndJ As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSElementLocalForcesMAT.Item(_selectedElementNumber - 1, 4), ModelAndAnalysis.QuantityKind.Force, ModelAndAnalysis.CurrentModel.Units)
+                    Dim momentEndI As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSElementLocalForcesMAT.Item(_selectedElementNumber - 1, 2), ModelAndAnalysis.QuantityKind.Moment, ModelAndAnalysis.CurrentModel.Units)
+                    Dim momentEndJ As Double = UnitConversion.ConvertToBase(ModelAndAnalysis.CurrentModel.RESULTSElementLocalForcesMAT.Item(_selectedElementNumber - 1, 5), ModelAndAnalysis.QuantityKind.Moment, ModelAndAnalysis.CurrentModel.Units)
                     Dim forcesFont As Font
                     Dim forcesBrush As SolidBrush
 
