@@ -355,7 +355,7 @@ Partial Public Class FrmMain
         p1.Dispose()
         s1.Dispose()
     End Sub
-    Public Sub ASDASD()
+    Public Sub DrawSampleShapes()
         ' The Graphics object is kept in AppState.DrawingGraphics. Any later drawing through that
         ' property also lands on this picture box, until it is replaced.
         AppState.DrawingGraphics = PbxDrawing.CreateGraphics()

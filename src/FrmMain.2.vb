@@ -850,7 +850,7 @@ Partial Public Class FrmMain
 
     Private Sub OnClearClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        SaveModel(String.Empty)
+        OpenModel(String.Empty)
 
     End Sub
 

@@ -80,15 +80,15 @@ Partial Public Class FrmMain
             MsgBox(ResourceStrings.Lookup(-418969041) & ex.Message, vbCritical)
         End Try
     End Sub
-    Private Sub InvokeHmCommand(a As System.Object, b As System.EventArgs)
+    Private Sub ZoomInClick(a As System.Object, b As System.EventArgs)
         StoreViewForUndo()
         AppUtilities.ZoomIn()
     End Sub
-    Private Sub InvokeHnCommand(a As System.Object, b As System.EventArgs)
+    Private Sub ZoomOutClick(a As System.Object, b As System.EventArgs)
         StoreViewForUndo()
         AppUtilities.ZoomOut()
     End Sub
-    Private Sub ToggleModeOneTool(a As System.Object, b As System.EventArgs)
+    Private Sub ToggleNodeTool(a As System.Object, b As System.EventArgs)
         ' A second click on the active tool returns to selection mode with the cross cursor. The
         ' custom cursor is loaded from a resource in this form's assembly.
         If AppState.SelectionMode <> AppState.DrawMode.AddingNode Then
@@ -102,7 +102,7 @@ Partial Public Class FrmMain
             PbxDrawing.Cursor = System.Windows.Forms.Cursors.Cross
         End If
     End Sub
-    Private Sub ToggleModeTwoTool(a As System.Object, b As System.EventArgs)
+    Private Sub ToggleElementTool(a As System.Object, b As System.EventArgs)
         If AppState.SelectionMode <> AppState.DrawMode.AddingElement Then
             'Switch to Adding plot mode
             AppState.SelectionMode = AppState.DrawMode.AddingElement
@@ -114,7 +114,7 @@ Partial Public Class FrmMain
             PbxDrawing.Cursor = System.Windows.Forms.Cursors.Cross
         End If
     End Sub
-    Private Sub ToggleModeThreeTool(a As System.Object, b As System.EventArgs)
+    Private Sub ToggleSupportTool(a As System.Object, b As System.EventArgs)
         If AppState.SelectionMode <> AppState.DrawMode.AddingSupport Then
             'Switch to Adding plot mode
             AppState.SelectionMode = AppState.DrawMode.AddingSupport
@@ -153,10 +153,10 @@ Partial Public Class FrmMain
         AppState.SelectionMode = AppState.DrawMode.Selecting
         PbxDrawing.Cursor = System.Windows.Forms.Cursors.Cross
     End Sub
-    Private Sub ShowUDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         SaveCurrentFile()
     End Sub
-    Private Sub OpenMainDialogWithSavePrompt(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NewModelWithSavePrompt(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' The result plot is cleared before the prompt, so it stays off even when the user
         ' cancels.
         AppState.ResultKind = AppState.ResultKind2.None
@@ -183,7 +183,7 @@ Partial Public Class FrmMain
         End If
         NewModel()
     End Sub
-    Private Sub OpenSecondaryDialogWithSavePrompt(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ImportWithSavePrompt(ByVal sender As System.Object, ByVal e As System.EventArgs)
         AppState.ResultKind = AppState.ResultKind2.None
         If Not ModelAndAnalysis.AnalysisModel.IsEmpty() Then
             If ModelFileIO.HasModelChanged() Then
@@ -204,7 +204,7 @@ Partial Public Class FrmMain
         End If
         My.Forms.frmImportMatSec.ShowDialog()
     End Sub
-    Private Sub OpenTertiaryDialogWithSavePrompt(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OpenModelWithSavePrompt(ByVal sender As System.Object, ByVal e As System.EventArgs)
         AppState.ResultKind = AppState.ResultKind2.None
         If Not ModelAndAnalysis.AnalysisModel.IsEmpty() Then
             If ModelFileIO.HasModelChanged() Then
@@ -212,18 +212,18 @@ Partial Public Class FrmMain
                 If result = Windows.Forms.DialogResult.Cancel Then
                     Exit Sub
                 ElseIf result = Windows.Forms.DialogResult.No Then
-                    SaveModel(String.Empty, False)
+                    OpenModel(String.Empty, False)
                     Exit Sub
                 ElseIf result = Windows.Forms.DialogResult.Yes Then
                     SaveCurrentFile()
-                    SaveModel(String.Empty)
+                    OpenModel(String.Empty)
                     Exit Sub
                 Else
                     Exit Sub
                 End If
             End If
         End If
-        SaveModel(String.Empty)
+        OpenModel(String.Empty)
     End Sub
     Private Sub CheckMaterialsAndSectionsAndOpenDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Each combination of missing materials and sections gets its own message. The result plot
@@ -263,7 +263,7 @@ Partial Public Class FrmMain
         My.Forms.FrmElementalLoad.ElementNumber = 1
         My.Forms.FrmElementalLoad.ShowDialog()
     End Sub
-    Private Sub OpenFourthDialogWithSavePrompt(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DeleteAllWithSavePrompt(ByVal sender As System.Object, ByVal e As System.EventArgs)
         AppState.ResultKind = AppState.ResultKind2.None
         If Not ModelAndAnalysis.AnalysisModel.IsEmpty() Then
             If ModelFileIO.HasModelChanged() Then
@@ -417,34 +417,34 @@ Partial Public Class FrmMain
         SetToolStripItems()
         ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
-    Private Sub SetViewModeZero(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowModelView(ByVal sender As System.Object, ByVal e As System.EventArgs)
         AppState.ResultKind = AppState.ResultKind2.None
         ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
-    Private Sub SetViewModeOne(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowAxialForces(ByVal sender As System.Object, ByVal e As System.EventArgs)
         AppState.ResultKind = AppState.ResultKind2.AxialForce
         ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
-    Private Sub SetViewModeTwo(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowShearForces(ByVal sender As System.Object, ByVal e As System.EventArgs)
         AppState.ResultKind = AppState.ResultKind2.ShearForce
         ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
-    Private Sub SetViewModeThree(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowBendingMoments(ByVal sender As System.Object, ByVal e As System.EventArgs)
         AppState.ResultKind = AppState.ResultKind2.BendingMoment
         ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
-    Private Sub SetViewModeFour(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowDeflection(ByVal sender As System.Object, ByVal e As System.EventArgs)
         AppState.ResultKind = AppState.ResultKind2.Deflection
         ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
-    Private Sub SetViewModeFive(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowSupportReactions(ByVal sender As System.Object, ByVal e As System.EventArgs)
         AppState.ResultKind = AppState.ResultKind2.SupportReactions
         ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
-    Private Sub ShowQDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowResultsDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
         FrmResults.ShowDialog()
     End Sub
-    Private Sub ShowVDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowColorBarDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
         My.Forms.FrmColorBar.ShowDialog()
     End Sub
     Private Sub ToggleSecondaryPanel(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -452,7 +452,7 @@ Partial Public Class FrmMain
         SplitMain.Panel2Collapsed = Not SplitMain.Panel2Collapsed
         RefreshPanelToggleButton()
     End Sub
-    Private Sub ShowJDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowUserMessagesDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
         My.Forms.FrmUserMessages.ShowDialog()
     End Sub
     Private Sub CheckAndOpenAssignmentDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -471,12 +471,12 @@ Partial Public Class FrmMain
     Private Sub ShowHelpContents(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Help.ShowHelp(Me.ParentForm, AppSettings.Current2.App_HelpFile, HelpNavigator.TableOfContents, Nothing)
     End Sub
-    Private Sub OpenApplicationFolder(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OpenExampleModel(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim nome As String
-        ' The model is written through SaveModel to a path made of the executable's folder plus a
+        ' The model is opened through OpenModel from a path made of the executable's folder plus a
         ' resource suffix.
         nome = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & ResourceStrings.Lookup(-418965940)
-        SaveModel(nome)
+        OpenModel(nome)
     End Sub
     Private Sub OpenWebsite(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Without a program that opens the address (or with an address it cannot open), Start
@@ -487,7 +487,7 @@ Partial Public Class FrmMain
             MessageBox.Show(ex.Message, AppState.ProgramTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
-    Private Sub ShowDDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowRegistrationDialog(ByVal sender As System.Object, ByVal e As System.EventArgs)
         My.Forms.UserRegistration.ShowDialog()
     End Sub
 
@@ -605,7 +605,7 @@ Partial Public Class FrmMain
         ApplySettingsToControls(1)
         ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
     End Sub
-    Private Sub ShowUDialogAgain(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveContextMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         SaveCurrentFile()
     End Sub
     Private Sub SetDefaultMaterial(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -38,7 +38,7 @@ Partial Public Class FrmMain
 
 #Region "File Operations"
 
-    Private Sub SaveModel(strFileName As String, Optional askToSave As Boolean = True)
+    Private Sub OpenModel(strFileName As String, Optional askToSave As Boolean = True)
 
         ' Unsaved changes are offered for saving before the current model is replaced. Returning
         ' False here (Cancel or a failed save) leaves the current model untouched.

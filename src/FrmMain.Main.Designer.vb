@@ -685,7 +685,7 @@ Partial Class FrmMain
         '
         AddHandler Me.MnuFileNew.Click, AddressOf OnViewMenuClick
         AddHandler Me.MnuFileOpen.Click, AddressOf OnClearClick
-        AddHandler Me.MnuFileImport.Click, AddressOf OpenSecondaryDialogWithSavePrompt
+        AddHandler Me.MnuFileImport.Click, AddressOf ImportWithSavePrompt
         AddHandler Me.MnuFileSave.Click, AddressOf OnUndoClick
         AddHandler Me.MnuFileSaveAs.Click, AddressOf OnRedoClick
         AddHandler Me.MnuFileSaveImage.Click, AddressOf SaveImageClick
@@ -693,9 +693,9 @@ Partial Class FrmMain
         AddHandler Me.MnuEditCopyImage.Click, AddressOf OnCopyImageClick
         AddHandler Me.MnuEditAssignProperties.Click, AddressOf CheckAndOpenAssignmentDialog
         AddHandler Me.MnuEditCleanModel.Click, AddressOf CleanupInvalidEntities
-        AddHandler Me.MnuEditDeleteAll.Click, AddressOf OpenFourthDialogWithSavePrompt
-        AddHandler Me.MnuViewZoomIn.Click, AddressOf InvokeHmCommand
-        AddHandler Me.MnuViewZoomOut.Click, AddressOf InvokeHnCommand
+        AddHandler Me.MnuEditDeleteAll.Click, AddressOf DeleteAllWithSavePrompt
+        AddHandler Me.MnuViewZoomIn.Click, AddressOf ZoomInClick
+        AddHandler Me.MnuViewZoomOut.Click, AddressOf ZoomOutClick
         AddHandler Me.MnuViewZoomExtents.Click, AddressOf RefreshDrawingView
         AddHandler Me._zoomWindowMenuItem.Click, AddressOf StartZoomWindow
         AddHandler Me.MnuViewPreviousView.Click, AddressOf UndoLastStep
@@ -705,43 +705,43 @@ Partial Class FrmMain
         AddHandler Me.MnuSnapMode.Click, AddressOf UpdateSnapModeMenuItem
         AddHandler Me.MnuSnapToNode.Click, AddressOf UpdateSnapToNodeMenuItem
         AddHandler Me.MnuViewLeftPanel.Click, AddressOf ToggleSecondaryPanel
-        AddHandler Me.MnuViewMessages.Click, AddressOf ShowJDialog
+        AddHandler Me.MnuViewMessages.Click, AddressOf ShowUserMessagesDialog
         AddHandler Me.MnuResultsAnalyse.Click, AddressOf CleanupInvalidEntities
-        AddHandler Me.MnuResultsTable.Click, AddressOf ShowQDialog
-        AddHandler Me.MnuResultsColorBar.Click, AddressOf ShowVDialog
+        AddHandler Me.MnuResultsTable.Click, AddressOf ShowResultsDialog
+        AddHandler Me.MnuResultsColorBar.Click, AddressOf ShowColorBarDialog
         AddHandler Me.MnuHelpContents.Click, AddressOf ShowHelpContents
-        AddHandler Me.MnuHelpExamples.Click, AddressOf OpenApplicationFolder
+        AddHandler Me.MnuHelpExamples.Click, AddressOf OpenExampleModel
         AddHandler Me.MnuHelpWebsite.Click, AddressOf OpenWebsite
-        AddHandler Me.MnuHelpRegister.Click, AddressOf ShowDDialog
+        AddHandler Me.MnuHelpRegister.Click, AddressOf ShowRegistrationDialog
         AddHandler Me._aboutMenuItem.Click, AddressOf ShowAboutBox
 
-        AddHandler Me.BtnNew.Click, AddressOf OpenMainDialogWithSavePrompt
-        AddHandler Me.BtnOpen.Click, AddressOf OpenTertiaryDialogWithSavePrompt
-        AddHandler Me.BtnSave.Click, AddressOf ShowUDialog
+        AddHandler Me.BtnNew.Click, AddressOf NewModelWithSavePrompt
+        AddHandler Me.BtnOpen.Click, AddressOf OpenModelWithSavePrompt
+        AddHandler Me.BtnSave.Click, AddressOf SaveButtonClick
         AddHandler Me.BtnUndo.Click, AddressOf AppUtilities.Undo
         AddHandler Me.BtnRedo.Click, AddressOf AppUtilities.Redo
-        AddHandler Me.BtnZoomIn.Click, AddressOf InvokeHmCommand
-        AddHandler Me.BtnZoomOut.Click, AddressOf InvokeHnCommand
+        AddHandler Me.BtnZoomIn.Click, AddressOf ZoomInClick
+        AddHandler Me.BtnZoomOut.Click, AddressOf ZoomOutClick
         AddHandler Me.BtnZoomExtents.Click, AddressOf RefreshDrawingView
         AddHandler Me.BTTOOL_UNDO.Click, AddressOf UndoLastStep
         AddHandler Me._zoomWindowButton.Click, AddressOf StartZoomWindow
         AddHandler Me._panButton.Click, AddressOf StartPan
         AddHandler Me._runAnalysisButton.Click, AddressOf CleanupInvalidEntities
         AddHandler Me.BtnSelect.Click, AddressOf ResetCursorMode
-        AddHandler Me.BtnAddNode.Click, AddressOf ToggleModeOneTool
-        AddHandler Me.cmdAddMembers.Click, AddressOf ToggleModeTwoTool
-        AddHandler Me.BtnAddSupport.Click, AddressOf ToggleModeThreeTool
+        AddHandler Me.BtnAddNode.Click, AddressOf ToggleNodeTool
+        AddHandler Me.cmdAddMembers.Click, AddressOf ToggleElementTool
+        AddHandler Me.BtnAddSupport.Click, AddressOf ToggleSupportTool
         AddHandler Me.cmdAddNodes.Click, AddressOf CheckMaterialsAndSectionsAndOpenDialog
         AddHandler Me.cmdAddSupports.Click, AddressOf CheckNodesAndOpenDialog
         AddHandler Me.cmdAddMemberLoads.Click, AddressOf CheckElementsAndOpenDialog
-        AddHandler Me.BtnViewModel.Click, AddressOf SetViewModeZero
-        AddHandler Me.cmdComputeAndShowreactions.Click, AddressOf SetViewModeOne
-        AddHandler Me.cmdAnalysisSummary.Click, AddressOf SetViewModeTwo
-        AddHandler Me.cmdLoadCombinationsAnalysisSummary.Click, AddressOf SetViewModeThree
-        AddHandler Me.cmdEndShearsAllLoads.Click, AddressOf SetViewModeFour
-        AddHandler Me.cmdEndBMsAllLoads.Click, AddressOf SetViewModeFive
-        AddHandler Me.cmdPrintJRA.Click, AddressOf ShowQDialog
-        AddHandler Me.BtnColorBar.Click, AddressOf ShowVDialog
+        AddHandler Me.BtnViewModel.Click, AddressOf ShowModelView
+        AddHandler Me.cmdComputeAndShowreactions.Click, AddressOf ShowAxialForces
+        AddHandler Me.cmdAnalysisSummary.Click, AddressOf ShowShearForces
+        AddHandler Me.cmdLoadCombinationsAnalysisSummary.Click, AddressOf ShowBendingMoments
+        AddHandler Me.cmdEndShearsAllLoads.Click, AddressOf ShowDeflection
+        AddHandler Me.cmdEndBMsAllLoads.Click, AddressOf ShowSupportReactions
+        AddHandler Me.cmdPrintJRA.Click, AddressOf ShowResultsDialog
+        AddHandler Me.BtnColorBar.Click, AddressOf ShowColorBarDialog
         AddHandler Me.BtnShowHideLeftPanel.Click, AddressOf ToggleSecondaryPanel
 
         AddHandler Me.LblDefaultMaterial.Click, AddressOf SetDefaultMaterial
@@ -769,12 +769,12 @@ Partial Class FrmMain
         AddHandler Me.BtnScaleDown.Click, AddressOf OnScaleButtonClick
         AddHandler Me.BtnScaleUp.Click, AddressOf OnScaleButtonClick
 
-        AddHandler Me.MnuCtxZoomIn.Click, AddressOf InvokeHmCommand
-        AddHandler Me.MnuCtxZoomOut.Click, AddressOf InvokeHnCommand
+        AddHandler Me.MnuCtxZoomIn.Click, AddressOf ZoomInClick
+        AddHandler Me.MnuCtxZoomOut.Click, AddressOf ZoomOutClick
         AddHandler Me.MnuCtxZoomExtents.Click, AddressOf RefreshDrawingView
         AddHandler Me.MnuCtxCopyImage.Click, AddressOf OnCopyImageClick
         AddHandler Me.MnuCtxSaveImage.Click, AddressOf SaveImageClick
-        AddHandler Me.MnuCtxSave.Click, AddressOf ShowUDialogAgain
+        AddHandler Me.MnuCtxSave.Click, AddressOf SaveContextMenuClick
         AddHandler Me.MnuCtxNodeProperties.Click, AddressOf OnEditLayerClick
         AddHandler Me.NodeDelete.Click, AddressOf OnRemoveLayerClick
         AddHandler Me.SupportEditSupport.Click, AddressOf CycleNodeConstraint
