@@ -263,88 +263,88 @@ Partial Public Class FrmUnits
     ''' is passed as the source of every conversion, so this must run while the model still holds
     ''' the old units, before they are replaced.
     ''' </summary>
-    Private Sub ConvertModelUnits(ByVal DefBobjUSDSData As UnitsStructure)  'What happens when units change (the big thing)
+    Private Sub ConvertModelUnits(ByVal newUnits As UnitsStructure)  'What happens when units change (the big thing)
         Dim i, j, k, l, m, n, o, p As Long
         ' Each group is converted only when its own unit string differs, so a value is never
         ' rescaled for a unit that did not change. For example, changing only Force leaves node
         ' coordinates untouched.
-        If CurrentModel.Units.Coordinates <> DefBobjUSDSData.Coordinates Then
+        If CurrentModel.Units.Coordinates <> newUnits.Coordinates Then
             ' Counters run from 1 to the count and index with minus one because the arrays are
             ' zero-based. With 3 nodes, entries 0, 1 and 2 are converted.
             For j = 1 To CurrentModel.NodeCount()
-                CurrentModel.Node(j - 1).X.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Node(j - 1).X.GivenValue, QuantityKind.Length, CurrentModel.Units, DefBobjUSDSData)
-                CurrentModel.Node(j - 1).Y.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Node(j - 1).Y.GivenValue, QuantityKind.Length, CurrentModel.Units, DefBobjUSDSData)
+                CurrentModel.Node(j - 1).X.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Node(j - 1).X.GivenValue, QuantityKind.Length, CurrentModel.Units, newUnits)
+                CurrentModel.Node(j - 1).Y.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Node(j - 1).Y.GivenValue, QuantityKind.Length, CurrentModel.Units, newUnits)
             Next
         End If
 
-        If CurrentModel.Units.Acceleration <> DefBobjUSDSData.Acceleration Then
-            CurrentModel.AccelerationX.GivenValue = UnitConversion.ConvertBetween(CurrentModel.AccelerationX.GivenValue, QuantityKind.Acceleration, CurrentModel.Units, DefBobjUSDSData)
-            CurrentModel.AccelerationY.GivenValue = UnitConversion.ConvertBetween(CurrentModel.AccelerationY.GivenValue, QuantityKind.Acceleration, CurrentModel.Units, DefBobjUSDSData)
+        If CurrentModel.Units.Acceleration <> newUnits.Acceleration Then
+            CurrentModel.AccelerationX.GivenValue = UnitConversion.ConvertBetween(CurrentModel.AccelerationX.GivenValue, QuantityKind.Acceleration, CurrentModel.Units, newUnits)
+            CurrentModel.AccelerationY.GivenValue = UnitConversion.ConvertBetween(CurrentModel.AccelerationY.GivenValue, QuantityKind.Acceleration, CurrentModel.Units, newUnits)
         End If
 
-        If CurrentModel.Units.ElasticModulus <> DefBobjUSDSData.ElasticModulus Then
+        If CurrentModel.Units.ElasticModulus <> newUnits.ElasticModulus Then
             For o = 1 To CurrentModel.NumMATERIALS
-                CurrentModel.Material(o - 1).E.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Material(o - 1).E.GivenValue, QuantityKind.ElasticModulus, CurrentModel.Units, DefBobjUSDSData)
+                CurrentModel.Material(o - 1).E.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Material(o - 1).E.GivenValue, QuantityKind.ElasticModulus, CurrentModel.Units, newUnits)
             Next
         End If
 
-        If CurrentModel.Units.Density <> DefBobjUSDSData.Density Then
+        If CurrentModel.Units.Density <> newUnits.Density Then
             For p = 1 To CurrentModel.NumMATERIALS
-                CurrentModel.Material(p - 1).d.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Material(p - 1).d.GivenValue, QuantityKind.Density, CurrentModel.Units, DefBobjUSDSData)
+                CurrentModel.Material(p - 1).d.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Material(p - 1).d.GivenValue, QuantityKind.Density, CurrentModel.Units, newUnits)
             Next
         End If
 
-        If CurrentModel.Units.Area <> DefBobjUSDSData.Area Then
+        If CurrentModel.Units.Area <> newUnits.Area Then
             For l = 1 To CurrentModel.NumSECTIONS
-                CurrentModel.Section(l - 1).Area.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Section(l - 1).Area.GivenValue, QuantityKind.Area, CurrentModel.Units, DefBobjUSDSData)
+                CurrentModel.Section(l - 1).Area.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Section(l - 1).Area.GivenValue, QuantityKind.Area, CurrentModel.Units, newUnits)
             Next
         End If
 
-        If CurrentModel.Units.MomentOfInertia <> DefBobjUSDSData.MomentOfInertia Then
+        If CurrentModel.Units.MomentOfInertia <> newUnits.MomentOfInertia Then
             For m = 1 To CurrentModel.NumSECTIONS
-                CurrentModel.Section(m - 1).I.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Section(m - 1).I.GivenValue, QuantityKind.MomentOfInertia, CurrentModel.Units, DefBobjUSDSData)
+                CurrentModel.Section(m - 1).I.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Section(m - 1).I.GivenValue, QuantityKind.MomentOfInertia, CurrentModel.Units, newUnits)
             Next
         End If
 
-        If CurrentModel.Units.Stiffness <> DefBobjUSDSData.Stiffness Then
+        If CurrentModel.Units.Stiffness <> newUnits.Stiffness Then
             ' Springs are walked with the node count, so the Spring array must hold at least one
             ' entry per node. KXStif and KYStif are converted as linear stiffness here, and KZStif
             ' as rotational stiffness in its own block below.
             For i = 1 To CurrentModel.NodeCount()
-                CurrentModel.Spring(i - 1).KXStif.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Spring(i - 1).KXStif.GivenValue, QuantityKind.Stiffness, CurrentModel.Units, DefBobjUSDSData)
-                CurrentModel.Spring(i - 1).KYStif.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Spring(i - 1).KYStif.GivenValue, QuantityKind.Stiffness, CurrentModel.Units, DefBobjUSDSData)
+                CurrentModel.Spring(i - 1).KXStif.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Spring(i - 1).KXStif.GivenValue, QuantityKind.Stiffness, CurrentModel.Units, newUnits)
+                CurrentModel.Spring(i - 1).KYStif.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Spring(i - 1).KYStif.GivenValue, QuantityKind.Stiffness, CurrentModel.Units, newUnits)
             Next
         End If
 
-        If CurrentModel.Units.RotationalStiffness <> DefBobjUSDSData.RotationalStiffness Then
+        If CurrentModel.Units.RotationalStiffness <> newUnits.RotationalStiffness Then
             For i = 1 To CurrentModel.NodeCount()
-                CurrentModel.Spring(i - 1).KZStif.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Spring(i - 1).KZStif.GivenValue, QuantityKind.RotationalStiffness, CurrentModel.Units, DefBobjUSDSData)
+                CurrentModel.Spring(i - 1).KZStif.GivenValue = UnitConversion.ConvertBetween(CurrentModel.Spring(i - 1).KZStif.GivenValue, QuantityKind.RotationalStiffness, CurrentModel.Units, newUnits)
             Next
         End If
 
-        If CurrentModel.Units.Force <> DefBobjUSDSData.Force Then
+        If CurrentModel.Units.Force <> newUnits.Force Then
             ' Nodal loads also use the node count. FX and FY are converted as forces here, and MZ
             ' as a moment in its own block below.
             For n = 1 To CurrentModel.NodeCount()
-                CurrentModel.NodalLoad(n - 1).FX.GivenValue = UnitConversion.ConvertBetween(CurrentModel.NodalLoad(n - 1).FX.GivenValue, QuantityKind.Force, CurrentModel.Units, DefBobjUSDSData)
-                CurrentModel.NodalLoad(n - 1).FY.GivenValue = UnitConversion.ConvertBetween(CurrentModel.NodalLoad(n - 1).FY.GivenValue, QuantityKind.Force, CurrentModel.Units, DefBobjUSDSData)
+                CurrentModel.NodalLoad(n - 1).FX.GivenValue = UnitConversion.ConvertBetween(CurrentModel.NodalLoad(n - 1).FX.GivenValue, QuantityKind.Force, CurrentModel.Units, newUnits)
+                CurrentModel.NodalLoad(n - 1).FY.GivenValue = UnitConversion.ConvertBetween(CurrentModel.NodalLoad(n - 1).FY.GivenValue, QuantityKind.Force, CurrentModel.Units, newUnits)
             Next
         End If
 
-        If CurrentModel.Units.Moment <> DefBobjUSDSData.Moment Then
+        If CurrentModel.Units.Moment <> newUnits.Moment Then
             For n = 1 To CurrentModel.NodeCount()
-                CurrentModel.NodalLoad(n - 1).MZ.GivenValue = UnitConversion.ConvertBetween(CurrentModel.NodalLoad(n - 1).MZ.GivenValue, QuantityKind.Moment, CurrentModel.Units, DefBobjUSDSData)
+                CurrentModel.NodalLoad(n - 1).MZ.GivenValue = UnitConversion.ConvertBetween(CurrentModel.NodalLoad(n - 1).MZ.GivenValue, QuantityKind.Moment, CurrentModel.Units, newUnits)
             Next
         End If
 
-        If CurrentModel.Units.DistributedLoad <> DefBobjUSDSData.DistributedLoad Then
+        If CurrentModel.Units.DistributedLoad <> newUnits.DistributedLoad Then
             ' Elemental loads use the element count. The values at both ends, i and j, are
             ' converted in X and in Y.
             For k = 1 To CurrentModel.NumELEMENTS
-                CurrentModel.ElementalLoad(k - 1).fXi.GivenValue = UnitConversion.ConvertBetween(CurrentModel.ElementalLoad(k - 1).fXi.GivenValue, QuantityKind.DistributedLoad, CurrentModel.Units, DefBobjUSDSData)
-                CurrentModel.ElementalLoad(k - 1).fXj.GivenValue = UnitConversion.ConvertBetween(CurrentModel.ElementalLoad(k - 1).fXj.GivenValue, QuantityKind.DistributedLoad, CurrentModel.Units, DefBobjUSDSData)
-                CurrentModel.ElementalLoad(k - 1).fYi.GivenValue = UnitConversion.ConvertBetween(CurrentModel.ElementalLoad(k - 1).fYi.GivenValue, QuantityKind.DistributedLoad, CurrentModel.Units, DefBobjUSDSData)
-                CurrentModel.ElementalLoad(k - 1).fYj.GivenValue = UnitConversion.ConvertBetween(CurrentModel.ElementalLoad(k - 1).fYj.GivenValue, QuantityKind.DistributedLoad, CurrentModel.Units, DefBobjUSDSData)
+                CurrentModel.ElementalLoad(k - 1).fXi.GivenValue = UnitConversion.ConvertBetween(CurrentModel.ElementalLoad(k - 1).fXi.GivenValue, QuantityKind.DistributedLoad, CurrentModel.Units, newUnits)
+                CurrentModel.ElementalLoad(k - 1).fXj.GivenValue = UnitConversion.ConvertBetween(CurrentModel.ElementalLoad(k - 1).fXj.GivenValue, QuantityKind.DistributedLoad, CurrentModel.Units, newUnits)
+                CurrentModel.ElementalLoad(k - 1).fYi.GivenValue = UnitConversion.ConvertBetween(CurrentModel.ElementalLoad(k - 1).fYi.GivenValue, QuantityKind.DistributedLoad, CurrentModel.Units, newUnits)
+                CurrentModel.ElementalLoad(k - 1).fYj.GivenValue = UnitConversion.ConvertBetween(CurrentModel.ElementalLoad(k - 1).fYj.GivenValue, QuantityKind.DistributedLoad, CurrentModel.Units, newUnits)
             Next
         End If
 
