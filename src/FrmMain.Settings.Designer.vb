@@ -2,7 +2,7 @@ Partial Public Class FrmMain
     Inherits System.Windows.Forms.Form
 
     ' Settings panel of the left side: one TabPage per settings group in the TabControl TabSettings.
-    ' Each control's Name is the string its change handler matches on (FrmMain.8, .9 and .10), so
+    ' Each control's Name is the string its change handler matches on (FrmMain.SettingsControls, .DrawingOptions and .SettingsAndHelp), so
     ' ApplySettingsToControls, the handlers and RestoreDefaultSettings all reach the same control.
 
     Friend WithEvents TabSettingsGeneral As System.Windows.Forms.TabPage
@@ -13,7 +13,7 @@ Partial Public Class FrmMain
     Friend WithEvents TabSettingsResults As System.Windows.Forms.TabPage
     Friend WithEvents ErrorProvider_FrmMain As System.Windows.Forms.ErrorProvider
 
-    'General (group 1); DebugCheckBox is declared in FrmMain.12.vb
+    'General (group 1); DebugCheckBox is declared in FrmMain.CanvasControls.vb
     Friend WithEvents CheckBox_GeneralShowAxes As System.Windows.Forms.CheckBox
     Friend WithEvents CheckBox_GeneralShowGrid As System.Windows.Forms.CheckBox
     Friend WithEvents TextBox_GeneralGridSize As System.Windows.Forms.TextBox
@@ -56,7 +56,7 @@ Partial Public Class FrmMain
     Friend WithEvents Chk_ShowUnits As System.Windows.Forms.CheckBox
     Friend WithEvents Button_ModelDefaults As System.Windows.Forms.Button
 
-    'N V M diagrams (group 3); imageListSmall and imageListLarge are declared in FrmMain.2.Designer.vb
+    'N V M diagrams (group 3); imageListSmall and imageListLarge are declared in FrmMain.OptionControls.Designer.vb
     Friend WithEvents Chk_NVMShowLabels As System.Windows.Forms.CheckBox
     Friend WithEvents Chk_NVMShowExtremes As System.Windows.Forms.CheckBox
     Friend WithEvents Chk_NVMShowZeroes As System.Windows.Forms.CheckBox

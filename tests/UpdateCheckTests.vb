@@ -3,7 +3,7 @@ Imports ProductInfoServer
 ''' <summary>
 ''' The update check (ModelFileIO.FetchProductInfoLines, ParseVersion, IsNewerVersion) against the
 ''' product-information stand-in in stubs/ProductInfoServer, run in-process on a free port that
-''' App_CompanyRootURL points at for the test. The lines are read as frmAbout and FrmMain.2 read
+''' App_CompanyRootURL points at for the test. The lines are read as frmAbout and FrmMain.FormEvents read
 ''' them: 0 web site / download path, 1 release-notes path, 2 last-version path, versions from 3.
 ''' </summary>
 Public Class UpdateCheckTests
@@ -76,7 +76,7 @@ Public Class UpdateCheckTests
                 Assert.Equal(New Version(1, 1, 0, 0), versions(0))
                 Assert.True(ModelFileIO.IsNewerVersion(versions(0), ProgramVersion))
 
-                ' FrmMain.2 appends line 1 to the root and ReportViewer fetches it.
+                ' FrmMain.FormEvents appends line 1 to the root and ReportViewer fetches it.
                 Using viewer As New ReportViewer(host.RootUrl & lines(1).Trim, "notes")
                     viewer.Show()
                     Assert.Contains("1.1.0.0", viewer.TxtReport.Text)

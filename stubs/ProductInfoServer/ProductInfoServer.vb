@@ -12,7 +12,7 @@
 ' information's line 1 names, taken in the product information's folder. Port 0 picks a free
 ' port. It serves until the process is ended (Ctrl+C). The files are read on each request.
 '
-' Layout of the product information (what frmAbout and FrmMain.2 read): line 0 the web site /
+' Layout of the product information (what frmAbout and FrmMain.FormEvents read): line 0 the web site /
 ' download path, line 1 the special version / release-notes path, line 2 the last-version path
 ' (paths are appended to App_CompanyRootURL), then one version a.b.c.d per line from line 3,
 ' the newest first. The program splits the text with ResourceStrings.Lookup(-418954735), which the
