@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' The units dialog (issue 10) on the real form: its presets and ConvertModelUnits. The preset
+''' The units dialog on the real form: its presets and ConvertModelUnits. The preset
 ''' named ImperialUnits holds the SI-like units (m, kN, cm²), MetricUnits the US ones (ft, kip, in²).
 ''' </summary>
 Public Class UnitsFormTests
