@@ -87,7 +87,7 @@ Partial Public Class FrmMain
                 _snapPen.Color = AppSettings.Current2.ColorsGUI_SnapRectangle
                 ' The 12 by 12 square is offset by 6 on each axis, so it is centred on the stored
                 ' point.
-                objGraphics.DrawRectangle(_snapPen, CInt(CDbl(_pointerScreenX) - 6), CInt(CDbl(_pointerScreenY) - 6), 12, 12)
+                objGraphics.DrawRectangle(_snapPen, _pointerScreenX - 6, _pointerScreenY - 6, 12, 12)
             End If
 
             'DRAWS RELATIVE COORDINATES OF ACTIVE POSITION

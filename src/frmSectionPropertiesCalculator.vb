@@ -254,7 +254,6 @@ Public Class frmSectionPropertiesCalculator
         Dim FaceGroundDimensions(8) As Double
         Dim FaceGroundStrings(8) As String
         If boldGridFont Is Nothing Then boldGridFont = New Font(DefaultFont, FontStyle.Bold)
-        Dim strBoldFont As Font = boldGridFont
 
         dim1 = Val(NTextBox1.Text)                  'base exterior section
         dim2 = Val(NTextBox2.Text)                  'high exteior section
@@ -364,7 +363,7 @@ Public Class frmSectionPropertiesCalculator
         'Makes the rows 2 to 4 bold, in all the columns
         For i = 2 To 4
             For j = 0 To 2
-                DataGridView1.Rows(i).Cells(j).Style.Font = strBoldFont
+                DataGridView1.Rows(i).Cells(j).Style.Font = boldGridFont
             Next j
         Next i
 
