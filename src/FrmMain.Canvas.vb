@@ -323,8 +323,8 @@ Partial Public Class FrmMain
 
     Private Sub OnCanvasMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
 
-        Dim nex As Double
-        Dim Ney As Double
+        Dim snappedX As Double
+        Dim snappedY As Double
         Dim scrX As Integer = e.X
         Dim scrY As Integer = e.Y
         Dim realX As Double = GraphDrawing.ToAxisValue(scrX, AppState.Scale.View)
@@ -359,12 +359,12 @@ Partial Public Class FrmMain
 
 
         If AppSettings.Current2().DrawGeneral_SnapModeOption Then
-            nex = SnapToSnapSize(realX)
-            Ney = SnapToSnapSize(realY)
+            snappedX = SnapToSnapSize(realX)
+            snappedY = SnapToSnapSize(realY)
             ' The snapped screen position is kept for the next press, which uses it as the anchor
             ' when snap is on.
-            _pointerScreenX = CInt(GraphDrawing.ToAxisLong(nex, AppState.Scale.View))
-            _pointerScreenY = CInt(GraphDrawing.ToAxisLongWithOffset(Ney, AppState.Scale.View, PbxDrawing.Height))
+            _pointerScreenX = CInt(GraphDrawing.ToAxisLong(snappedX, AppState.Scale.View))
+            _pointerScreenY = CInt(GraphDrawing.ToAxisLongWithOffset(snappedY, AppState.Scale.View, PbxDrawing.Height))
         End If
 
         ViewRenderer.RenderToPictureBox(PbxDrawing, AppState.Scale, AppState.ResultKind)
@@ -473,7 +473,7 @@ Partial Public Class FrmMain
                 ' the start node.
                 If Not (_hasSelectedNode) Then
                     If (AppSettings.Current2().DrawGeneral_SnapModeOption) Then
-                        ModelAndAnalysis.CurrentModel.AddNode(nex, Ney)
+                        ModelAndAnalysis.CurrentModel.AddNode(snappedX, snappedY)
                     Else
                         ModelAndAnalysis.CurrentModel.AddNode(realX, realY)
                     End If

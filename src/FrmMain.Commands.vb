@@ -472,11 +472,11 @@ Partial Public Class FrmMain
         Help.ShowHelp(Me.ParentForm, AppSettings.Current2.App_HelpFile, HelpNavigator.TableOfContents, Nothing)
     End Sub
     Private Sub OpenExampleModel(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim nome As String
+        Dim fileName As String
         ' The model is opened through OpenModel from a path made of the executable's folder plus a
         ' resource suffix.
-        nome = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & ResourceStrings.Lookup(-418965940)
-        OpenModel(nome)
+        fileName = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & ResourceStrings.Lookup(-418965940)
+        OpenModel(fileName)
     End Sub
     Private Sub OpenWebsite(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Without a program that opens the address (or with an address it cannot open), Start

@@ -362,7 +362,7 @@ Partial Public Class FrmMain
                     Dim maximumLoadMagn As Double = ModelAndAnalysis.CurrentModel.GetMaxElementEndForce(True)
                     ModelAndAnalysis.CurrentModel.GetMaxElementEndMoment(True)
 
-                    Dim dblValue As String = String.Empty
+                    Dim valueText As String = String.Empty
                     Dim ptAStart As New MathGeometry.TwoDPoint
                     Dim ptBEnd As New MathGeometry.TwoDPoint
                     ptAStart.X = ModelAndAnalysis.CurrentModel.Node(CInt(nodeA - 1)).X.GivenValue
@@ -392,11 +392,11 @@ Partial Public Class FrmMain
                             reactionStrDirection = 18
                         End If
                         GraphDrawing.DrawTriangleMarker(objGraphics, AppState.Scale.View, forcesPen, forcesThinPen, ptAStart.X, ptAStart.Y, reactionStrDirection, 0, angle + forceAngle, CInt(forceMagnitude), arrowHeadLength, arrowHeadWidth, True, forcesArrowBrush, True)
-                        dblValue = NumericMath.FormatFixedDecimals(Abs(axialForceEndI), ModelAndAnalysis.CurrentModel.Decimals.Force)
+                        valueText = NumericMath.FormatFixedDecimals(Abs(axialForceEndI), ModelAndAnalysis.CurrentModel.Decimals.Force)
 
-                        If AppSettings.Current2.DrawModel_ShowUnitsOnDrawing Then dblValue += AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Force)
+                        If AppSettings.Current2.DrawModel_ShowUnitsOnDrawing Then valueText += AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Force)
 
-                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.View, forcesFont, forcesBrush, ptAStart.X, ptAStart.Y, dblValue, angle, Nothing, GraphDrawing.CreateAngleFormat(180), CInt(-(forceMagnitude + 18)), 0)
+                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.View, forcesFont, forcesBrush, ptAStart.X, ptAStart.Y, valueText, angle, Nothing, GraphDrawing.CreateAngleFormat(180), CInt(-(forceMagnitude + 18)), 0)
                     End If
 
                     'DRAWS NODE B CONTRIBUTION
@@ -415,11 +415,11 @@ Partial Public Class FrmMain
 
                         GraphDrawing.DrawTriangleMarker(objGraphics, AppState.Scale.View, forcesPen, forcesThinPen, ptBEnd.X, ptBEnd.Y, reactionStrDirection, 0, angle + forceAngle, CInt(forceMagnitude), arrowHeadLength, arrowHeadWidth, True, forcesArrowBrush, True)
 
-                        dblValue = NumericMath.FormatFixedDecimals(Abs(axialForceEndJ), ModelAndAnalysis.CurrentModel.Decimals.Force)
+                        valueText = NumericMath.FormatFixedDecimals(Abs(axialForceEndJ), ModelAndAnalysis.CurrentModel.Decimals.Force)
 
-                        If AppSettings.Current2.DrawModel_ShowUnitsOnDrawing Then dblValue += AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Force)
+                        If AppSettings.Current2.DrawModel_ShowUnitsOnDrawing Then valueText += AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Force)
 
-                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.View, forcesFont, forcesBrush, ptBEnd.X, ptBEnd.Y, dblValue, angle, Nothing, GraphDrawing.CreateAngleFormat(0), CInt(forceMagnitude + 18), 0)
+                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.View, forcesFont, forcesBrush, ptBEnd.X, ptBEnd.Y, valueText, angle, Nothing, GraphDrawing.CreateAngleFormat(0), CInt(forceMagnitude + 18), 0)
                     End If
 
 
@@ -437,15 +437,15 @@ Partial Public Class FrmMain
                         If forceMagnitude < 8 Then forceMagnitude = 8
                         GraphDrawing.DrawTriangleMarker(objGraphics, AppState.Scale.View, forcesPen, forcesThinPen, ptAStart.X, ptAStart.Y, 18, 0, angle + forceAngle, CInt(forceMagnitude), arrowHeadLength, arrowHeadWidth, True, forcesArrowBrush, True)
 
-                        dblValue = NumericMath.FormatFixedDecimals(Abs(shearForceEndI), ModelAndAnalysis.CurrentModel.Decimals.Force)
+                        valueText = NumericMath.FormatFixedDecimals(Abs(shearForceEndI), ModelAndAnalysis.CurrentModel.Decimals.Force)
 
                         If AppSettings.Current2.DrawModel_ShowUnitsOnDrawing Then
-                            dblValue += AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Force)
+                            valueText += AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Force)
                         End If
 
                         ' The label offset is perpendicular and opposite the arrow's sign, pushed
                         ' past the arrow length plus 18 px.
-                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.View, forcesFont, forcesBrush, ptAStart.X, ptAStart.Y, dblValue, angle, Nothing, GraphDrawing.CreateAngleFormat(forceAngle), 0, CInt(Sign(-currentForceSign) * (forceMagnitude + 18)))
+                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.View, forcesFont, forcesBrush, ptAStart.X, ptAStart.Y, valueText, angle, Nothing, GraphDrawing.CreateAngleFormat(forceAngle), 0, CInt(Sign(-currentForceSign) * (forceMagnitude + 18)))
                     End If
 
                     'DRAWS NODAL JOINT CONTRIBUTION
@@ -460,11 +460,11 @@ Partial Public Class FrmMain
                         If forceMagnitude < 8 Then forceMagnitude = 8
                         GraphDrawing.DrawTriangleMarker(objGraphics, AppState.Scale.View, forcesPen, forcesThinPen, ptBEnd.X, ptBEnd.Y, 18, 0, angle + forceAngle, CInt(forceMagnitude), arrowHeadLength, arrowHeadWidth, True, forcesArrowBrush, True)
 
-                        dblValue = NumericMath.FormatFixedDecimals(Abs(shearForceEndJ), ModelAndAnalysis.CurrentModel.Decimals.Force)
+                        valueText = NumericMath.FormatFixedDecimals(Abs(shearForceEndJ), ModelAndAnalysis.CurrentModel.Decimals.Force)
 
-                        If AppSettings.Current2.DrawModel_ShowUnitsOnDrawing Then dblValue += AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Force)
+                        If AppSettings.Current2.DrawModel_ShowUnitsOnDrawing Then valueText += AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Force)
 
-                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.View, forcesFont, forcesBrush, ptBEnd.X, ptBEnd.Y, dblValue, angle, Nothing, GraphDrawing.CreateAngleFormat(forceAngle), 0, CInt(Sign(-currentForceSign) * (forceMagnitude + 18)))
+                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.View, forcesFont, forcesBrush, ptBEnd.X, ptBEnd.Y, valueText, angle, Nothing, GraphDrawing.CreateAngleFormat(forceAngle), 0, CInt(Sign(-currentForceSign) * (forceMagnitude + 18)))
 
                     End If
 
@@ -525,13 +525,13 @@ Partial Public Class FrmMain
                         'DRAWS THE MOMENT ARROWS AND STRING WEIGHTS
                         GraphDrawing.DrawBarOffset(objGraphics, AppState.Scale.View, forcesPen, ptAStart.X, ptAStart.Y, CInt(deltaByToPgtBstartX), CInt(deltaByToPgtBstartY), CInt(arrowStartAX), CInt(arrowStartAY))
                         GraphDrawing.DrawBarOffset(objGraphics, AppState.Scale.View, forcesPen, ptAStart.X, ptAStart.Y, CInt(deltaByToPgtBstartX), CInt(deltaByToPgtBstartY), CInt(arrowEndAX), CInt(arrowEndAY))
-                        dblValue = NumericMath.FormatFixedDecimals(Abs(momentEndI), ModelAndAnalysis.CurrentModel.Decimals.Moment)
+                        valueText = NumericMath.FormatFixedDecimals(Abs(momentEndI), ModelAndAnalysis.CurrentModel.Decimals.Moment)
                         If AppSettings.Current2.DrawModel_ShowUnitsOnDrawing Then
-                            dblValue = dblValue + AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Moment)
+                            valueText = valueText + AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Moment)
                         End If
                         ' The text angle follows the arc sweep minus the element angle, turned 90
                         ' degrees in the sweep's direction.
-                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.View, forcesFont, forcesBrush, ptAStart.X, ptAStart.Y, dblValue, angle, Nothing, GraphDrawing.CreateAngleFormat(forceMagnitude - angle + 90 * Sign(forceMagnitude - angle)), CInt(reactionLineEndPtI.X), CInt(reactionLineEndPtI.Y))
+                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.View, forcesFont, forcesBrush, ptAStart.X, ptAStart.Y, valueText, angle, Nothing, GraphDrawing.CreateAngleFormat(forceMagnitude - angle + 90 * Sign(forceMagnitude - angle)), CInt(reactionLineEndPtI.X), CInt(reactionLineEndPtI.Y))
                     End If
                     If momentEndJ <> 0 AndAlso Abs(momentEndJ) > 0.0000000001 Then
                         currentForceSign = Math.Sign(momentEndJ)
@@ -585,11 +585,11 @@ Partial Public Class FrmMain
                         arrowEndBY = arrowPgtBRotated.Item(1, 0)
                         GraphDrawing.DrawBarOffset(objGraphics, AppState.Scale.View, forcesPen, ptBEnd.X, ptBEnd.Y, CInt(deltaByToPgtBstartX), CInt(deltaByToPgtBstartY), CInt(arrowStartBX), CInt(arrowStartBY))
                         GraphDrawing.DrawBarOffset(objGraphics, AppState.Scale.View, forcesPen, ptBEnd.X, ptBEnd.Y, CInt(deltaByToPgtBstartX), CInt(deltaByToPgtBstartY), CInt(arrowEndBX), CInt(arrowEndBY))
-                        dblValue = NumericMath.FormatFixedDecimals(Abs(momentEndJ), ModelAndAnalysis.CurrentModel.Decimals.Moment)
+                        valueText = NumericMath.FormatFixedDecimals(Abs(momentEndJ), ModelAndAnalysis.CurrentModel.Decimals.Moment)
                         If AppSettings.Current2.DrawModel_ShowUnitsOnDrawing Then
-                            dblValue = dblValue + AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Moment)
+                            valueText = valueText + AlphabetLabel.GetUnitLabel(ModelAndAnalysis.CurrentModel.Units.Moment)
                         End If
-                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.View, forcesFont, forcesBrush, ptBEnd.X, ptBEnd.Y, dblValue, angle, Nothing, GraphDrawing.CreateAngleFormat(forceMagnitude - angle + 90 * Sign(forceMagnitude - angle)), CInt(reactionLineEndPtJ.X), CInt(reactionLineEndPtJ.Y))
+                        GraphDrawing.DrawRotatedText(objGraphics, AppState.Scale.View, forcesFont, forcesBrush, ptBEnd.X, ptBEnd.Y, valueText, angle, Nothing, GraphDrawing.CreateAngleFormat(forceMagnitude - angle + 90 * Sign(forceMagnitude - angle)), CInt(reactionLineEndPtJ.X), CInt(reactionLineEndPtJ.Y))
                     End If
                 End If
             End If
