@@ -1202,10 +1202,10 @@ Partial Module ModelAndAnalysis
         ''' Evaluates on CurrentModel, using this instance's PassElement.
         ''' </summary>
         Public Function ElementPassResult(ByVal x As Double) As Double
-            Return CurrentModel.ElementDeflectionAt(Me.PassElement, x)
+            Return CurrentModel.ElementMomentAt(Me.PassElement, x)
         End Function
         ''' <summary>
-        ''' Finds the positions on 0..L where ElementDeflectionAt is zero. The element number
+        ''' Finds the positions on 0..L where ElementMomentAt is zero. The element number
         ''' travels through PassElement because RealFunction takes only x, so two searches on one
         ''' instance must not overlap.
         ''' </summary>
@@ -1216,7 +1216,7 @@ Partial Module ModelAndAnalysis
             L = ElementLength(ElementNum)
             Return NumericMath.FindRootsInInterval(PassFunction, 0, L, 10, 1000)
         End Function
-        Public Function ElementShearAt(ByVal ElementNum As Long, ByVal Position As Double) As Double
+        Public Function ElementAxialForceAt(ByVal ElementNum As Long, ByVal Position As Double) As Double
             Dim x As Double
             Dim Rho, SecArea, L As Double
             Dim StartNode As Long = Element(ElementNum - 1).NodeI
@@ -1243,7 +1243,7 @@ Partial Module ModelAndAnalysis
         ''' Calls SegmentMomentNegative with the shear end force from column 1. MaxElementForces
         ''' negates this same call to get its shear values.
         ''' </summary>
-        Public Function ElementMomentAt(ByVal ElementNum As Long, ByVal Position As Double) As Double
+        Public Function ElementShearAt(ByVal ElementNum As Long, ByVal Position As Double) As Double
             Dim x As Double
             Dim Rho, SecArea, L As Double
             Dim StartNode As Long = Element(ElementNum - 1).NodeI
@@ -1269,7 +1269,7 @@ Partial Module ModelAndAnalysis
         ''' MaxElementForces uses for its moment values. ElementPassPositions searches for the zeros
         ''' of this function.
         ''' </summary>
-        Public Function ElementDeflectionAt(ByVal ElementNum As Long, ByVal Position As Double) As Double
+        Public Function ElementMomentAt(ByVal ElementNum As Long, ByVal Position As Double) As Double
             Dim x As Double
             Dim L, Rho, SecArea, MomentI, Result, MomentJ As Double
             Dim StartNode As Long = Element(ElementNum - 1).NodeI

@@ -61,11 +61,11 @@ Public Class AnalysisTests
         m.Constraint(1).DYCon = True
         m.SetElementalLoad(1, 0, 0, -5, -5)
         Assert.True(AnalysisModel.FinalizeModification())
-        ' Reactions q·L/2 = 10 kN; midspan moment q·L²/8 = 10 kNm (ElementDeflectionAt gives M(x)).
+        ' Reactions q·L/2 = 10 kN; midspan moment q·L²/8 = 10 kNm.
         Assert.Equal(10000, m.RESULTSConstraintSpringReactionsMAT.Item(0, 1), 6)
         Assert.Equal(10000, m.RESULTSConstraintSpringReactionsMAT.Item(1, 1), 6)
-        Assert.Equal(10000, Math.Abs(m.ElementDeflectionAt(1, 2)), 6)
-        Assert.Equal(0, m.ElementDeflectionAt(1, 0), 6)
+        Assert.Equal(10000, Math.Abs(m.ElementMomentAt(1, 2)), 6)
+        Assert.Equal(0, m.ElementMomentAt(1, 0), 6)
         Dim maxima = m.MaxForcesInUnits()
         Assert.Equal(0, maxima(0), 6)
         Assert.Equal(10, maxima(1), 6)
