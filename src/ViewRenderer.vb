@@ -14,7 +14,9 @@ Module ViewRenderer
         RenderBackBuffer(picture, state, kind)
         ' A picture box of zero size on the first call leaves no bitmap to copy.
         If AppState.Canvas Is Nothing Then Exit Sub
-        picture.CreateGraphics.DrawImage(AppState.Canvas, 0, 0)
+        Using screen As Graphics = picture.CreateGraphics
+            screen.DrawImage(AppState.Canvas, 0, 0)
+        End Using
         AppState.Buffer.Dispose()
     End Sub
 
@@ -25,8 +27,12 @@ Module ViewRenderer
     ''' </summary>
     Public Sub RenderBackBuffer(ByVal picture As PictureBox, ByVal state As AppState.DiagramState, ByVal kind As AppState.ResultKind2)
         If picture.ClientSize.Width >= 1 And picture.ClientSize.Height >= 1 Then
-            ' Passing the picture box's Graphics gives the bitmap the screen's resolution.
-            AppState.Canvas = New Bitmap(picture.Size.Width, picture.Size.Height, picture.CreateGraphics)
+            ' Passing the picture box's Graphics gives the bitmap the screen's resolution. The
+            ' bitmap it replaces is released.
+            If AppState.Canvas IsNot Nothing Then AppState.Canvas.Dispose()
+            Using screen As Graphics = picture.CreateGraphics
+                AppState.Canvas = New Bitmap(picture.Size.Width, picture.Size.Height, screen)
+            End Using
             AppState.Buffer = Graphics.FromImage(AppState.Canvas)
             With AppState.Buffer
                 ' Antialiasing smooths lines and arcs. Icons are drawn at their source pixel size,

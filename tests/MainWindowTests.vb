@@ -108,7 +108,10 @@ Public Class MainWindowTests
         main.MnuResultsAnalyse.PerformClick()
         main.BtnViewModel.PerformClick()
         Dim modelView = CountNear(AppState.Canvas, AppSettings.Current2.ColorsNVM_BendingMoment)
+        Dim previousCanvas = AppState.Canvas
         main.cmdLoadCombinationsAnalysisSummary.PerformClick()
+        ' A redraw releases the bitmap it replaces.
+        Assert.Throws(Of ArgumentException)(Function() previousCanvas.Width)
         Assert.Equal(AppState.ResultKind2.BendingMoment, AppState.ResultKind)
         Assert.True(CountNear(AppState.Canvas, AppSettings.Current2.ColorsNVM_BendingMoment) > modelView + 50)
         main.BtnViewModel.PerformClick()
